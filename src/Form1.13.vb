@@ -126,7 +126,7 @@ Partial Public Class Form1
             For DataIndex = 0 To NoOfDataOfOneWave * Val(TextBox15.Text)
                 XCO(DataIndex) = XXX(DataIndex * iLamdaNo / CInt(NoOfDataOfOneWave))
             Next
-            calcMaxMin(XCO, 32768, Old_Max_XX, Old_Min_XX)
+            Functions1.calcMaxMin(XCO, 32768, Old_Max_XX, Old_Min_XX)
             ' LargeScalePitch is four times the Pitch box value.
             LargeScalePitch = 4 * Val(TextBox27.Text)
             ' Marks received data as present and clears both calculated flags so the next
@@ -244,7 +244,7 @@ Partial Public Class Form1
                 If Mid(bb, 1, 1) = vbLf Then bb = Mid(bb, 2)
             Next
             'Amp limit
-            calcMaxMin(XCO, 32768, Old_Max_XX, Old_Min_XX)
+            Functions1.calcMaxMin(XCO, 32768, Old_Max_XX, Old_Min_XX)
             LargeScalePitch = 4 * Val(TextBox27.Text)
             bRcvDataAvalable = True
             bRcvDataCalclated = False

@@ -58,8 +58,8 @@ Partial Public Class Form1
 
         Dim nX, pX, nY, pY As Double
         'スタート位置とストップ位置を求める
-        calcMaxMin(PXI, iCurveDotNumber, nX, pX)
-        calcMaxMin(NYI, iCurveDotNumber, nY, pY)
+        Functions1.calcMaxMin(PXI, iCurveDotNumber, nX, pX)
+        Functions1.calcMaxMin(NYI, iCurveDotNumber, nY, pY)
 
         If isDebug Then
             DrawDataCLEAR(PictureBox11, Color.White)
@@ -134,8 +134,8 @@ Partial Public Class Form1
 
         Dim nX, pX, nY, pY As Double
         'スタート位置とストップ位置を求める
-        calcMaxMin(PXI, iCurveDotNumber, nX, pX)
-        calcMaxMin(NYI, iCurveDotNumber, nY, pY)
+        Functions1.calcMaxMin(PXI, iCurveDotNumber, nX, pX)
+        Functions1.calcMaxMin(NYI, iCurveDotNumber, nY, pY)
 
         If isDebug Then
             DrawDataCLEAR(PictureBox12, Color.White)
@@ -205,8 +205,8 @@ Partial Public Class Form1
 
         Dim nX, pX, nY, pY As Double
         'スタート位置とストップ位置を求める
-        calcMaxMin(PXI, iCurveDotNumber, nX, pX)
-        calcMaxMin(NYI, iCurveDotNumber, nY, pY)
+        Functions1.calcMaxMin(PXI, iCurveDotNumber, nX, pX)
+        Functions1.calcMaxMin(NYI, iCurveDotNumber, nY, pY)
 
         If isDebug Then
             DrawDataCLEAR(PictureBox11, Color.White)
@@ -273,8 +273,8 @@ Partial Public Class Form1
 
         Dim nX, pX, nY, pY As Double
         'スタート位置とストップ位置を求める
-        calcMaxMin(PXI, iCurveDotNumber, nX, pX)
-        calcMaxMin(NYI, iCurveDotNumber, nY, pY)
+        Functions1.calcMaxMin(PXI, iCurveDotNumber, nX, pX)
+        Functions1.calcMaxMin(NYI, iCurveDotNumber, nY, pY)
 
         If isDebug Then
             DrawDataCLEAR(PictureBox12, Color.White)

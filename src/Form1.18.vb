@@ -130,7 +130,7 @@ Partial Public Class Form1
 
         If isDebug = True Then
             If CheckBox14.Checked = False Then
-                DrawDataCLEAR(PictureBox11)
+                DrawDataCLEAR(PictureBox11, Color.Honeydew)
             End If
             DrawFFT(PictureBox11, FFT1sp, FFTrange * FFTN / NoOfDataOfOneWave, FFTN / NoOfDataOfOneWave, cForeColor, "LINE", strName, max, min, strTitle)
         Else

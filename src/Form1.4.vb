@@ -99,27 +99,27 @@ Partial Public Class Form1
         Array.Clear(FFT2x, 0, M)
         Select Case ListBox2.SelectedIndex
             Case 0
-                Array.Copy(XX, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XX, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case 1
-                Array.Copy(XCR, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XCR, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case 2
-                Array.Copy(XIP, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XIP, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case 3
-                Array.Copy(XOP, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XOP, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case 4
-                Array.Copy(XDO, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XDO, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case 5
-                Array.Copy(XCO, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XCO, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case 6
-                Array.Copy(XDI, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XDI, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case 7
-                Array.Copy(XXI, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XXI, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case 8
-                Array.Copy(XII, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XII, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case 9
-                Array.Copy(XAI, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XAI, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
             Case Else
-                Array.Copy(XX, FFT2x, NoOfDataOfOneWave * DataWaves)
+                Array.Copy(XX, FFT2x, CInt(NoOfDataOfOneWave * DataWaves))
         End Select
         If FFTwinType = "Hamming" Then
             Call windHamming(FFT2x, FFT2y, M)

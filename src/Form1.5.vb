@@ -262,7 +262,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub DispXtalInternal(ByVal s As String)
+    Private Sub DispXtalInternal(Optional ByVal s As String = "")
         Dim MM, mm1 As Double
         Dim NN As Integer
 
@@ -270,7 +270,7 @@ Partial Public Class Form1
         If CheckBox5.Checked Then s = ""
 
         NN = Val(TextBox15.Text)
-        Call calcMaxMin(XII, NoOfDataOfOneWave * NN, MM, mm1)
+        Call Functions1.calcMaxMin(XII, NoOfDataOfOneWave * NN, MM, mm1)
         ' With CheckBox2 checked the new range is stored. Otherwise the stored range is reused,
         ' divided by TextBox35, so successive plots keep one scale. Zero or empty text there makes
         ' the limits infinite or NaN.
@@ -475,14 +475,14 @@ Partial Public Class Form1
 
 
     End Sub
-    Private Sub DispXtalInput(ByVal s As String)
+    Private Sub DispXtalInput(Optional ByVal s As String = "")
         Dim MM, mm1 As Double
         Dim NN As Integer
         If s = "" Then s = "Input to X'tal"
         If CheckBox5.Checked Then s = ""
 
         NN = Val(TextBox15.Text)
-        Call calcMaxMin(XXI, NoOfDataOfOneWave * NN, MM, mm1)
+        Call Functions1.calcMaxMin(XXI, NoOfDataOfOneWave * NN, MM, mm1)
         ' Same range rule as the crystal integral plot, with TextBox34 as the divisor.
         If CheckBox2.Checked Then 'Update Max-Min
             Old_Max_XI = MM
@@ -694,7 +694,7 @@ Partial Public Class Form1
         If CheckBox5.Checked Then s = ""
 
         NN = Val(TextBox15.Text)
-        Call calcMaxMin(XDI, NoOfDataOfOneWave * NN, MM, mm1)
+        Call Functions1.calcMaxMin(XDI, NoOfDataOfOneWave * NN, MM, mm1)
         ' Same range rule as the crystal integral plot, with TextBox33 as the divisor.
         If CheckBox2.Checked Then 'Update Max-Min
             Old_Max_DI = MM

@@ -318,7 +318,7 @@ Partial Public Class Form1
         Dim strs As String = "Output from Couplant"
         If CheckBox5.Checked Then strs = ""
         NnC = CInt(Val(TextBox15.Text)) 'Number of wall between Sensor and detected crack 
-        calcMaxMin(XCO, CInt(NoOfDataOfOneWave * NnC), Vmax, Vmin)
+        Functions1.calcMaxMin(XCO, CInt(NoOfDataOfOneWave * NnC), Vmax, Vmin)
         If CheckBox2.Checked Then
             Old_Max_CO = Vmax : Old_Min_CO = Vmin
         Else
@@ -416,7 +416,7 @@ Partial Public Class Form1
         If CheckBox5.Checked Then strs = ""
         'Graph No.6
         'Wall 1    de correspond with Window No. 8
-        calcMaxMin(XDO, CInt(NoOfDataOfOneWave * NnC), Vmax, Vmin)
+        Functions1.calcMaxMin(XDO, CInt(NoOfDataOfOneWave * NnC), Vmax, Vmin)
         If CheckBox2.Checked Then
             Old_Max_DO = Vmax : Old_Min_DO = Vmin
         Else

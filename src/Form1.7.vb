@@ -561,7 +561,7 @@ Partial Public Class Form1
         If (CheckBox5.Checked = True) Then
             SL = ""
         End If
-        calcMaxMin(BTX, NoOfDataOfOneWave * SS, MaxVal, MinVal)
+        Functions1.calcMaxMin(BTX, NoOfDataOfOneWave * SS, MaxVal, MinVal)
 
         ' When CheckBox2 is checked, the range is auto-scaled and stored. When it is unchecked,
         ' the stored range is divided by the zoom field, so a stored max of 4 with a factor of 2
@@ -605,7 +605,7 @@ Partial Public Class Form1
         ' MinVal is passed where the other display routines pass MaxVal, and the same swap is used
         ' in DrawData. Positions therefore match the other routines even though the names are
         ' crossed.
-        calcMaxMin(XTB, NoOfDataOfOneWave * SS, MinVal, MaxVal)
+        Functions1.calcMaxMin(XTB, NoOfDataOfOneWave * SS, MinVal, MaxVal)
         If (CheckBox2.Checked = True) Then
             OLD_Max_TB = MinVal
             OLD_Min_TB = MaxVal
@@ -638,7 +638,7 @@ Partial Public Class Form1
         If (CheckBox5.Checked = True) Then
             SL = ""
         End If
-        calcMaxMin(XOP, NoOfDataOfOneWave * SS, MaxVal, MinVal)
+        Functions1.calcMaxMin(XOP, NoOfDataOfOneWave * SS, MaxVal, MinVal)
 
         If (CheckBox2.Checked = True) Then
             Old_Max_OP = MaxVal
@@ -697,7 +697,7 @@ Partial Public Class Form1
         If (CheckBox5.Checked = True) Then
             SL = ""
         End If
-        calcMaxMin(XIP, NoOfDataOfOneWave * SS, MaxVal, MinVal)
+        Functions1.calcMaxMin(XIP, NoOfDataOfOneWave * SS, MaxVal, MinVal)
 
         If (CheckBox2.Checked = True) Then
             Old_Max_IP = MaxVal

@@ -45,7 +45,7 @@ Partial Public Class Form1
 
 
         Else
-            Array.Copy(XX, XXX, NoOfDataOfOneWave * ZO_Width)
+            Array.Copy(XX, XXX, CInt(NoOfDataOfOneWave * ZO_Width))
         End If
 
 
@@ -244,9 +244,9 @@ Partial Public Class Form1
 
         ' Scale is taken from the whole 32768 buffer unless the menu item limits it to the plotted
         ' span.
-        calcMaxMin(XCR, 32768, S_max, S_min) 'Zoマルチリターン、全体の最大値、最小値を取る -> SMAX, SMIN
+        Functions1.calcMaxMin(XCR, 32768, S_max, S_min) 'Zoマルチリターン、全体の最大値、最小値を取る -> SMAX, SMIN
         If ToolStripMenuItem19.Checked = True Then
-            calcMaxMin(XCR, NoOfDataOfOneWave * ZoWidth, S_max, S_min)
+            Functions1.calcMaxMin(XCR, NoOfDataOfOneWave * ZoWidth, S_max, S_min)
         End If
         ' An all-zero waveform is not drawn.
         If S_max <> 0 Or S_min <> 0 Then
@@ -361,7 +361,7 @@ Partial Public Class Form1
             FuncGenerate(Temp, maxdata, TimeWidth, PulseWidth, X0, 0#, 0#, 0#, XX, NoOfDataOfOneWave * Val(TextBox84.Text), freq, Period, BuLength, funTemp, CheckBox38.Checked)
         End If
         ' These extremes are taken before the hold, dead zone and integration below.
-        calcMaxMin(XX, 32768, Old_Max_XX, Old_Min_XX)
+        Functions1.calcMaxMin(XX, 32768, Old_Max_XX, Old_Min_XX)
 
         If CheckBox24.Checked = True And Temp <> "SPIKE" And Temp <> "BURSTPM" And Temp <> "WHITE" And Temp <> "PINK" Then
             Dim dd As Integer
@@ -376,7 +376,7 @@ Partial Public Class Form1
             If RadioButton1.Checked = False And Val(TextBox24.Text) <> 0 Then
 
                 Dim MaxSource As Double, MinSource As Double
-                calcMaxMin(XX, NoOfDataOfOneWave * DumVal, MaxSource, MinSource)
+                Functions1.calcMaxMin(XX, NoOfDataOfOneWave * DumVal, MaxSource, MinSource)
                 Dim Limit As Double
                 ' The ratio is capped at 0.99 so Limit stays below the peak and some signal
                 ' survives.
@@ -421,7 +421,7 @@ Partial Public Class Form1
 
         GraphLabel = "Source=" + sFuncType
         If CheckBox5.Checked = True Then GraphLabel = ""
-        calcMaxMin(XX, NoOfDataOfOneWave * DumVal, SMAX, SMIN)
+        Functions1.calcMaxMin(XX, NoOfDataOfOneWave * DumVal, SMAX, SMIN)
 
         ' Stores the source scale in the form fields.
         S_min = SMIN
@@ -684,17 +684,17 @@ Partial Public Class Form1
         ' Peaks are taken over the whole buffer, not just the plotted span.
         Const NoOfDataOfCalcPeeks As Integer = 32768
         ' Stores positive and negative peaks of each stage at index m, the thickness step.
-        calcMaxMin(XX, NoOfDataOfCalcPeeks, PPXX(m), NPXX(m))
-        calcMaxMin(XCR, NoOfDataOfCalcPeeks, PPXCR(m), NPXCR(m))
-        calcMaxMin(XIP, NoOfDataOfCalcPeeks, PPXIP(m), NPXIP(m))
-        calcMaxMin(XOP, NoOfDataOfCalcPeeks, PPXOP(m), NPXOP(m))
-        calcMaxMin(XDO, NoOfDataOfCalcPeeks, PPXDO(m), NPXDO(m))
-        calcMaxMin(XCO, NoOfDataOfCalcPeeks, PPXCO(m), NPXCO(m))
-        calcMaxMin(XCI, NoOfDataOfCalcPeeks, PPXCI(m), NPXCI(m))
-        calcMaxMin(XDI, NoOfDataOfCalcPeeks, PPXDI(m), NPXDI(m))
-        calcMaxMin(XXI, NoOfDataOfCalcPeeks, PPXXI(m), NPXXI(m))
-        calcMaxMin(XII, NoOfDataOfCalcPeeks, PPXII(m), NPXII(m))
-        Call calcMaxMin(XAI, NoOfDataOfCalcPeeks, PPXAI(m), NPXAI(m))
+        Functions1.calcMaxMin(XX, NoOfDataOfCalcPeeks, PPXX(m), NPXX(m))
+        Functions1.calcMaxMin(XCR, NoOfDataOfCalcPeeks, PPXCR(m), NPXCR(m))
+        Functions1.calcMaxMin(XIP, NoOfDataOfCalcPeeks, PPXIP(m), NPXIP(m))
+        Functions1.calcMaxMin(XOP, NoOfDataOfCalcPeeks, PPXOP(m), NPXOP(m))
+        Functions1.calcMaxMin(XDO, NoOfDataOfCalcPeeks, PPXDO(m), NPXDO(m))
+        Functions1.calcMaxMin(XCO, NoOfDataOfCalcPeeks, PPXCO(m), NPXCO(m))
+        Functions1.calcMaxMin(XCI, NoOfDataOfCalcPeeks, PPXCI(m), NPXCI(m))
+        Functions1.calcMaxMin(XDI, NoOfDataOfCalcPeeks, PPXDI(m), NPXDI(m))
+        Functions1.calcMaxMin(XXI, NoOfDataOfCalcPeeks, PPXXI(m), NPXXI(m))
+        Functions1.calcMaxMin(XII, NoOfDataOfCalcPeeks, PPXII(m), NPXII(m))
+        Call Functions1.calcMaxMin(XAI, NoOfDataOfCalcPeeks, PPXAI(m), NPXAI(m))
 
         bPeekCalced = True
     End Sub

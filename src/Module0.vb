@@ -223,20 +223,20 @@ Module Module0
 
         Dim sTime As Double
         Dim eTime As Double
-        sTime = Timer()
+        sTime = DateAndTime.Timer
         eTime = sTime + DelayTime
         If sTime > 86400 Then '24時間
             eTime = eTime - 86400
-            Do While Timer() > sTime
+            Do While DateAndTime.Timer > sTime
                 Application.DoEvents()
             Loop
-            Do While eTime > Timer()
+            Do While eTime > DateAndTime.Timer
                 Application.DoEvents()
             Loop
             Exit Sub
         End If
         eTime = sTime + DelayTime
-        Do While eTime > Timer()
+        Do While eTime > DateAndTime.Timer
             Application.DoEvents()
         Loop
     End Sub
