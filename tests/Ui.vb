@@ -1,0 +1,103 @@
+' Test helpers: every window lives on one UI thread, as in the program; modal boxes are answered
+' from a timer on that thread; Form1 is created in a scratch folder, behind the licence check.
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+Friend Module Ui
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private uiThread As Thread
+
+    ''' <summary>Runs the action on the UI thread and waits for it.</summary>
+    Sub OnUi(ByVal action As Action)
+        SyncLock work
+            If uiThread Is Nothing Then
+                uiThread = New Thread(Sub()
+                                          For Each a As Action In work.GetConsumingEnumerable()
+                                              a()
+                                          Next
+                                      End Sub)
+                uiThread.SetApartmentState(ApartmentState.STA)
+                uiThread.IsBackground = True
+                uiThread.Start()
+            End If
+        End SyncLock
+        Dim failure As ExceptionDispatchInfo = Nothing
+        Using done As New ManualResetEventSlim()
+            work.Add(Sub()
+                         Try
+                             action()
+                         Catch ex As Exception
+                             failure = ExceptionDispatchInfo.Capture(ex)
+                         Finally
+                             done.Set()
+                         End Try
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then failure.Throw()
+    End Sub
+
+    ''' <summary>A new empty folder made the current directory, with the shipped Last.ini when asked.</summary>
+    Function Scratch(Optional ByVal withLastIni As Boolean = True) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "ptor-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        If withLastIni Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Last.ini"), Path.Combine(dir, "Last.ini"))
+        Environment.CurrentDirectory = dir
+        Return dir
+    End Function
+
+    ''' <summary>Form1 as the program builds it, shown, Form1_Load run; call on the UI thread.</summary>
+    Function ShownForm1() As Form1
+        Dim f As New Form1
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Calls a Private method of the form by name, overloads chosen by the arguments.</summary>
+    Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Try
+            Return target.GetType().InvokeMember(name, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, target, args)
+        Catch ex As TargetInvocationException
+            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Throw
+        End Try
+    End Function
+
+    ''' <summary>A Private field of the form.</summary>
+    Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
+    End Function
+
+    ''' <summary>
+    ''' Runs the action on the UI thread while a timer answers each modal box in turn: an answer is
+    ''' typed into an InputBox and OK pressed, or names the button to press ("OK", "Cancel", "はい"…);
+    ''' with no answers left the box is pressed OK. Returns the texts the boxes showed.
+    ''' </summary>
+    Function Answering(ByVal answers As IEnumerable(Of String), ByVal action As Action) As List(Of String)
+        Dim shown As New List(Of String)
+        Dim pending As New Queue(Of String)(answers)
+        OnUi(Sub()
+                 Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+                 AddHandler t.Tick, Sub()
+                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                                            shown.Add(box.Text & ":" & String.Join("|", box.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
+                                            Dim answer As String = If(pending.Count > 0, pending.Dequeue(), "OK")
+                                            Dim input As TextBox = box.Controls.OfType(Of TextBox)().FirstOrDefault()
+                                            If input IsNot Nothing AndAlso answer <> "Cancel" Then input.Text = answer : answer = "OK"
+                                            Dim button As Button = box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = answer)
+                                            If button IsNot Nothing Then button.PerformClick() Else box.Close()
+                                        Next
+                                    End Sub
+                 t.Start()
+                 Try
+                     action()
+                 Finally
+                     t.Dispose()
+                 End Try
+             End Sub)
+        Return shown
+    End Function
+End Module
