@@ -11,6 +11,7 @@ Friend Module Ui
 
     ''' <summary>Runs the action on the UI thread and waits for it.</summary>
     Sub OnUi(ByVal action As Action)
+        If Thread.CurrentThread Is uiThread Then action() : Return
         SyncLock work
             If uiThread Is Nothing Then
                 uiThread = New Thread(Sub()
@@ -73,7 +74,8 @@ Friend Module Ui
 
     ''' <summary>
     ''' Runs the action on the UI thread while a timer answers each modal box in turn: an answer is
-    ''' typed into an InputBox and OK pressed, or names the button to press ("OK", "Cancel", "はい"…);
+    ''' typed into an InputBox or a file dialog and OK pressed, or names the button to press ("OK",
+    ''' "Cancel", "Yes"…);
     ''' with no answers left the box is pressed OK. Returns the texts the boxes showed.
     ''' </summary>
     Function Answering(ByVal answers As IEnumerable(Of String), ByVal action As Action) As List(Of String)
@@ -85,9 +87,10 @@ Friend Module Ui
                                         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
                                             shown.Add(box.Text & ":" & String.Join("|", box.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
                                             Dim answer As String = If(pending.Count > 0, pending.Dequeue(), "OK")
-                                            Dim input As TextBox = box.Controls.OfType(Of TextBox)().FirstOrDefault()
-                                            If input IsNot Nothing AndAlso answer <> "Cancel" Then input.Text = answer : answer = "OK"
+                                            Dim input As Control = box.Controls.OfType(Of TextBox)().FirstOrDefault()
+                                            If input Is Nothing Then input = box.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                             Dim button As Button = box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = answer)
+                                            If input IsNot Nothing AndAlso answer <> "Cancel" Then input.Text = answer : button = If(CType(box.AcceptButton, Button), box.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK"))
                                             If button IsNot Nothing Then button.PerformClick() Else box.Close()
                                         Next
                                     End Sub
