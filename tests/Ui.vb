@@ -85,7 +85,8 @@ Friend Module Ui
                  Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
                  AddHandler t.Tick, Sub()
                                         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                                            shown.Add(box.Text & ":" & String.Join("|", box.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
+                                            Dim message As FieldInfo = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                            shown.Add(box.Text & ":" & If(message IsNot Nothing, CStr(message.GetValue(box)), String.Join("|", box.Controls.OfType(Of Label)().Select(Function(l) l.Text))))
                                             Dim answer As String = If(pending.Count > 0, pending.Dequeue(), "OK")
                                             Dim input As Control = box.Controls.OfType(Of TextBox)().FirstOrDefault()
                                             If input Is Nothing Then input = box.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
