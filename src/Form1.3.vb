@@ -454,7 +454,7 @@ Partial Public Class Form1
             ' j is the number of samples copied into FFT1x. FFTNum is at least j, so the transform
             ' length covers the whole copied waveform.
             j = NoOfDataOfOneWave * nRep
-            Array.Clear(FFT1y, 0, FFTNum - 1) : Array.Clear(FFT1x, 0, FFTNum - 1)
+            Array.Clear(FFT1y, 0, FFTNum) : Array.Clear(FFT1x, 0, FFTNum)
             ' Case Else also covers SelectedIndex -1, when nothing is selected, and falls back to
             ' the source wave XX.
             Select Case ListBox1.SelectedIndex

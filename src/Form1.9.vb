@@ -151,7 +151,7 @@ Partial Public Class Form1
             ' The second row starts one row height plus a 10-pixel gap below the first. In the
             ' example above this is 211 + 138 + 10 = 359.
             PictureBox10.Top = Height1 + Height0 + 10
-            PictureBox12.Top = PictureBox11.Top
+            PictureBox12.Top = PictureBox10.Top
 
             PictureBox1.Height = Height1
             PictureBox3.Height = Height1
