@@ -45,6 +45,8 @@ Partial Class Form1
     Friend WithEvents RadioButton8 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton7 As System.Windows.Forms.RadioButton
 
+
+
     'NOTE: 以下のプロシージャは Windows フォーム デザイナーで必要です。
     'Windows フォーム デザイナーを使用して変更できます。
     'コード エディターを使って変更しないでください。
@@ -1030,7 +1032,7 @@ Partial Class Form1
         Me.RadioButton1.Checked = True
         Me.RadioButton1.Location = New System.Drawing.Point(6, 14)
         Me.RadioButton1.Name = "RadioButton1"
-        Me.RadioButton1.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton1.Size = New System.Drawing.Size(68, 18)
         Me.RadioButton1.TabIndex = 0
         Me.RadioButton1.Text = "Spike"
         Me.RadioButton1.UseVisualStyleBackColor = True
@@ -1039,7 +1041,7 @@ Partial Class Form1
         '
         Me.RadioButton4.Location = New System.Drawing.Point(6, 33)
         Me.RadioButton4.Name = "RadioButton4"
-        Me.RadioButton4.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton4.Size = New System.Drawing.Size(68, 18)
         Me.RadioButton4.TabIndex = 1
         Me.RadioButton4.Text = "Step"
         Me.RadioButton4.UseVisualStyleBackColor = True
@@ -1048,7 +1050,7 @@ Partial Class Form1
         '
         Me.RadioButton3.Location = New System.Drawing.Point(6, 52)
         Me.RadioButton3.Name = "RadioButton3"
-        Me.RadioButton3.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton3.Size = New System.Drawing.Size(68, 18)
         Me.RadioButton3.TabIndex = 2
         Me.RadioButton3.Text = "Square"
         Me.RadioButton3.UseVisualStyleBackColor = True
@@ -1057,7 +1059,7 @@ Partial Class Form1
         '
         Me.RadioButton2.Location = New System.Drawing.Point(6, 71)
         Me.RadioButton2.Name = "RadioButton2"
-        Me.RadioButton2.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton2.Size = New System.Drawing.Size(68, 18)
         Me.RadioButton2.TabIndex = 3
         Me.RadioButton2.Text = "Cos"
         Me.RadioButton2.UseVisualStyleBackColor = True
@@ -1066,97 +1068,97 @@ Partial Class Form1
         '
         Me.RadioButton14.Location = New System.Drawing.Point(6, 90)
         Me.RadioButton14.Name = "RadioButton14"
-        Me.RadioButton14.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton14.Size = New System.Drawing.Size(68, 18)
         Me.RadioButton14.TabIndex = 4
         Me.RadioButton14.Text = "Sin"
         Me.RadioButton14.UseVisualStyleBackColor = True
         '
         'RadioButton5
         '
-        Me.RadioButton5.Location = New System.Drawing.Point(92, 14)
+        Me.RadioButton5.Location = New System.Drawing.Point(76, 14)
         Me.RadioButton5.Name = "RadioButton5"
-        Me.RadioButton5.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton5.Size = New System.Drawing.Size(86, 18)
         Me.RadioButton5.TabIndex = 5
         Me.RadioButton5.Text = "Burst"
         Me.RadioButton5.UseVisualStyleBackColor = True
         '
         'RadioButton22
         '
-        Me.RadioButton22.Location = New System.Drawing.Point(92, 33)
+        Me.RadioButton22.Location = New System.Drawing.Point(76, 33)
         Me.RadioButton22.Name = "RadioButton22"
-        Me.RadioButton22.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton22.Size = New System.Drawing.Size(86, 18)
         Me.RadioButton22.TabIndex = 6
         Me.RadioButton22.Text = "Burst +-"
         Me.RadioButton22.UseVisualStyleBackColor = True
         '
         'RadioButton10
         '
-        Me.RadioButton10.Location = New System.Drawing.Point(92, 52)
+        Me.RadioButton10.Location = New System.Drawing.Point(76, 52)
         Me.RadioButton10.Name = "RadioButton10"
-        Me.RadioButton10.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton10.Size = New System.Drawing.Size(86, 18)
         Me.RadioButton10.TabIndex = 7
         Me.RadioButton10.Text = "Exp Sin"
         Me.RadioButton10.UseVisualStyleBackColor = True
         '
         'RadioButton11
         '
-        Me.RadioButton11.Location = New System.Drawing.Point(92, 71)
+        Me.RadioButton11.Location = New System.Drawing.Point(76, 71)
         Me.RadioButton11.Name = "RadioButton11"
-        Me.RadioButton11.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton11.Size = New System.Drawing.Size(86, 18)
         Me.RadioButton11.TabIndex = 8
-        Me.RadioButton11.Text = "Gaussian Sin"
+        Me.RadioButton11.Text = "Gauss Sin"
         Me.RadioButton11.UseVisualStyleBackColor = True
         '
         'RadioButton33
         '
-        Me.RadioButton33.Location = New System.Drawing.Point(92, 90)
+        Me.RadioButton33.Location = New System.Drawing.Point(76, 90)
         Me.RadioButton33.Name = "RadioButton33"
-        Me.RadioButton33.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton33.Size = New System.Drawing.Size(86, 18)
         Me.RadioButton33.TabIndex = 9
         Me.RadioButton33.Text = "Triangle"
         Me.RadioButton33.UseVisualStyleBackColor = True
         '
         'RadioButton12
         '
-        Me.RadioButton12.Location = New System.Drawing.Point(178, 14)
+        Me.RadioButton12.Location = New System.Drawing.Point(164, 14)
         Me.RadioButton12.Name = "RadioButton12"
-        Me.RadioButton12.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton12.Size = New System.Drawing.Size(96, 18)
         Me.RadioButton12.TabIndex = 10
         Me.RadioButton12.Text = "Chirp Sin"
         Me.RadioButton12.UseVisualStyleBackColor = True
         '
         'RadioButton13
         '
-        Me.RadioButton13.Location = New System.Drawing.Point(178, 33)
+        Me.RadioButton13.Location = New System.Drawing.Point(164, 33)
         Me.RadioButton13.Name = "RadioButton13"
-        Me.RadioButton13.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton13.Size = New System.Drawing.Size(96, 18)
         Me.RadioButton13.TabIndex = 11
         Me.RadioButton13.Text = "Chirp Sqr"
         Me.RadioButton13.UseVisualStyleBackColor = True
         '
         'RadioButton15
         '
-        Me.RadioButton15.Location = New System.Drawing.Point(178, 52)
+        Me.RadioButton15.Location = New System.Drawing.Point(164, 52)
         Me.RadioButton15.Name = "RadioButton15"
-        Me.RadioButton15.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton15.Size = New System.Drawing.Size(96, 18)
         Me.RadioButton15.TabIndex = 12
         Me.RadioButton15.Text = "White Noise"
         Me.RadioButton15.UseVisualStyleBackColor = True
         '
         'RadioButton16
         '
-        Me.RadioButton16.Location = New System.Drawing.Point(178, 71)
+        Me.RadioButton16.Location = New System.Drawing.Point(164, 71)
         Me.RadioButton16.Name = "RadioButton16"
-        Me.RadioButton16.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton16.Size = New System.Drawing.Size(96, 18)
         Me.RadioButton16.TabIndex = 13
         Me.RadioButton16.Text = "Pink Noise"
         Me.RadioButton16.UseVisualStyleBackColor = True
         '
         'RadioButton6
         '
-        Me.RadioButton6.Location = New System.Drawing.Point(178, 90)
+        Me.RadioButton6.Location = New System.Drawing.Point(164, 90)
         Me.RadioButton6.Name = "RadioButton6"
-        Me.RadioButton6.Size = New System.Drawing.Size(84, 18)
+        Me.RadioButton6.Size = New System.Drawing.Size(96, 18)
         Me.RadioButton6.TabIndex = 14
         Me.RadioButton6.Text = "Ext. Wave"
         Me.RadioButton6.UseVisualStyleBackColor = True
@@ -1165,15 +1167,15 @@ Partial Class Form1
         '
         Me.Label11.Location = New System.Drawing.Point(6, 115)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(64, 14)
+        Me.Label11.Size = New System.Drawing.Size(72, 14)
         Me.Label11.TabIndex = 15
         Me.Label11.Text = "N (cycles)"
         '
         'TextBox17
         '
-        Me.TextBox17.Location = New System.Drawing.Point(70, 112)
+        Me.TextBox17.Location = New System.Drawing.Point(78, 112)
         Me.TextBox17.Name = "TextBox17"
-        Me.TextBox17.Size = New System.Drawing.Size(60, 19)
+        Me.TextBox17.Size = New System.Drawing.Size(52, 19)
         Me.TextBox17.TabIndex = 16
         Me.TextBox17.Text = "1"
         '
@@ -1181,15 +1183,15 @@ Partial Class Form1
         '
         Me.Label12.Location = New System.Drawing.Point(134, 115)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(64, 14)
+        Me.Label12.Size = New System.Drawing.Size(72, 14)
         Me.Label12.TabIndex = 17
         Me.Label12.Text = "Tau"
         '
         'TextBox16
         '
-        Me.TextBox16.Location = New System.Drawing.Point(198, 112)
+        Me.TextBox16.Location = New System.Drawing.Point(206, 112)
         Me.TextBox16.Name = "TextBox16"
-        Me.TextBox16.Size = New System.Drawing.Size(60, 19)
+        Me.TextBox16.Size = New System.Drawing.Size(52, 19)
         Me.TextBox16.TabIndex = 18
         Me.TextBox16.Text = "0.5"
         '
@@ -1197,15 +1199,15 @@ Partial Class Form1
         '
         Me.Label39.Location = New System.Drawing.Point(6, 137)
         Me.Label39.Name = "Label39"
-        Me.Label39.Size = New System.Drawing.Size(64, 14)
+        Me.Label39.Size = New System.Drawing.Size(72, 14)
         Me.Label39.TabIndex = 19
         Me.Label39.Text = "Sqr. Duty"
         '
         'TextBox37
         '
-        Me.TextBox37.Location = New System.Drawing.Point(70, 134)
+        Me.TextBox37.Location = New System.Drawing.Point(78, 134)
         Me.TextBox37.Name = "TextBox37"
-        Me.TextBox37.Size = New System.Drawing.Size(60, 19)
+        Me.TextBox37.Size = New System.Drawing.Size(52, 19)
         Me.TextBox37.TabIndex = 20
         Me.TextBox37.Text = "0.500"
         '
@@ -1213,15 +1215,15 @@ Partial Class Form1
         '
         Me.Label35.Location = New System.Drawing.Point(134, 137)
         Me.Label35.Name = "Label35"
-        Me.Label35.Size = New System.Drawing.Size(64, 14)
+        Me.Label35.Size = New System.Drawing.Size(72, 14)
         Me.Label35.TabIndex = 21
         Me.Label35.Text = "toff"
         '
         'TextBox24
         '
-        Me.TextBox24.Location = New System.Drawing.Point(198, 134)
+        Me.TextBox24.Location = New System.Drawing.Point(206, 134)
         Me.TextBox24.Name = "TextBox24"
-        Me.TextBox24.Size = New System.Drawing.Size(60, 19)
+        Me.TextBox24.Size = New System.Drawing.Size(52, 19)
         Me.TextBox24.TabIndex = 22
         Me.TextBox24.Text = "0"
         '
@@ -1229,15 +1231,15 @@ Partial Class Form1
         '
         Me.Label36.Location = New System.Drawing.Point(6, 159)
         Me.Label36.Name = "Label36"
-        Me.Label36.Size = New System.Drawing.Size(64, 14)
+        Me.Label36.Size = New System.Drawing.Size(72, 14)
         Me.Label36.TabIndex = 23
         Me.Label36.Text = "tr"
         '
         'TextBox31
         '
-        Me.TextBox31.Location = New System.Drawing.Point(70, 156)
+        Me.TextBox31.Location = New System.Drawing.Point(78, 156)
         Me.TextBox31.Name = "TextBox31"
-        Me.TextBox31.Size = New System.Drawing.Size(60, 19)
+        Me.TextBox31.Size = New System.Drawing.Size(52, 19)
         Me.TextBox31.TabIndex = 24
         Me.TextBox31.Text = "0.02"
         '
@@ -1245,15 +1247,15 @@ Partial Class Form1
         '
         Me.Label37.Location = New System.Drawing.Point(134, 159)
         Me.Label37.Name = "Label37"
-        Me.Label37.Size = New System.Drawing.Size(64, 14)
+        Me.Label37.Size = New System.Drawing.Size(72, 14)
         Me.Label37.TabIndex = 25
         Me.Label37.Text = "tf"
         '
         'TextBox32
         '
-        Me.TextBox32.Location = New System.Drawing.Point(198, 156)
+        Me.TextBox32.Location = New System.Drawing.Point(206, 156)
         Me.TextBox32.Name = "TextBox32"
-        Me.TextBox32.Size = New System.Drawing.Size(60, 19)
+        Me.TextBox32.Size = New System.Drawing.Size(52, 19)
         Me.TextBox32.TabIndex = 26
         Me.TextBox32.Text = "0.1"
         '
@@ -1261,15 +1263,15 @@ Partial Class Form1
         '
         Me.Label18.Location = New System.Drawing.Point(6, 181)
         Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(64, 14)
+        Me.Label18.Size = New System.Drawing.Size(72, 14)
         Me.Label18.TabIndex = 27
         Me.Label18.Text = "Base Period"
         '
         'TextBox84
         '
-        Me.TextBox84.Location = New System.Drawing.Point(70, 178)
+        Me.TextBox84.Location = New System.Drawing.Point(78, 178)
         Me.TextBox84.Name = "TextBox84"
-        Me.TextBox84.Size = New System.Drawing.Size(60, 19)
+        Me.TextBox84.Size = New System.Drawing.Size(52, 19)
         Me.TextBox84.TabIndex = 28
         Me.TextBox84.Text = "1"
         '
@@ -1277,15 +1279,15 @@ Partial Class Form1
         '
         Me.Label14.Location = New System.Drawing.Point(134, 181)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(64, 14)
+        Me.Label14.Size = New System.Drawing.Size(72, 14)
         Me.Label14.TabIndex = 29
         Me.Label14.Text = "Asymm."
         '
         'TextBox71
         '
-        Me.TextBox71.Location = New System.Drawing.Point(198, 178)
+        Me.TextBox71.Location = New System.Drawing.Point(206, 178)
         Me.TextBox71.Name = "TextBox71"
-        Me.TextBox71.Size = New System.Drawing.Size(60, 19)
+        Me.TextBox71.Size = New System.Drawing.Size(52, 19)
         Me.TextBox71.TabIndex = 30
         Me.TextBox71.Text = "0.2"
         '
@@ -1293,25 +1295,25 @@ Partial Class Form1
         '
         Me.CheckBox48.Location = New System.Drawing.Point(6, 200)
         Me.CheckBox48.Name = "CheckBox48"
-        Me.CheckBox48.Size = New System.Drawing.Size(74, 18)
+        Me.CheckBox48.Size = New System.Drawing.Size(66, 18)
         Me.CheckBox48.TabIndex = 31
         Me.CheckBox48.Text = "P2 Exp."
         Me.CheckBox48.UseVisualStyleBackColor = True
         '
         'CheckBox33
         '
-        Me.CheckBox33.Location = New System.Drawing.Point(82, 200)
+        Me.CheckBox33.Location = New System.Drawing.Point(74, 200)
         Me.CheckBox33.Name = "CheckBox33"
-        Me.CheckBox33.Size = New System.Drawing.Size(80, 18)
+        Me.CheckBox33.Size = New System.Drawing.Size(66, 18)
         Me.CheckBox33.TabIndex = 32
         Me.CheckBox33.Text = "Toff ON"
         Me.CheckBox33.UseVisualStyleBackColor = True
         '
         'CheckBox24
         '
-        Me.CheckBox24.Location = New System.Drawing.Point(164, 200)
+        Me.CheckBox24.Location = New System.Drawing.Point(142, 200)
         Me.CheckBox24.Name = "CheckBox24"
-        Me.CheckBox24.Size = New System.Drawing.Size(96, 18)
+        Me.CheckBox24.Size = New System.Drawing.Size(118, 18)
         Me.CheckBox24.TabIndex = 33
         Me.CheckBox24.Text = "Extend Source"
         Me.CheckBox24.UseVisualStyleBackColor = True
@@ -1518,7 +1520,7 @@ Partial Class Form1
         Me.CheckBox1.Name = "CheckBox1"
         Me.CheckBox1.Size = New System.Drawing.Size(84, 18)
         Me.CheckBox1.TabIndex = 8
-        Me.CheckBox1.Text = "Ideal Backing"
+        Me.CheckBox1.Text = "Ideal"
         Me.CheckBox1.UseVisualStyleBackColor = True
         '
         'Label6
@@ -1559,7 +1561,7 @@ Partial Class Form1
         Me.CheckBox6.Name = "CheckBox6"
         Me.CheckBox6.Size = New System.Drawing.Size(84, 18)
         Me.CheckBox6.TabIndex = 13
-        Me.CheckBox6.Text = "X'tal 2nd."
+        Me.CheckBox6.Text = "2nd."
         Me.CheckBox6.UseVisualStyleBackColor = True
         '
         'TextBox28
@@ -1608,7 +1610,7 @@ Partial Class Form1
         Me.CheckBox7.Name = "CheckBox7"
         Me.CheckBox7.Size = New System.Drawing.Size(84, 18)
         Me.CheckBox7.TabIndex = 19
-        Me.CheckBox7.Text = "Delay 2nd."
+        Me.CheckBox7.Text = "2nd."
         Me.CheckBox7.UseVisualStyleBackColor = True
         '
         'TextBox29
@@ -1657,7 +1659,7 @@ Partial Class Form1
         Me.CheckBox8.Name = "CheckBox8"
         Me.CheckBox8.Size = New System.Drawing.Size(84, 18)
         Me.CheckBox8.TabIndex = 25
-        Me.CheckBox8.Text = "Couplant 2nd."
+        Me.CheckBox8.Text = "2nd."
         Me.CheckBox8.UseVisualStyleBackColor = True
         '
         'TextBox30
@@ -1904,23 +1906,23 @@ Partial Class Form1
         '
         Me.CheckBox10.Location = New System.Drawing.Point(276, 313)
         Me.CheckBox10.Name = "CheckBox10"
-        Me.CheckBox10.Size = New System.Drawing.Size(104, 18)
+        Me.CheckBox10.Size = New System.Drawing.Size(114, 18)
         Me.CheckBox10.TabIndex = 21
         Me.CheckBox10.Text = "Delay/Couplant"
         Me.CheckBox10.UseVisualStyleBackColor = True
         '
         'CheckBox17
         '
-        Me.CheckBox17.Location = New System.Drawing.Point(382, 313)
+        Me.CheckBox17.Location = New System.Drawing.Point(392, 313)
         Me.CheckBox17.Name = "CheckBox17"
-        Me.CheckBox17.Size = New System.Drawing.Size(52, 18)
+        Me.CheckBox17.Size = New System.Drawing.Size(50, 18)
         Me.CheckBox17.TabIndex = 22
         Me.CheckBox17.Text = "Dfrt"
         Me.CheckBox17.UseVisualStyleBackColor = True
         '
         'CheckBox16
         '
-        Me.CheckBox16.Location = New System.Drawing.Point(436, 313)
+        Me.CheckBox16.Location = New System.Drawing.Point(444, 313)
         Me.CheckBox16.Name = "CheckBox16"
         Me.CheckBox16.Size = New System.Drawing.Size(72, 18)
         Me.CheckBox16.TabIndex = 23
@@ -1929,18 +1931,18 @@ Partial Class Form1
         '
         'CheckBox4
         '
-        Me.CheckBox4.Location = New System.Drawing.Point(510, 313)
+        Me.CheckBox4.Location = New System.Drawing.Point(518, 313)
         Me.CheckBox4.Name = "CheckBox4"
-        Me.CheckBox4.Size = New System.Drawing.Size(48, 18)
+        Me.CheckBox4.Size = New System.Drawing.Size(46, 18)
         Me.CheckBox4.TabIndex = 24
         Me.CheckBox4.Text = "FFT"
         Me.CheckBox4.UseVisualStyleBackColor = True
         '
         'CheckBox9
         '
-        Me.CheckBox9.Location = New System.Drawing.Point(560, 313)
+        Me.CheckBox9.Location = New System.Drawing.Point(566, 313)
         Me.CheckBox9.Name = "CheckBox9"
-        Me.CheckBox9.Size = New System.Drawing.Size(74, 18)
+        Me.CheckBox9.Size = New System.Drawing.Size(68, 18)
         Me.CheckBox9.TabIndex = 25
         Me.CheckBox9.Text = "LOG/LIN"
         Me.CheckBox9.UseVisualStyleBackColor = True
@@ -2011,63 +2013,63 @@ Partial Class Form1
         '
         Me.Label25.Location = New System.Drawing.Point(724, 30)
         Me.Label25.Name = "Label25"
-        Me.Label25.Size = New System.Drawing.Size(74, 16)
+        Me.Label25.Size = New System.Drawing.Size(88, 16)
         Me.Label25.TabIndex = 33
         Me.Label25.Text = "Gen.Press"
         '
         'TextBox40
         '
-        Me.TextBox40.Location = New System.Drawing.Point(800, 28)
+        Me.TextBox40.Location = New System.Drawing.Point(812, 28)
         Me.TextBox40.Name = "TextBox40"
-        Me.TextBox40.Size = New System.Drawing.Size(46, 19)
+        Me.TextBox40.Size = New System.Drawing.Size(44, 19)
         Me.TextBox40.TabIndex = 34
         Me.TextBox40.Text = "1"
         '
         'Label27
         '
-        Me.Label27.Location = New System.Drawing.Point(848, 30)
+        Me.Label27.Location = New System.Drawing.Point(858, 30)
         Me.Label27.Name = "Label27"
-        Me.Label27.Size = New System.Drawing.Size(74, 16)
+        Me.Label27.Size = New System.Drawing.Size(88, 16)
         Me.Label27.TabIndex = 35
         Me.Label27.Text = "Out Press."
         '
         'TextBox21
         '
-        Me.TextBox21.Location = New System.Drawing.Point(924, 28)
+        Me.TextBox21.Location = New System.Drawing.Point(946, 28)
         Me.TextBox21.Name = "TextBox21"
-        Me.TextBox21.Size = New System.Drawing.Size(46, 19)
+        Me.TextBox21.Size = New System.Drawing.Size(44, 19)
         Me.TextBox21.TabIndex = 36
         Me.TextBox21.Text = "1"
         '
         'Label26
         '
-        Me.Label26.Location = New System.Drawing.Point(972, 30)
+        Me.Label26.Location = New System.Drawing.Point(992, 30)
         Me.Label26.Name = "Label26"
-        Me.Label26.Size = New System.Drawing.Size(74, 16)
+        Me.Label26.Size = New System.Drawing.Size(88, 16)
         Me.Label26.TabIndex = 37
         Me.Label26.Text = "from Delay"
         '
         'TextBox22
         '
-        Me.TextBox22.Location = New System.Drawing.Point(1048, 28)
+        Me.TextBox22.Location = New System.Drawing.Point(1080, 28)
         Me.TextBox22.Name = "TextBox22"
-        Me.TextBox22.Size = New System.Drawing.Size(46, 19)
+        Me.TextBox22.Size = New System.Drawing.Size(44, 19)
         Me.TextBox22.TabIndex = 38
         Me.TextBox22.Text = "1"
         '
         'Label28
         '
-        Me.Label28.Location = New System.Drawing.Point(1096, 30)
+        Me.Label28.Location = New System.Drawing.Point(1126, 30)
         Me.Label28.Name = "Label28"
-        Me.Label28.Size = New System.Drawing.Size(74, 16)
+        Me.Label28.Size = New System.Drawing.Size(88, 16)
         Me.Label28.TabIndex = 39
         Me.Label28.Text = "from Couplant"
         '
         'TextBox23
         '
-        Me.TextBox23.Location = New System.Drawing.Point(1172, 28)
+        Me.TextBox23.Location = New System.Drawing.Point(1214, 28)
         Me.TextBox23.Name = "TextBox23"
-        Me.TextBox23.Size = New System.Drawing.Size(46, 19)
+        Me.TextBox23.Size = New System.Drawing.Size(44, 19)
         Me.TextBox23.TabIndex = 40
         Me.TextBox23.Text = "1"
         '
@@ -2075,63 +2077,63 @@ Partial Class Form1
         '
         Me.Label24.Location = New System.Drawing.Point(724, 52)
         Me.Label24.Name = "Label24"
-        Me.Label24.Size = New System.Drawing.Size(74, 16)
+        Me.Label24.Size = New System.Drawing.Size(88, 16)
         Me.Label24.TabIndex = 41
         Me.Label24.Text = "to Couplant"
         '
         'TextBox33
         '
-        Me.TextBox33.Location = New System.Drawing.Point(800, 50)
+        Me.TextBox33.Location = New System.Drawing.Point(812, 50)
         Me.TextBox33.Name = "TextBox33"
-        Me.TextBox33.Size = New System.Drawing.Size(46, 19)
+        Me.TextBox33.Size = New System.Drawing.Size(44, 19)
         Me.TextBox33.TabIndex = 42
         Me.TextBox33.Text = "1"
         '
         'Label30
         '
-        Me.Label30.Location = New System.Drawing.Point(848, 52)
+        Me.Label30.Location = New System.Drawing.Point(858, 52)
         Me.Label30.Name = "Label30"
-        Me.Label30.Size = New System.Drawing.Size(74, 16)
+        Me.Label30.Size = New System.Drawing.Size(88, 16)
         Me.Label30.TabIndex = 43
         Me.Label30.Text = "to Delay"
         '
         'TextBox34
         '
-        Me.TextBox34.Location = New System.Drawing.Point(924, 50)
+        Me.TextBox34.Location = New System.Drawing.Point(946, 50)
         Me.TextBox34.Name = "TextBox34"
-        Me.TextBox34.Size = New System.Drawing.Size(46, 19)
+        Me.TextBox34.Size = New System.Drawing.Size(44, 19)
         Me.TextBox34.TabIndex = 44
         Me.TextBox34.Text = "1"
         '
         'Label29
         '
-        Me.Label29.Location = New System.Drawing.Point(972, 52)
+        Me.Label29.Location = New System.Drawing.Point(992, 52)
         Me.Label29.Name = "Label29"
-        Me.Label29.Size = New System.Drawing.Size(74, 16)
+        Me.Label29.Size = New System.Drawing.Size(88, 16)
         Me.Label29.TabIndex = 45
         Me.Label29.Text = "to X'tal"
         '
         'TextBox35
         '
-        Me.TextBox35.Location = New System.Drawing.Point(1048, 50)
+        Me.TextBox35.Location = New System.Drawing.Point(1080, 50)
         Me.TextBox35.Name = "TextBox35"
-        Me.TextBox35.Size = New System.Drawing.Size(46, 19)
+        Me.TextBox35.Size = New System.Drawing.Size(44, 19)
         Me.TextBox35.TabIndex = 46
         Me.TextBox35.Text = "1"
         '
         'Label32
         '
-        Me.Label32.Location = New System.Drawing.Point(1096, 52)
+        Me.Label32.Location = New System.Drawing.Point(1126, 52)
         Me.Label32.Name = "Label32"
-        Me.Label32.Size = New System.Drawing.Size(74, 16)
+        Me.Label32.Size = New System.Drawing.Size(88, 16)
         Me.Label32.TabIndex = 47
         Me.Label32.Text = "Amp Input"
         '
         'TextBox36
         '
-        Me.TextBox36.Location = New System.Drawing.Point(1172, 50)
+        Me.TextBox36.Location = New System.Drawing.Point(1214, 50)
         Me.TextBox36.Name = "TextBox36"
-        Me.TextBox36.Size = New System.Drawing.Size(46, 19)
+        Me.TextBox36.Size = New System.Drawing.Size(44, 19)
         Me.TextBox36.TabIndex = 48
         Me.TextBox36.Text = "1"
         '
@@ -2189,9 +2191,9 @@ Partial Class Form1
         '
         'Label45
         '
-        Me.Label45.Location = New System.Drawing.Point(112, 14)
+        Me.Label45.Location = New System.Drawing.Point(116, 14)
         Me.Label45.Name = "Label45"
-        Me.Label45.Size = New System.Drawing.Size(190, 14)
+        Me.Label45.Size = New System.Drawing.Size(184, 14)
         Me.Label45.TabIndex = 0
         Me.Label45.Text = "Z2:  X'tal  Delay  Coupl.  Backing"
         '
@@ -2199,14 +2201,14 @@ Partial Class Form1
         '
         Me.CheckBox31.Location = New System.Drawing.Point(6, 31)
         Me.CheckBox31.Name = "CheckBox31"
-        Me.CheckBox31.Size = New System.Drawing.Size(104, 18)
+        Me.CheckBox31.Size = New System.Drawing.Size(110, 18)
         Me.CheckBox31.TabIndex = 1
         Me.CheckBox31.Text = "Use Receiver Z"
         Me.CheckBox31.UseVisualStyleBackColor = True
         '
         'TextBox60
         '
-        Me.TextBox60.Location = New System.Drawing.Point(112, 30)
+        Me.TextBox60.Location = New System.Drawing.Point(116, 30)
         Me.TextBox60.Name = "TextBox60"
         Me.TextBox60.Size = New System.Drawing.Size(44, 19)
         Me.TextBox60.TabIndex = 2
@@ -2214,7 +2216,7 @@ Partial Class Form1
         '
         'TextBox61
         '
-        Me.TextBox61.Location = New System.Drawing.Point(158, 30)
+        Me.TextBox61.Location = New System.Drawing.Point(162, 30)
         Me.TextBox61.Name = "TextBox61"
         Me.TextBox61.Size = New System.Drawing.Size(44, 19)
         Me.TextBox61.TabIndex = 3
@@ -2222,7 +2224,7 @@ Partial Class Form1
         '
         'TextBox62
         '
-        Me.TextBox62.Location = New System.Drawing.Point(204, 30)
+        Me.TextBox62.Location = New System.Drawing.Point(208, 30)
         Me.TextBox62.Name = "TextBox62"
         Me.TextBox62.Size = New System.Drawing.Size(44, 19)
         Me.TextBox62.TabIndex = 4
@@ -2230,7 +2232,7 @@ Partial Class Form1
         '
         'TextBox63
         '
-        Me.TextBox63.Location = New System.Drawing.Point(250, 30)
+        Me.TextBox63.Location = New System.Drawing.Point(254, 30)
         Me.TextBox63.Name = "TextBox63"
         Me.TextBox63.Size = New System.Drawing.Size(44, 19)
         Me.TextBox63.TabIndex = 5
@@ -2238,25 +2240,25 @@ Partial Class Form1
         '
         'CheckBox19
         '
-        Me.CheckBox19.Location = New System.Drawing.Point(298, 31)
+        Me.CheckBox19.Location = New System.Drawing.Point(302, 31)
         Me.CheckBox19.Name = "CheckBox19"
-        Me.CheckBox19.Size = New System.Drawing.Size(100, 18)
+        Me.CheckBox19.Size = New System.Drawing.Size(98, 18)
         Me.CheckBox19.TabIndex = 6
-        Me.CheckBox19.Text = "Ideal Back. 2nd"
+        Me.CheckBox19.Text = "Ideal 2nd"
         Me.CheckBox19.UseVisualStyleBackColor = True
         '
         'CheckBox45
         '
         Me.CheckBox45.Location = New System.Drawing.Point(6, 53)
         Me.CheckBox45.Name = "CheckBox45"
-        Me.CheckBox45.Size = New System.Drawing.Size(104, 18)
+        Me.CheckBox45.Size = New System.Drawing.Size(110, 18)
         Me.CheckBox45.TabIndex = 7
         Me.CheckBox45.Text = "Use Electrode"
         Me.CheckBox45.UseVisualStyleBackColor = True
         '
         'TextBox68
         '
-        Me.TextBox68.Location = New System.Drawing.Point(112, 52)
+        Me.TextBox68.Location = New System.Drawing.Point(116, 52)
         Me.TextBox68.Name = "TextBox68"
         Me.TextBox68.Size = New System.Drawing.Size(44, 19)
         Me.TextBox68.TabIndex = 8
@@ -2264,7 +2266,7 @@ Partial Class Form1
         '
         'TextBox67
         '
-        Me.TextBox67.Location = New System.Drawing.Point(158, 52)
+        Me.TextBox67.Location = New System.Drawing.Point(162, 52)
         Me.TextBox67.Name = "TextBox67"
         Me.TextBox67.Size = New System.Drawing.Size(44, 19)
         Me.TextBox67.TabIndex = 9
@@ -2272,7 +2274,7 @@ Partial Class Form1
         '
         'TextBox77
         '
-        Me.TextBox77.Location = New System.Drawing.Point(204, 52)
+        Me.TextBox77.Location = New System.Drawing.Point(208, 52)
         Me.TextBox77.Name = "TextBox77"
         Me.TextBox77.Size = New System.Drawing.Size(44, 19)
         Me.TextBox77.TabIndex = 10
@@ -2280,7 +2282,7 @@ Partial Class Form1
         '
         'TextBox79
         '
-        Me.TextBox79.Location = New System.Drawing.Point(250, 52)
+        Me.TextBox79.Location = New System.Drawing.Point(254, 52)
         Me.TextBox79.Name = "TextBox79"
         Me.TextBox79.Size = New System.Drawing.Size(44, 19)
         Me.TextBox79.TabIndex = 11
@@ -2288,9 +2290,9 @@ Partial Class Form1
         '
         'Label43
         '
-        Me.Label43.Location = New System.Drawing.Point(298, 55)
+        Me.Label43.Location = New System.Drawing.Point(302, 55)
         Me.Label43.Name = "Label43"
-        Me.Label43.Size = New System.Drawing.Size(100, 14)
+        Me.Label43.Size = New System.Drawing.Size(98, 14)
         Me.Label43.TabIndex = 12
         Me.Label43.Text = "Z, λ, Z2, λ2"
         '
@@ -2305,7 +2307,7 @@ Partial Class Form1
         '
         'TextBox46
         '
-        Me.TextBox46.Location = New System.Drawing.Point(112, 74)
+        Me.TextBox46.Location = New System.Drawing.Point(116, 74)
         Me.TextBox46.Name = "TextBox46"
         Me.TextBox46.Size = New System.Drawing.Size(44, 19)
         Me.TextBox46.TabIndex = 14
@@ -2313,7 +2315,7 @@ Partial Class Form1
         '
         'TextBox47
         '
-        Me.TextBox47.Location = New System.Drawing.Point(158, 74)
+        Me.TextBox47.Location = New System.Drawing.Point(162, 74)
         Me.TextBox47.Name = "TextBox47"
         Me.TextBox47.Size = New System.Drawing.Size(44, 19)
         Me.TextBox47.TabIndex = 15
@@ -2321,7 +2323,7 @@ Partial Class Form1
         '
         'TextBox48
         '
-        Me.TextBox48.Location = New System.Drawing.Point(204, 74)
+        Me.TextBox48.Location = New System.Drawing.Point(208, 74)
         Me.TextBox48.Name = "TextBox48"
         Me.TextBox48.Size = New System.Drawing.Size(44, 19)
         Me.TextBox48.TabIndex = 16
@@ -2329,9 +2331,9 @@ Partial Class Form1
         '
         'Label33
         '
-        Me.Label33.Location = New System.Drawing.Point(250, 77)
+        Me.Label33.Location = New System.Drawing.Point(256, 77)
         Me.Label33.Name = "Label33"
-        Me.Label33.Size = New System.Drawing.Size(148, 14)
+        Me.Label33.Size = New System.Drawing.Size(144, 14)
         Me.Label33.TabIndex = 17
         Me.Label33.Text = "delay : rs : rt / ra : rt"
         '
@@ -2346,7 +2348,7 @@ Partial Class Form1
         '
         'TextBox51
         '
-        Me.TextBox51.Location = New System.Drawing.Point(112, 96)
+        Me.TextBox51.Location = New System.Drawing.Point(116, 96)
         Me.TextBox51.Name = "TextBox51"
         Me.TextBox51.Size = New System.Drawing.Size(44, 19)
         Me.TextBox51.TabIndex = 19
@@ -2354,7 +2356,7 @@ Partial Class Form1
         '
         'TextBox50
         '
-        Me.TextBox50.Location = New System.Drawing.Point(158, 96)
+        Me.TextBox50.Location = New System.Drawing.Point(162, 96)
         Me.TextBox50.Name = "TextBox50"
         Me.TextBox50.Size = New System.Drawing.Size(44, 19)
         Me.TextBox50.TabIndex = 20
@@ -2362,7 +2364,7 @@ Partial Class Form1
         '
         'TextBox49
         '
-        Me.TextBox49.Location = New System.Drawing.Point(204, 96)
+        Me.TextBox49.Location = New System.Drawing.Point(208, 96)
         Me.TextBox49.Name = "TextBox49"
         Me.TextBox49.Size = New System.Drawing.Size(44, 19)
         Me.TextBox49.TabIndex = 21
@@ -2370,7 +2372,7 @@ Partial Class Form1
         '
         'Label46
         '
-        Me.Label46.Location = New System.Drawing.Point(250, 99)
+        Me.Label46.Location = New System.Drawing.Point(256, 99)
         Me.Label46.Name = "Label46"
         Me.Label46.Size = New System.Drawing.Size(100, 14)
         Me.Label46.TabIndex = 22
@@ -2378,7 +2380,7 @@ Partial Class Form1
         '
         'TextBox52
         '
-        Me.TextBox52.Location = New System.Drawing.Point(352, 96)
+        Me.TextBox52.Location = New System.Drawing.Point(356, 96)
         Me.TextBox52.Name = "TextBox52"
         Me.TextBox52.Size = New System.Drawing.Size(40, 19)
         Me.TextBox52.TabIndex = 23
@@ -2683,61 +2685,61 @@ Partial Class Form1
         '
         'Button22
         '
-        Me.Button22.Location = New System.Drawing.Point(76, 15)
+        Me.Button22.Location = New System.Drawing.Point(76, 14)
         Me.Button22.Name = "Button22"
-        Me.Button22.Size = New System.Drawing.Size(40, 21)
+        Me.Button22.Size = New System.Drawing.Size(42, 23)
         Me.Button22.TabIndex = 12
         Me.Button22.Text = "2x2"
         Me.Button22.UseVisualStyleBackColor = True
         '
         'Button23
         '
-        Me.Button23.Location = New System.Drawing.Point(76, 37)
+        Me.Button23.Location = New System.Drawing.Point(76, 38)
         Me.Button23.Name = "Button23"
-        Me.Button23.Size = New System.Drawing.Size(40, 21)
+        Me.Button23.Size = New System.Drawing.Size(42, 23)
         Me.Button23.TabIndex = 13
         Me.Button23.Text = "2x3"
         Me.Button23.UseVisualStyleBackColor = True
         '
         'Button24
         '
-        Me.Button24.Location = New System.Drawing.Point(76, 59)
+        Me.Button24.Location = New System.Drawing.Point(76, 62)
         Me.Button24.Name = "Button24"
-        Me.Button24.Size = New System.Drawing.Size(40, 21)
+        Me.Button24.Size = New System.Drawing.Size(42, 23)
         Me.Button24.TabIndex = 14
         Me.Button24.Text = "2x4"
         Me.Button24.UseVisualStyleBackColor = True
         '
         'Button25
         '
-        Me.Button25.Location = New System.Drawing.Point(76, 81)
+        Me.Button25.Location = New System.Drawing.Point(76, 86)
         Me.Button25.Name = "Button25"
-        Me.Button25.Size = New System.Drawing.Size(40, 21)
+        Me.Button25.Size = New System.Drawing.Size(42, 23)
         Me.Button25.TabIndex = 15
         Me.Button25.Text = "2x5"
         Me.Button25.UseVisualStyleBackColor = True
         '
         'Button26
         '
-        Me.Button26.Location = New System.Drawing.Point(122, 15)
+        Me.Button26.Location = New System.Drawing.Point(122, 14)
         Me.Button26.Name = "Button26"
-        Me.Button26.Size = New System.Drawing.Size(80, 21)
+        Me.Button26.Size = New System.Drawing.Size(80, 23)
         Me.Button26.TabIndex = 16
         Me.Button26.Text = "2x6 (A)"
         Me.Button26.UseVisualStyleBackColor = True
         '
         'Button27
         '
-        Me.Button27.Location = New System.Drawing.Point(122, 37)
+        Me.Button27.Location = New System.Drawing.Point(122, 38)
         Me.Button27.Name = "Button27"
-        Me.Button27.Size = New System.Drawing.Size(80, 21)
+        Me.Button27.Size = New System.Drawing.Size(80, 23)
         Me.Button27.TabIndex = 17
         Me.Button27.Text = "2x6 (B)"
         Me.Button27.UseVisualStyleBackColor = True
         '
         'Label21
         '
-        Me.Label21.Location = New System.Drawing.Point(122, 65)
+        Me.Label21.Location = New System.Drawing.Point(122, 68)
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(80, 14)
         Me.Label21.TabIndex = 18
@@ -2745,7 +2747,7 @@ Partial Class Form1
         '
         'TextBox97
         '
-        Me.TextBox97.Location = New System.Drawing.Point(122, 81)
+        Me.TextBox97.Location = New System.Drawing.Point(122, 84)
         Me.TextBox97.Name = "TextBox97"
         Me.TextBox97.Size = New System.Drawing.Size(40, 19)
         Me.TextBox97.TabIndex = 19
@@ -2769,205 +2771,205 @@ Partial Class Form1
         Me.ListBox2.Size = New System.Drawing.Size(102, 56)
         Me.ListBox2.TabIndex = 52
         '
+        'CheckBox39
+        '
+        Me.CheckBox39.Location = New System.Drawing.Point(642, 289)
+        Me.CheckBox39.Name = "CheckBox39"
+        Me.CheckBox39.Size = New System.Drawing.Size(125, 18)
+        Me.CheckBox39.TabIndex = 53
+        Me.CheckBox39.Text = "Absorb Kick Back"
+        Me.CheckBox39.UseVisualStyleBackColor = True
+        '
+        'TextBox72
+        '
+        Me.TextBox72.Location = New System.Drawing.Point(769, 288)
+        Me.TextBox72.Name = "TextBox72"
+        Me.TextBox72.Size = New System.Drawing.Size(36, 19)
+        Me.TextBox72.TabIndex = 54
+        Me.TextBox72.Text = "0.8"
+        '
+        'TextBox73
+        '
+        Me.TextBox73.Location = New System.Drawing.Point(807, 288)
+        Me.TextBox73.Name = "TextBox73"
+        Me.TextBox73.Size = New System.Drawing.Size(36, 19)
+        Me.TextBox73.TabIndex = 55
+        Me.TextBox73.Text = "0.0"
+        '
+        'CheckBox47
+        '
+        Me.CheckBox47.Location = New System.Drawing.Point(849, 289)
+        Me.CheckBox47.Name = "CheckBox47"
+        Me.CheckBox47.Size = New System.Drawing.Size(112, 18)
+        Me.CheckBox47.TabIndex = 56
+        Me.CheckBox47.Text = "Amp Saturation"
+        Me.CheckBox47.UseVisualStyleBackColor = True
+        '
+        'TextBox83
+        '
+        Me.TextBox83.Location = New System.Drawing.Point(963, 288)
+        Me.TextBox83.Name = "TextBox83"
+        Me.TextBox83.Size = New System.Drawing.Size(36, 19)
+        Me.TextBox83.TabIndex = 57
+        Me.TextBox83.Text = "0.80"
+        '
+        'TextBox82
+        '
+        Me.TextBox82.Location = New System.Drawing.Point(1001, 288)
+        Me.TextBox82.Name = "TextBox82"
+        Me.TextBox82.Size = New System.Drawing.Size(36, 19)
+        Me.TextBox82.TabIndex = 58
+        Me.TextBox82.Text = "0.70"
+        '
         'CheckBox34
         '
-        Me.CheckBox34.Location = New System.Drawing.Point(642, 289)
+        Me.CheckBox34.Location = New System.Drawing.Point(642, 311)
         Me.CheckBox34.Name = "CheckBox34"
-        Me.CheckBox34.Size = New System.Drawing.Size(86, 18)
-        Me.CheckBox34.TabIndex = 53
-        Me.CheckBox34.Text = "Current Lim."
+        Me.CheckBox34.Size = New System.Drawing.Size(105, 18)
+        Me.CheckBox34.TabIndex = 59
+        Me.CheckBox34.Text = "Current Limit"
         Me.CheckBox34.UseVisualStyleBackColor = True
         '
         'TextBox69
         '
-        Me.TextBox69.Location = New System.Drawing.Point(730, 288)
+        Me.TextBox69.Location = New System.Drawing.Point(749, 310)
         Me.TextBox69.Name = "TextBox69"
         Me.TextBox69.Size = New System.Drawing.Size(42, 19)
-        Me.TextBox69.TabIndex = 54
+        Me.TextBox69.TabIndex = 60
         Me.TextBox69.Text = "-0.20"
         '
         'TextBox70
         '
-        Me.TextBox70.Location = New System.Drawing.Point(774, 288)
+        Me.TextBox70.Location = New System.Drawing.Point(793, 310)
         Me.TextBox70.Name = "TextBox70"
         Me.TextBox70.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox70.TabIndex = 55
+        Me.TextBox70.TabIndex = 61
         Me.TextBox70.Text = "0.20"
         '
         'CheckBox43
         '
-        Me.CheckBox43.Location = New System.Drawing.Point(816, 289)
+        Me.CheckBox43.Location = New System.Drawing.Point(835, 311)
         Me.CheckBox43.Name = "CheckBox43"
-        Me.CheckBox43.Size = New System.Drawing.Size(84, 18)
-        Me.CheckBox43.TabIndex = 56
+        Me.CheckBox43.Size = New System.Drawing.Size(92, 18)
+        Me.CheckBox43.TabIndex = 62
         Me.CheckBox43.Text = "Poison Rcv."
         Me.CheckBox43.UseVisualStyleBackColor = True
         '
         'TextBox76
         '
-        Me.TextBox76.Location = New System.Drawing.Point(902, 288)
+        Me.TextBox76.Location = New System.Drawing.Point(929, 310)
         Me.TextBox76.Name = "TextBox76"
         Me.TextBox76.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox76.TabIndex = 57
+        Me.TextBox76.TabIndex = 63
         Me.TextBox76.Text = "0.1"
         '
         'TextBox78
         '
-        Me.TextBox78.Location = New System.Drawing.Point(940, 288)
+        Me.TextBox78.Location = New System.Drawing.Point(967, 310)
         Me.TextBox78.Name = "TextBox78"
         Me.TextBox78.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox78.TabIndex = 58
+        Me.TextBox78.TabIndex = 64
         Me.TextBox78.Text = "1"
+        '
+        'CheckBox42
+        '
+        Me.CheckBox42.Location = New System.Drawing.Point(1009, 311)
+        Me.CheckBox42.Name = "CheckBox42"
+        Me.CheckBox42.Size = New System.Drawing.Size(105, 18)
+        Me.CheckBox42.TabIndex = 65
+        Me.CheckBox42.Text = "Add Back Echo"
+        Me.CheckBox42.UseVisualStyleBackColor = True
+        '
+        'CheckBox38
+        '
+        Me.CheckBox38.Location = New System.Drawing.Point(642, 333)
+        Me.CheckBox38.Name = "CheckBox38"
+        Me.CheckBox38.Size = New System.Drawing.Size(125, 18)
+        Me.CheckBox38.TabIndex = 66
+        Me.CheckBox38.Text = "Over/Under Shoot"
+        Me.CheckBox38.UseVisualStyleBackColor = True
+        '
+        'TextBox80
+        '
+        Me.TextBox80.Location = New System.Drawing.Point(769, 332)
+        Me.TextBox80.Name = "TextBox80"
+        Me.TextBox80.Size = New System.Drawing.Size(36, 19)
+        Me.TextBox80.TabIndex = 67
+        Me.TextBox80.Text = "0.3"
         '
         'CheckBox40
         '
-        Me.CheckBox40.Location = New System.Drawing.Point(642, 311)
+        Me.CheckBox40.Location = New System.Drawing.Point(811, 333)
         Me.CheckBox40.Name = "CheckBox40"
-        Me.CheckBox40.Size = New System.Drawing.Size(78, 18)
-        Me.CheckBox40.TabIndex = 59
+        Me.CheckBox40.Size = New System.Drawing.Size(86, 18)
+        Me.CheckBox40.TabIndex = 68
         Me.CheckBox40.Text = "Drive Duty"
         Me.CheckBox40.UseVisualStyleBackColor = True
         '
         'TextBox74
         '
-        Me.TextBox74.Location = New System.Drawing.Point(722, 310)
+        Me.TextBox74.Location = New System.Drawing.Point(899, 332)
         Me.TextBox74.Name = "TextBox74"
         Me.TextBox74.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox74.TabIndex = 60
+        Me.TextBox74.TabIndex = 69
         Me.TextBox74.Text = "0.25"
         '
         'TextBox81
         '
-        Me.TextBox81.Location = New System.Drawing.Point(760, 310)
+        Me.TextBox81.Location = New System.Drawing.Point(937, 332)
         Me.TextBox81.Name = "TextBox81"
         Me.TextBox81.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox81.TabIndex = 61
+        Me.TextBox81.TabIndex = 70
         Me.TextBox81.Text = "1"
-        '
-        'CheckBox39
-        '
-        Me.CheckBox39.Location = New System.Drawing.Point(802, 311)
-        Me.CheckBox39.Name = "CheckBox39"
-        Me.CheckBox39.Size = New System.Drawing.Size(76, 18)
-        Me.CheckBox39.TabIndex = 62
-        Me.CheckBox39.Text = "Absorb KB"
-        Me.CheckBox39.UseVisualStyleBackColor = True
-        '
-        'TextBox72
-        '
-        Me.TextBox72.Location = New System.Drawing.Point(880, 310)
-        Me.TextBox72.Name = "TextBox72"
-        Me.TextBox72.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox72.TabIndex = 63
-        Me.TextBox72.Text = "0.8"
-        '
-        'TextBox73
-        '
-        Me.TextBox73.Location = New System.Drawing.Point(918, 310)
-        Me.TextBox73.Name = "TextBox73"
-        Me.TextBox73.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox73.TabIndex = 64
-        Me.TextBox73.Text = "0.0"
-        '
-        'CheckBox42
-        '
-        Me.CheckBox42.Location = New System.Drawing.Point(960, 311)
-        Me.CheckBox42.Name = "CheckBox42"
-        Me.CheckBox42.Size = New System.Drawing.Size(78, 18)
-        Me.CheckBox42.TabIndex = 65
-        Me.CheckBox42.Text = "Back Echo"
-        Me.CheckBox42.UseVisualStyleBackColor = True
-        '
-        'CheckBox47
-        '
-        Me.CheckBox47.Location = New System.Drawing.Point(642, 333)
-        Me.CheckBox47.Name = "CheckBox47"
-        Me.CheckBox47.Size = New System.Drawing.Size(70, 18)
-        Me.CheckBox47.TabIndex = 66
-        Me.CheckBox47.Text = "Amp Sat."
-        Me.CheckBox47.UseVisualStyleBackColor = True
-        '
-        'TextBox83
-        '
-        Me.TextBox83.Location = New System.Drawing.Point(714, 332)
-        Me.TextBox83.Name = "TextBox83"
-        Me.TextBox83.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox83.TabIndex = 67
-        Me.TextBox83.Text = "0.80"
-        '
-        'TextBox82
-        '
-        Me.TextBox82.Location = New System.Drawing.Point(752, 332)
-        Me.TextBox82.Name = "TextBox82"
-        Me.TextBox82.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox82.TabIndex = 68
-        Me.TextBox82.Text = "0.70"
         '
         'CheckBox41
         '
-        Me.CheckBox41.Location = New System.Drawing.Point(794, 333)
+        Me.CheckBox41.Location = New System.Drawing.Point(979, 333)
         Me.CheckBox41.Name = "CheckBox41"
-        Me.CheckBox41.Size = New System.Drawing.Size(92, 18)
-        Me.CheckBox41.TabIndex = 69
+        Me.CheckBox41.Size = New System.Drawing.Size(105, 18)
+        Me.CheckBox41.TabIndex = 71
         Me.CheckBox41.Text = "X'tal V.Dist."
         Me.CheckBox41.UseVisualStyleBackColor = True
         '
         'TextBox75
         '
-        Me.TextBox75.Location = New System.Drawing.Point(888, 332)
+        Me.TextBox75.Location = New System.Drawing.Point(1086, 332)
         Me.TextBox75.Name = "TextBox75"
         Me.TextBox75.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox75.TabIndex = 70
+        Me.TextBox75.TabIndex = 72
         Me.TextBox75.Text = "0.1"
-        '
-        'CheckBox37
-        '
-        Me.CheckBox37.Location = New System.Drawing.Point(930, 333)
-        Me.CheckBox37.Name = "CheckBox37"
-        Me.CheckBox37.Size = New System.Drawing.Size(92, 18)
-        Me.CheckBox37.TabIndex = 71
-        Me.CheckBox37.Text = "Source Integ."
-        Me.CheckBox37.UseVisualStyleBackColor = True
         '
         'CheckBox32
         '
         Me.CheckBox32.Location = New System.Drawing.Point(642, 355)
         Me.CheckBox32.Name = "CheckBox32"
-        Me.CheckBox32.Size = New System.Drawing.Size(92, 18)
-        Me.CheckBox32.TabIndex = 72
+        Me.CheckBox32.Size = New System.Drawing.Size(105, 18)
+        Me.CheckBox32.TabIndex = 73
         Me.CheckBox32.Text = "Back. V.Dist."
         Me.CheckBox32.UseVisualStyleBackColor = True
         '
         'TextBox64
         '
-        Me.TextBox64.Location = New System.Drawing.Point(736, 354)
+        Me.TextBox64.Location = New System.Drawing.Point(749, 354)
         Me.TextBox64.Name = "TextBox64"
         Me.TextBox64.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox64.TabIndex = 73
+        Me.TextBox64.TabIndex = 74
         Me.TextBox64.Text = "0.2"
         '
-        'CheckBox38
+        'CheckBox37
         '
-        Me.CheckBox38.Location = New System.Drawing.Point(778, 355)
-        Me.CheckBox38.Name = "CheckBox38"
-        Me.CheckBox38.Size = New System.Drawing.Size(80, 18)
-        Me.CheckBox38.TabIndex = 74
-        Me.CheckBox38.Text = "Over/Under"
-        Me.CheckBox38.UseVisualStyleBackColor = True
-        '
-        'TextBox80
-        '
-        Me.TextBox80.Location = New System.Drawing.Point(860, 354)
-        Me.TextBox80.Name = "TextBox80"
-        Me.TextBox80.Size = New System.Drawing.Size(36, 19)
-        Me.TextBox80.TabIndex = 75
-        Me.TextBox80.Text = "0.3"
+        Me.CheckBox37.Location = New System.Drawing.Point(791, 355)
+        Me.CheckBox37.Name = "CheckBox37"
+        Me.CheckBox37.Size = New System.Drawing.Size(138, 18)
+        Me.CheckBox37.TabIndex = 75
+        Me.CheckBox37.Text = "Source Integration"
+        Me.CheckBox37.UseVisualStyleBackColor = True
         '
         'CheckBox44
         '
-        Me.CheckBox44.Location = New System.Drawing.Point(902, 355)
+        Me.CheckBox44.Location = New System.Drawing.Point(935, 355)
         Me.CheckBox44.Name = "CheckBox44"
-        Me.CheckBox44.Size = New System.Drawing.Size(88, 18)
+        Me.CheckBox44.Size = New System.Drawing.Size(99, 18)
         Me.CheckBox44.TabIndex = 76
         Me.CheckBox44.Text = "Poison X'mit"
         Me.CheckBox44.UseVisualStyleBackColor = True
@@ -2976,16 +2978,16 @@ Partial Class Form1
         '
         Me.CheckBox15.Location = New System.Drawing.Point(384, 359)
         Me.CheckBox15.Name = "CheckBox15"
-        Me.CheckBox15.Size = New System.Drawing.Size(96, 18)
+        Me.CheckBox15.Size = New System.Drawing.Size(104, 18)
         Me.CheckBox15.TabIndex = 77
         Me.CheckBox15.Text = "Show Process"
         Me.CheckBox15.UseVisualStyleBackColor = True
         '
         'CheckBox18
         '
-        Me.CheckBox18.Location = New System.Drawing.Point(482, 359)
+        Me.CheckBox18.Location = New System.Drawing.Point(490, 359)
         Me.CheckBox18.Name = "CheckBox18"
-        Me.CheckBox18.Size = New System.Drawing.Size(130, 18)
+        Me.CheckBox18.Size = New System.Drawing.Size(140, 18)
         Me.CheckBox18.TabIndex = 78
         Me.CheckBox18.Text = "Save Control Script"
         Me.CheckBox18.UseVisualStyleBackColor = True
@@ -2994,8 +2996,8 @@ Partial Class Form1
         '
         Me.GroupBox4.Controls.Add(Me.Button17)
         Me.GroupBox4.Controls.Add(Me.Button18)
-        Me.GroupBox4.Controls.Add(Me.TextBox66)
         Me.GroupBox4.Controls.Add(Me.Button19)
+        Me.GroupBox4.Controls.Add(Me.TextBox66)
         Me.GroupBox4.Controls.Add(Me.RadioButton23)
         Me.GroupBox4.Controls.Add(Me.RadioButton24)
         Me.GroupBox4.Controls.Add(Me.RadioButton25)
@@ -3003,9 +3005,9 @@ Partial Class Form1
         Me.GroupBox4.Controls.Add(Me.TextBox65)
         Me.GroupBox4.Controls.Add(Me.Label44)
         Me.GroupBox4.Enabled = False
-        Me.GroupBox4.Location = New System.Drawing.Point(1050, 288)
+        Me.GroupBox4.Location = New System.Drawing.Point(1130, 288)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(210, 104)
+        Me.GroupBox4.Size = New System.Drawing.Size(130, 116)
         Me.GroupBox4.TabIndex = 79
         Me.GroupBox4.Text = "Debug"
         '
@@ -3013,61 +3015,61 @@ Partial Class Form1
         '
         Me.Button17.Location = New System.Drawing.Point(6, 14)
         Me.Button17.Name = "Button17"
-        Me.Button17.Size = New System.Drawing.Size(62, 21)
+        Me.Button17.Size = New System.Drawing.Size(58, 23)
         Me.Button17.TabIndex = 0
         Me.Button17.Text = "Receive"
         Me.Button17.UseVisualStyleBackColor = True
         '
         'Button18
         '
-        Me.Button18.Location = New System.Drawing.Point(70, 14)
+        Me.Button18.Location = New System.Drawing.Point(66, 14)
         Me.Button18.Name = "Button18"
-        Me.Button18.Size = New System.Drawing.Size(62, 21)
+        Me.Button18.Size = New System.Drawing.Size(58, 23)
         Me.Button18.TabIndex = 1
-        Me.Button18.Text = "Rev. Calc"
+        Me.Button18.Text = "Rev.Calc"
         Me.Button18.UseVisualStyleBackColor = True
-        '
-        'TextBox66
-        '
-        Me.TextBox66.Location = New System.Drawing.Point(134, 15)
-        Me.TextBox66.Name = "TextBox66"
-        Me.TextBox66.Size = New System.Drawing.Size(40, 19)
-        Me.TextBox66.TabIndex = 2
-        Me.TextBox66.Text = "0.00"
         '
         'Button19
         '
-        Me.Button19.Location = New System.Drawing.Point(6, 37)
+        Me.Button19.Location = New System.Drawing.Point(6, 38)
         Me.Button19.Name = "Button19"
-        Me.Button19.Size = New System.Drawing.Size(62, 21)
-        Me.Button19.TabIndex = 3
-        Me.Button19.Text = "Freq. Res."
+        Me.Button19.Size = New System.Drawing.Size(58, 23)
+        Me.Button19.TabIndex = 2
+        Me.Button19.Text = "Freq."
         Me.Button19.UseVisualStyleBackColor = True
+        '
+        'TextBox66
+        '
+        Me.TextBox66.Location = New System.Drawing.Point(68, 40)
+        Me.TextBox66.Name = "TextBox66"
+        Me.TextBox66.Size = New System.Drawing.Size(44, 19)
+        Me.TextBox66.TabIndex = 3
+        Me.TextBox66.Text = "0.00"
         '
         'RadioButton23
         '
         Me.RadioButton23.Checked = True
-        Me.RadioButton23.Location = New System.Drawing.Point(70, 39)
+        Me.RadioButton23.Location = New System.Drawing.Point(6, 63)
         Me.RadioButton23.Name = "RadioButton23"
-        Me.RadioButton23.Size = New System.Drawing.Size(44, 18)
+        Me.RadioButton23.Size = New System.Drawing.Size(40, 18)
         Me.RadioButton23.TabIndex = 4
         Me.RadioButton23.Text = "M1"
         Me.RadioButton23.UseVisualStyleBackColor = True
         '
         'RadioButton24
         '
-        Me.RadioButton24.Location = New System.Drawing.Point(114, 39)
+        Me.RadioButton24.Location = New System.Drawing.Point(46, 63)
         Me.RadioButton24.Name = "RadioButton24"
-        Me.RadioButton24.Size = New System.Drawing.Size(44, 18)
+        Me.RadioButton24.Size = New System.Drawing.Size(40, 18)
         Me.RadioButton24.TabIndex = 5
         Me.RadioButton24.Text = "M2"
         Me.RadioButton24.UseVisualStyleBackColor = True
         '
         'RadioButton25
         '
-        Me.RadioButton25.Location = New System.Drawing.Point(158, 39)
+        Me.RadioButton25.Location = New System.Drawing.Point(86, 63)
         Me.RadioButton25.Name = "RadioButton25"
-        Me.RadioButton25.Size = New System.Drawing.Size(44, 18)
+        Me.RadioButton25.Size = New System.Drawing.Size(40, 18)
         Me.RadioButton25.TabIndex = 6
         Me.RadioButton25.Text = "M3"
         Me.RadioButton25.UseVisualStyleBackColor = True
@@ -3076,24 +3078,24 @@ Partial Class Form1
         '
         Me.ListBox4.FormattingEnabled = True
         Me.ListBox4.ItemHeight = 12
-        Me.ListBox4.Location = New System.Drawing.Point(6, 60)
+        Me.ListBox4.Location = New System.Drawing.Point(6, 84)
         Me.ListBox4.Name = "ListBox4"
-        Me.ListBox4.Size = New System.Drawing.Size(80, 40)
+        Me.ListBox4.Size = New System.Drawing.Size(60, 28)
         Me.ListBox4.TabIndex = 7
         '
         'TextBox65
         '
-        Me.TextBox65.Location = New System.Drawing.Point(90, 62)
+        Me.TextBox65.Location = New System.Drawing.Point(68, 86)
         Me.TextBox65.Name = "TextBox65"
-        Me.TextBox65.Size = New System.Drawing.Size(40, 19)
+        Me.TextBox65.Size = New System.Drawing.Size(24, 19)
         Me.TextBox65.TabIndex = 8
         Me.TextBox65.Text = "0"
         '
         'Label44
         '
-        Me.Label44.Location = New System.Drawing.Point(134, 65)
+        Me.Label44.Location = New System.Drawing.Point(94, 89)
         Me.Label44.Name = "Label44"
-        Me.Label44.Size = New System.Drawing.Size(70, 14)
+        Me.Label44.Size = New System.Drawing.Size(34, 14)
         Me.Label44.TabIndex = 9
         '
         'Label22
@@ -3332,6 +3334,7 @@ Partial Class Form1
         'PictureBox1
         '
         Me.PictureBox1.Location = New System.Drawing.Point(2, 412)
+        Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox1.TabIndex = 107
@@ -3340,6 +3343,7 @@ Partial Class Form1
         'PictureBox2
         '
         Me.PictureBox2.Location = New System.Drawing.Point(2, 503)
+        Me.PictureBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox2.TabIndex = 108
@@ -3348,6 +3352,7 @@ Partial Class Form1
         'PictureBox3
         '
         Me.PictureBox3.Location = New System.Drawing.Point(2, 594)
+        Me.PictureBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox3.Name = "PictureBox3"
         Me.PictureBox3.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox3.TabIndex = 109
@@ -3356,6 +3361,7 @@ Partial Class Form1
         'PictureBox4
         '
         Me.PictureBox4.Location = New System.Drawing.Point(2, 685)
+        Me.PictureBox4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox4.Name = "PictureBox4"
         Me.PictureBox4.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox4.TabIndex = 110
@@ -3364,6 +3370,7 @@ Partial Class Form1
         'PictureBox5
         '
         Me.PictureBox5.Location = New System.Drawing.Point(2, 776)
+        Me.PictureBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox5.Name = "PictureBox5"
         Me.PictureBox5.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox5.TabIndex = 111
@@ -3372,6 +3379,7 @@ Partial Class Form1
         'PictureBox6
         '
         Me.PictureBox6.Location = New System.Drawing.Point(634, 412)
+        Me.PictureBox6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox6.Name = "PictureBox6"
         Me.PictureBox6.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox6.TabIndex = 112
@@ -3380,6 +3388,7 @@ Partial Class Form1
         'PictureBox7
         '
         Me.PictureBox7.Location = New System.Drawing.Point(634, 503)
+        Me.PictureBox7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox7.Name = "PictureBox7"
         Me.PictureBox7.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox7.TabIndex = 113
@@ -3388,6 +3397,7 @@ Partial Class Form1
         'PictureBox8
         '
         Me.PictureBox8.Location = New System.Drawing.Point(634, 594)
+        Me.PictureBox8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox8.Name = "PictureBox8"
         Me.PictureBox8.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox8.TabIndex = 114
@@ -3396,6 +3406,7 @@ Partial Class Form1
         'PictureBox9
         '
         Me.PictureBox9.Location = New System.Drawing.Point(634, 685)
+        Me.PictureBox9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox9.Name = "PictureBox9"
         Me.PictureBox9.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox9.TabIndex = 115
@@ -3404,6 +3415,7 @@ Partial Class Form1
         'PictureBox10
         '
         Me.PictureBox10.Location = New System.Drawing.Point(634, 776)
+        Me.PictureBox10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox10.Name = "PictureBox10"
         Me.PictureBox10.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox10.TabIndex = 116
@@ -3412,6 +3424,7 @@ Partial Class Form1
         'PictureBox11
         '
         Me.PictureBox11.Location = New System.Drawing.Point(2, 867)
+        Me.PictureBox11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox11.Name = "PictureBox11"
         Me.PictureBox11.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox11.TabIndex = 117
@@ -3420,6 +3433,7 @@ Partial Class Form1
         'PictureBox12
         '
         Me.PictureBox12.Location = New System.Drawing.Point(634, 867)
+        Me.PictureBox12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox12.Name = "PictureBox12"
         Me.PictureBox12.Size = New System.Drawing.Size(630, 89)
         Me.PictureBox12.TabIndex = 118
@@ -3503,29 +3517,29 @@ Partial Class Form1
         Me.Controls.Add(Me.GroupBox7)
         Me.Controls.Add(Me.ListBox1)
         Me.Controls.Add(Me.ListBox2)
+        Me.Controls.Add(Me.CheckBox39)
+        Me.Controls.Add(Me.TextBox72)
+        Me.Controls.Add(Me.TextBox73)
+        Me.Controls.Add(Me.CheckBox47)
+        Me.Controls.Add(Me.TextBox83)
+        Me.Controls.Add(Me.TextBox82)
         Me.Controls.Add(Me.CheckBox34)
         Me.Controls.Add(Me.TextBox69)
         Me.Controls.Add(Me.TextBox70)
         Me.Controls.Add(Me.CheckBox43)
         Me.Controls.Add(Me.TextBox76)
         Me.Controls.Add(Me.TextBox78)
+        Me.Controls.Add(Me.CheckBox42)
+        Me.Controls.Add(Me.CheckBox38)
+        Me.Controls.Add(Me.TextBox80)
         Me.Controls.Add(Me.CheckBox40)
         Me.Controls.Add(Me.TextBox74)
         Me.Controls.Add(Me.TextBox81)
-        Me.Controls.Add(Me.CheckBox39)
-        Me.Controls.Add(Me.TextBox72)
-        Me.Controls.Add(Me.TextBox73)
-        Me.Controls.Add(Me.CheckBox42)
-        Me.Controls.Add(Me.CheckBox47)
-        Me.Controls.Add(Me.TextBox83)
-        Me.Controls.Add(Me.TextBox82)
         Me.Controls.Add(Me.CheckBox41)
         Me.Controls.Add(Me.TextBox75)
-        Me.Controls.Add(Me.CheckBox37)
         Me.Controls.Add(Me.CheckBox32)
         Me.Controls.Add(Me.TextBox64)
-        Me.Controls.Add(Me.CheckBox38)
-        Me.Controls.Add(Me.TextBox80)
+        Me.Controls.Add(Me.CheckBox37)
         Me.Controls.Add(Me.CheckBox44)
         Me.Controls.Add(Me.CheckBox15)
         Me.Controls.Add(Me.CheckBox18)
