@@ -6,6 +6,7 @@ Public Class StartTests
     Public Sub StartWithoutLicenceOpensLicMngrWithThisPcsAdapters()
         Scratch(False)
         Dim licenceText As String = Nothing
+        Dim mainWindows As Integer = Application.OpenForms.OfType(Of Form1)().Count()
         Dim boxes As List(Of String) = Answering({}, Sub()
                                                          Dim closer As New System.Windows.Forms.Timer With {.Interval = 100}
                                                          AddHandler closer.Tick, Sub()
@@ -22,7 +23,7 @@ Public Class StartTests
         For Each nic As NetworkInterface In NetworkInterface.GetAllNetworkInterfaces().Where(Function(n) n.NetworkInterfaceType <> NetworkInterfaceType.Loopback AndAlso n.GetPhysicalAddress().GetAddressBytes().Length > 0)
             Assert.Matches("([0-9A-F]{2}:){5}[0-9A-F]{2}," & nic.Description, licenceText)
         Next
-        Assert.Empty(Application.OpenForms.OfType(Of Form1)())
+        Assert.Equal(mainWindows, Application.OpenForms.OfType(Of Form1)().Count())
     End Sub
 
     <Fact>
@@ -35,7 +36,7 @@ Public Class StartTests
                  For Each fi As FieldInfo In GetType(Form1).GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) GetType(System.ComponentModel.Component).IsAssignableFrom(x.FieldType) AndAlso x.Name.StartsWith("_"))
                      Dim c As Object = fi.GetValue(f)
                      Assert.True(c IsNot Nothing, fi.Name & " is Nothing")
-                     If TypeOf c Is Control AndAlso Not TypeOf c Is Form Then Assert.True(CType(c, Control).Parent IsNot Nothing, fi.Name & " has no parent")
+                     If TypeOf c Is Control AndAlso Not TypeOf c Is ToolStripDropDown Then Assert.True(CType(c, Control).Parent IsNot Nothing, fi.Name & " has no parent")
                      If TypeOf c Is ToolStripItem Then Assert.True(CType(c, ToolStripItem).Owner IsNot Nothing, fi.Name & " is in no menu")
                  Next
                  f.Close()
