@@ -920,7 +920,7 @@ Partial Class Form1
         '
         Me.DalriNexCoLtdToolStripMenuItem.Name = "DalriNexCoLtdToolStripMenuItem"
         Me.DalriNexCoLtdToolStripMenuItem.Size = New System.Drawing.Size(124, 20)
-        Me.DalriNexCoLtdToolStripMenuItem.Text = "DalriNex Co.,Ltd"
+        Me.DalriNexCoLtdToolStripMenuItem.Text = "Example Sound Works Co.,Ltd."
         '
         'ContextMenuStrip1
         '
