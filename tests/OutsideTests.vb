@@ -1,17 +1,20 @@
 ' The jobs that reach programs or devices outside the program: help pages, printer, screen capture.
 Public Class OutsideTests
     <Fact>
-    Public Sub HelpMenuOpensTheEnglishPageThroughExplorer()
+    Public Sub HelpMenuShowsTheVersionAndOpensTheEnglishPageThroughExplorer()
         Dim dir As String = Scratch()
         Dim opener As String = Path.Combine(dir, "xdg-open")
         File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$@"" > """ & dir & "/opened""" & vbLf)
         Diagnostics.Process.Start("chmod", "+x " & opener).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", dir & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Dim version As List(Of String) = Nothing
         OnUi(Sub()
                  Dim f As Form1 = ShownForm1()
+                 version = Answering({}, Sub() f.VersionToolStripMenuItem.PerformClick())
                  f.EnglishToolStripMenuItem.PerformClick()
                  f.Close()
              End Sub)
+        Assert.StartsWith("Version:V.1.00", version.Single())
         Dim opened As String = Path.Combine(dir, "opened")
         For i As Integer = 1 To 100
             If File.Exists(opened) AndAlso File.ReadAllText(opened).Length > 0 Then Exit For
