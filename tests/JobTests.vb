@@ -73,6 +73,9 @@ Public Class JobTests
                                   Assert.Equal(source, Arr(f, "FFT1sp"))
                                   f.ListBox1.SelectedIndex = 9
                                   Assert.NotEqual(source.Max(), Arr(f, "FFT1sp").Max())
+                                  Dim amp As Double() = Arr(f, "FFT2sp")
+                                  f.ListBox2.SelectedIndex = 3
+                                  Assert.NotEqual(amp.Max(), Arr(f, "FFT2sp").Max())
                                   f.CheckBox9.Checked = True
                                   Dim n As Integer = CInt(Field(f, "FFTN")) \ 2
                                   Assert.Equal(3.0, Arr(f, "FFT2sp").Take(n).Max(), 6)
@@ -104,6 +107,12 @@ Public Class JobTests
                     Assert.False(f.TextBox8.Enabled Or f.TextBox5.Enabled, "mode 9")
                     f.RadioButton8.Checked = True
                     Assert.True(f.TextBox5.Enabled And Not f.TextBox8.Enabled)
+                    f.RadioButton7.Checked = True
+                    Assert.True(f.TextBox8.Enabled)
+                    before = Arr(f, "XAI")
+                    f.CheckBox7.Checked = True
+                    Assert.True(f.TextBox29.Enabled)
+                    Assert.False(before.SequenceEqual(Arr(f, "XAI")), "second delay layer")
                     before = Arr(f, "XAI")
                     f.CheckBox13.Checked = Not f.CheckBox13.Checked
                     Assert.Equal(f.CheckBox13.Checked, f.TextBox10.Enabled)
