@@ -3,6 +3,8 @@ Public Class JobTests
     ''' <summary>Runs body on a shown Form1 in a scratch folder, answering its boxes; returns what they showed.</summary>
     Private Shared Function Run(ByVal answers As IEnumerable(Of String), ByVal body As Action(Of Form1)) As List(Of String)
         Scratch()
+        ' Form1_Load asks whether to go on while another process of this name runs (another test run); it goes on.
+        If Diagnostics.Process.GetProcessesByName(Diagnostics.Process.GetCurrentProcess().ProcessName).Length > 1 Then answers = {"OK"}.Concat(answers)
         Return Answering(answers, Sub()
                                       Dim f As Form1 = ShownForm1()
                                       Try
