@@ -41,8 +41,8 @@ Partial Public Class Form1
                 .RestoreDirectory = True
                 .OverwritePrompt = True
                 .Title = "Save Data As..."
-                ' Matches any Index that starts with "WAVE", whatever follows.
-                If Mid(Index, 1, 4) = "WAVE" Then
+                ' Matches any Index that starts with "WAVE", whatever follows, and the pulser wave.
+                If (Mid(Index, 1, 4) = "WAVE") Or (Index = "PULSER") Then
                     .Filter = "WTF(*.wtf)|*.wtf"
                     .DefaultExt = "wtf"
                     .FilterIndex = 1
@@ -85,7 +85,6 @@ Partial Public Class Form1
                     End If
                 End If
             End With
-            FileName = SaveFileDialog1.FileName
             ' Exits when no name was chosen or only a bare wildcard pattern is left as the name.
             If FileName = "" Or FileName = "*.csv" Or FileName = "*.wtf" Or FileName = "*.sta" Or FileName = "*.dat" Or FileName = "*.txt" Then Exit Sub
             Me.Text = "Pulser to Receiver /　送信から受信まで" & " file=" & FileName
@@ -303,8 +302,8 @@ Partial Public Class Form1
             Fdata = Fdata & "CouplantZ2=," & Str(TextBox62.Text) & vbCrLf
             Fdata = Fdata & "Use Recever Z=,"
             If CheckBox31.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf
-            ' Labels are not unique: "XtalZ2=," and "Electrode Z2 = ," are each written twice.
-            Fdata = Fdata & "XtalZ2=," & Str(TextBox62.Text) & vbCrLf
+            ' The label "XtalZ2=," is written twice; this second one holds TextBox63.
+            Fdata = Fdata & "XtalZ2=," & Str(TextBox63.Text) & vbCrLf
             ' Enabled states are written as "True"/"False". The line end follows on its own line.
             Fdata = Fdata & "Textbox4.enabled=,"
             If TextBox4.Enabled = True Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
@@ -382,8 +381,6 @@ Partial Public Class Form1
             If CheckBox47.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf
             Fdata = Fdata & "Amp Saturatiuon Neg. = ," & TextBox82.Text & vbCrLf
             Fdata = Fdata & "Amp Saturatiuon Pos. = ," & TextBox83.Text & vbCrLf
-            If RadioButton33.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf
-            Fdata = Fdata & "Electrode Z2 = ," & TextBox77.Text & vbCrLf
             Fdata = Fdata & "Use Velocity Disp. in  X'tal. Saturation = ,"
             If CheckBox41.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf
             ' Appends numbered entries 143 to 149 with empty values, for example " 143: , ".

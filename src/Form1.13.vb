@@ -69,7 +69,7 @@ Partial Public Class Form1
             End With
 
         End If
-        If Capsion = "" Or Capsion = "*.csv" Or Capsion = "*.wtf" Or Capsion = "*.dat" Or Capsion = "*.txt" Then Exit Sub
+        If Capsion = "" Or Capsion = "*.csv" Or Capsion = "*.sta" Or Capsion = "*.wtf" Or Capsion = "*.dat" Or Capsion = "*.txt" Then Exit Sub
         ' The title shows the path before reading, so it stays set even when the load fails.
         Me.Text = "Pulser to Receiver /　送信から受信まで file=" & Capsion
         Me.Cursor = Cursors.WaitCursor
@@ -256,7 +256,7 @@ Partial Public Class Form1
             ' The type tag is the first comma field, and only its first 10 characters are
             ' compared. On a mismatch nothing but the title changes.
             DataArray(0) = Mid(bb, 1, InStr(bb, ",") - 1)
-            If Mid(DataArray(0), 1, 10) <> Mid(CStr("garvoTor P to R Script File"), 1, 10) Then
+            If Mid(DataArray(0), 1, 10) <> Mid(CStr("Contoso P to R Script File"), 1, 10) Then
                 MessageBox.Show("ファイルのタイプが異なります。", "注意", MessageBoxButtons.OK)
             Else
                 ' The text between the "##-ControlText-##" marker and the next "##-Cont" is only
@@ -276,7 +276,7 @@ Partial Public Class Form1
             '------------------------------------------------------------------
             DataArray(0) = Mid(bb, 1, InStr(bb, ",") - 1)
             ' Same 10-character tag check as for scripts, against the data-file tag.
-            If Mid(DataArray(0), 1, 10) <> Mid(CStr("garvoTor P to R Data File ="), 1, 10) Then
+            If Mid(DataArray(0), 1, 10) <> Mid(CStr("Contoso P to R Data File ="), 1, 10) Then
                 MessageBox.Show("ファイルのタイプが異なります。", "注意", MessageBoxButtons.OK)
 
             Else
@@ -915,14 +915,14 @@ Partial Public Class Form1
                 End If
                 bb = Mid(bb, InStr(bb, ",") + 1)
                 ' Each sample is the text after a comma up to the next CR.
-                For DataIndex = iStart To CInt(NoOfDataOfOneWave) * iWaveResol - 1
+                For DataIndex = iStart To iDataTotal - 1
                     aa = Mid(bb, 1, InStr(bb, vbCr) - 1)
                     XXX(DataIndex) = Val(aa)
                     bb = Mid(bb, InStr(bb, ",") + 1)          '移動
                 Next
                 ' Subtracts sample 0 so the wave starts at zero: 0.3, 0.5, 0.1 become 0, 0.2,
                 ' -0.2. XXX(0) is cleared only after the loop because the loop reads it.
-                For DataIndex = 1 To CInt(NoOfDataOfOneWave) * iWaveResol - 1
+                For DataIndex = 1 To iDataTotal - 1
                     XXX(DataIndex) -= XXX(0)
                 Next
                 XXX(0) = 0.0#

@@ -370,6 +370,10 @@ Partial Public Class Form1
         DataSave("WAVEDO")
     End Sub
 
+    Private Sub AMPInputAToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AMPInputAToolStripMenuItem.Click
+        DataSave("WAVEAI")
+    End Sub
+
     Private Sub CheckBox16_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox16.CheckedChanged
         If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
