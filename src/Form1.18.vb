@@ -132,12 +132,12 @@ Partial Public Class Form1
             If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox11, Color.Honeydew)
             End If
-            DrawFFT(PictureBox11, FFT1sp, FFTrange * FFTN / NoOfDataOfOneWave, FFTN / NoOfDataOfOneWave, cForeColor, "LINE", strName, max, min, strTitle)
+            DrawFFT(PictureBox11, FFT2sp, FFTrange * FFTN / NoOfDataOfOneWave, FFTN / NoOfDataOfOneWave, cForeColor, "LINE", strName, max, min, strTitle)
         Else
             If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox11, Color.Honeydew)
             End If
-            DrawFFT(PictureBox11, FFT1sp, FFTrange * FFTN / NoOfDataOfOneWave, FFTN / NoOfDataOfOneWave, cForeColor, "LINE", strName, max, min, strTitle)
+            DrawFFT(PictureBox11, FFT2sp, FFTrange * FFTN / NoOfDataOfOneWave, FFTN / NoOfDataOfOneWave, cForeColor, "LINE", strName, max, min, strTitle)
         End If
 
     End Sub

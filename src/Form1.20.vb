@@ -77,6 +77,8 @@ Partial Public Class Form1
                 dVal = XDI(iNo)
             Case "XXI"
                 dVal = XXI(iNo)
+            Case "XII"
+                dVal = XII(iNo)
             Case "XAI"
                 dVal = XAI(iNo)
             Case "XFsp"
@@ -321,6 +323,8 @@ Partial Public Class Form1
                         TextBox61.Text = sD4
                     Case 62
                         TextBox62.Text = sD4
+                    Case 63
+                        TextBox63.Text = sD4
                     ' Paired boxes take both parsed values; single boxes take only sD4.
                     Case 19, 18
                         TextBox18.Text = sD3
@@ -397,7 +401,7 @@ Partial Public Class Form1
 
         ' The default answer is the last choice, stored in sSelectedImage.
         strData = InputBox("Please select!!" & sMsg, "select", sSelectedImage, , 10)
-        If Val(strData) < 0 And Val(strData) > 12 Then Exit Sub
+        If Val(strData) < 1 Or Val(strData) > 12 Then Exit Sub
         Select Case Val(strData)
             Case 1
                 x = Me.Left + PictureBox1.Left + 10
@@ -518,7 +522,7 @@ Partial Public Class Form1
             ' The negative saturation must stay below zero; a positive entry marks it red and
             ' skips the calculation.
             If Val(TextBox69.Text) > 0 Then
-                TextBox70.BackColor = Color.Red
+                TextBox69.BackColor = Color.Red
             Else
                 TextBox69.BackColor = Color.White
                 TextBox70.BackColor = Color.White
@@ -551,7 +555,7 @@ Partial Public Class Form1
     Private Sub TextBox70_TextChanged(sender As Object, e As EventArgs) Handles TextBox70.TextChanged
         If Not bStartUpFlg Then
             If Val(TextBox70.Text) < 0 Then
-                TextBox69.BackColor = Color.Red
+                TextBox70.BackColor = Color.Red
             Else
                 TextBox69.BackColor = Color.White
                 TextBox70.BackColor = Color.White

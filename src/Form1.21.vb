@@ -22,7 +22,7 @@ Partial Public Class Form1
         TimerOflistbox5 -= 1
         If TimerOflistbox5 = 0 Then
             ListBox5.Hide()
-            Timer1.Enabled = False
+            Timer2.Enabled = False
         End If
 
     End Sub
@@ -407,12 +407,13 @@ Partial Public Class Form1
             ' puts a leading space before positive numbers.
             TextStr = InputBox("Quality factor?" & vbCr & "1.1...100", "", Str(1 / Val(TextBox56.Text)))
             If IsNumeric(TextStr) = True Then
-                If Val(TextBox56.Text) < 0.01 Then
+                If 1 / Val(TextStr) < 0.01 Then
                     Exit Sub
                 End If
-                If 1 / Val(TextBox56.Text) > 100 Or 1 / Val(TextBox56.Text) < 1.1 Then
+                If Val(TextStr) > 100 Or Val(TextStr) < 1.1 Then
                     Exit Sub
                 End If
+                TextBox56.Text = Format(1 / Val(TextStr), "0.000")
                 If ToolStripMenuItem39.Checked = True Then
                     If MsgBox("Use Quality Factor of X'tal?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                         ToolStripMenuItem39.Checked = False

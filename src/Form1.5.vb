@@ -423,7 +423,7 @@ Partial Public Class Form1
                 FrA = Val(TextBox5.Text)
                 Fr5 = Val(TextBox8.Text)
             End If
-            If CheckBox8.Checked Then
+            If CheckBox7.Checked Then
                 Ndf = Val(TextBox29.Text) * NoOfDataOfOneWave
             Else
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
@@ -436,7 +436,7 @@ Partial Public Class Form1
                 FrA = Val(TextBox5.Text)
             End If
             Fr5 = Val(TextBox11.Text)
-            If CheckBox8.Checked Then
+            If CheckBox7.Checked Then
                 Ndf = Val(TextBox29.Text) * NoOfDataOfOneWave
             Else
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave

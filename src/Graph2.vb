@@ -33,9 +33,8 @@ Public Class Graph
     Sub New(ByRef pic As PictureBox, _
                 ByVal xmin As Single, ByVal xmax As Single, _
                 ByVal ymin As Single, ByVal ymax As Single)
-        ' kx and ky stay zero until SetScale is called, so until then every point maps to the
-        ' origin.
-        g = pic.CreateGraphics
+        ' Maps the range as the seven-argument constructor does, with 20-pixel margins.
+        Me.New(pic, xmin, xmax, ymin, ymax, 20.0!, 20.0!)
     End Sub
     '// スケーリングファクタの設定  (鉛筆を下ろさない）    2004/05/29 //
     Sub SetScale(ByVal sx As Single, ByVal sy As Single)

@@ -303,8 +303,8 @@ Module mdFFT
         Dim th As Double
         th = 2 * Math.PI / N
         For i = 0 To N - 1
-            x(i) = x(i) * (0.54 - 0.46 * Math.Cos(th * (i - 1)))
-            y(i) = y(i) * (0.54 - 0.46 * Math.Cos(th * (i - 1)))
+            x(i) = 0.5 * x(i) * (1 - Math.Cos(th * (i - 1)))
+            y(i) = 0.5 * y(i) * (1 - Math.Cos(th * (i - 1)))
         Next i
     End Sub
     '****************************************************************
