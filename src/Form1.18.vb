@@ -107,7 +107,7 @@ Partial Public Class Form1
         ' stores the max and min of XAI at index n. Indices below the start were zeroed above.
         For n As Integer = CInt(NoOfDataOfOneWave) / 4 To NoOfDataOfOneWave * 4
             Array.Clear(XCI, 0, c * NoOfDataOfOneWave) '0クリアー
-            Functions1.FuncGenerate("GAUSIANSIN", maxdata, 0, i, A, 0, 0, 0, XCI, n, 0, 0, 0, rate, Me.CheckBox38.Checked)
+            Functions1.FuncGenerate("GAUSIANSIN", maxdata, 0, c * NoOfDataOfOneWave / n, A, 0, 0, 0, XCI, n, 0, 0, 0, rate, Me.CheckBox38.Checked)
             CalcDelayInput() '遅延部の入力
             DispDelayInput()
             CalcXtalInput()

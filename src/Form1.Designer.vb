@@ -718,6 +718,7 @@ Partial Class Form1
         'RefrectionInBackingBToolStripMenuItem
         '
         Me.RefrectionInBackingBToolStripMenuItem.Name = "RefrectionInBackingBToolStripMenuItem"
+        Me.RefrectionInBackingBToolStripMenuItem.CheckOnClick = True
         Me.RefrectionInBackingBToolStripMenuItem.Size = New System.Drawing.Size(260, 22)
         Me.RefrectionInBackingBToolStripMenuItem.Text = "Refrection in Backing(&B)..."
         '
