@@ -345,7 +345,7 @@ Partial Public Class Form1
             Fdata = Fdata & "ddB/12dB RC Filter  = ,"
             If CheckBox36.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf
             Fdata = Fdata & "Asymm.Pulser  = ,"
-            If ToolStripMenuItem31.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf
+            If ToolStripMenuItem32.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf
             Fdata = Fdata & "Asymm.Pulser Level = ," & TextBox71.Text & vbCrLf
             Fdata = Fdata & "Integration Source Wave  = ,"
             If CheckBox37.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf

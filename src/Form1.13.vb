@@ -702,12 +702,10 @@ Partial Public Class Form1
                 Else
                     CheckBox36.Checked = False
                 End If
-                ' ToolStripMenuItem31 was already set from entry 114. Entry 117 is applied later
-                ' and decides its final state.
                 If DataArray(117) <> " " And DataArray(117) = "ON" Then
-                    ToolStripMenuItem31.Checked = True
+                    ToolStripMenuItem32.Checked = True
                 Else
-                    ToolStripMenuItem31.Checked = False
+                    ToolStripMenuItem32.Checked = False
                 End If
                 If DataArray(118) <> " " Then
                     TextBox71.Text = DataArray(118)

@@ -34,7 +34,7 @@ Public Class FilesTests
         For Each n As String In Checks.Split(" "c) : s.Add("c" & n & "=" & Ctl(f, "CheckBox" & n).Checked) : Next
         For Each n As String In Enables.Split(" "c) : s.Add("e" & n & "=" & Ctl(f, "TextBox" & n).Enabled) : Next
         For Each n As String In "7 8 9 17 20 26 27 28 29".Split(" "c) : s.Add("r" & n & "=" & Ctl(f, "RadioButton" & n).Checked) : Next
-        s.Add(f.ListBox1.SelectedIndex & f.ListBox2.SelectedIndex & f.ReceveOnlyToolStripMenuItem.Checked & f.RefrectionInBackingBToolStripMenuItem.Checked & f.ToolStripMenuItem31.Checked & f.ToolStripMenuItem38.Checked)
+        s.Add(f.ListBox1.SelectedIndex & f.ListBox2.SelectedIndex & f.ReceveOnlyToolStripMenuItem.Checked & f.RefrectionInBackingBToolStripMenuItem.Checked & f.ToolStripMenuItem32.Checked & f.ToolStripMenuItem38.Checked)
         s.Add(Field(f, "FFTwinType") & Field(f, "AMPfil") & Field(f, "NoOfDataOfOneWave"))
         Return String.Join(" ", s)
     End Function
@@ -55,7 +55,7 @@ Public Class FilesTests
                  f1.ListBox1.SelectedIndex = 3 : f1.ListBox2.SelectedIndex = 4
                  f1.ReceveOnlyToolStripMenuItem.Checked = Not f1.ReceveOnlyToolStripMenuItem.Checked
                  f1.RefrectionInBackingBToolStripMenuItem.Checked = Not f1.RefrectionInBackingBToolStripMenuItem.Checked
-                 f1.ToolStripMenuItem31.Checked = Not f1.ToolStripMenuItem31.Checked
+                 f1.ToolStripMenuItem32.Checked = Not f1.ToolStripMenuItem32.Checked
                  f1.ToolStripMenuItem38.Checked = f1.CheckBox41.Checked
                  SetField(f1, "FFTwinType", "Hanning") : SetField(f1, "AMPfil", "RC2") : SetField(f1, "NoOfDataOfOneWave", 256.0)
                  Dim before As String = Snapshot(f1)
