@@ -428,25 +428,25 @@ Partial Public Class Form1
                 DD += e.Delta / 1200000
                 ' CLng rounds to the nearest whole number, and multiplying back snaps the value to
                 ' the step grid of this decade.
-                DD = CLng(10000 * DD) \ 1 * 0.0001
+                DD = (CLng(10000 * DD) \ 1) * 0.0001
             ElseIf Math.Abs(DD) <= 0.07 Then
                 DD += e.Delta / 120000
-                DD = CLng(1000 * DD) \ 1 * 0.001
+                DD = (CLng(1000 * DD) \ 1) * 0.001
             ElseIf Math.Abs(DD) <= 0.7 Then
                 DD += e.Delta / 12000
-                DD = CLng(100 * DD) \ 1 * 0.01
+                DD = (CLng(100 * DD) \ 1) * 0.01
             ElseIf Math.Abs(DD) <= 7 Then
                 DD += e.Delta / 1200
-                DD = CLng(10 * DD) \ 1 * 0.1
+                DD = (CLng(10 * DD) \ 1) * 0.1
             ElseIf Math.Abs(DD) <= 70 Then
                 DD += e.Delta / 120
                 DD = CLng(DD) \ 1 * 1
             ElseIf Math.Abs(DD) <= 700 Then
                 DD += e.Delta / 12
-                DD = CLng(DD) \ 10 * 10
+                DD = (CLng(DD) \ 10) * 10
             Else
                 DD += e.Delta / 1.2
-                DD = CLng(DD) \ 100 * 100
+                DD = (CLng(DD) \ 100) * 100
             End If
 
             ' "0.0e0" keeps only two significant digits, so 0.0513 is stored as "5.1e-2". The next
@@ -513,10 +513,10 @@ Partial Public Class Form1
             ' 0.25 becomes 0.26 and 0.5 becomes 0.6.
             If Math.Abs(DD) <= 0.3 Then
                 DD += e.Delta / 12000.0
-                DD = CLng(DD * 100) \ 1 / 100.0
+                DD = (CLng(DD * 100) \ 1) / 100.0
             Else
                 DD += e.Delta / 1200
-                DD = CLng(DD * 10) \ 1 / 10.0
+                DD = (CLng(DD * 10) \ 1) / 10.0
             End If
             TextBox41.Text = Format(DD, "0.00")
             ' Keeps the value within -1 to 1 after the wheel step.

@@ -27,10 +27,10 @@ Partial Public Class Form1
             d = d + e.Delta / 12
             ' Integer division cuts toward zero, so 105 plus one notch gives 115, which becomes
             ' 110.
-            d = CLng(d) \ 10 * 10
+            d = (CLng(d) \ 10) * 10
         Else
             d = d + e.Delta / 1.2
-            d = CLng(d) \ 100 * 100
+            d = (CLng(d) \ 100) * 100
         End If
         ' The clamp keeps the value within 0.001 to 999.999 whatever band it came from.
         If d < 0.001 Then d = 0.001

@@ -400,22 +400,22 @@ Module Module0
             t = t + (e / 12000)
         ElseIf Math.Abs(t) <= 0.3 Then
             t = t + (e / 12000)
-            t = CLng(t * 100) \ 1 / 100
+            t = (CLng(t * 100) \ 1) / 100
         ElseIf Math.Abs(t) <= 3.0 Then
             t = t + (e / 1200)
-            t = CLng(t * 10) \ 1 / 10
+            t = (CLng(t * 10) \ 1) / 10
         ElseIf Math.Abs(t) <= 30 Then
             t = t + (e / 120)
             t = CLng(t) \ 1 * 1
         ElseIf Math.Abs(t) <= 300 Then
             t = t + (e / 12)
-            t = CLng(t) \ 10 * 10
+            t = (CLng(t) \ 10) * 10
         ElseIf Math.Abs(t) <= 3000 Then
             t = t + (e / 1.2)
-            t = CLng(t) \ 10 * 10
+            t = (CLng(t) \ 10) * 10
         Else
             t = t + (e / 0.12)
-            t = CLng(t) \ 100 * 100
+            t = (CLng(t) \ 100) * 100
         End If
         If t < min Then t = min
         If t > max Then t = max

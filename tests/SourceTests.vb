@@ -1,0 +1,56 @@
+' Jobs 3, 7, 10 and 13: the source buttons and parameter boxes, the peak sweeps' extras, settings
+' through a dropped file and the dialogs, and the oscilloscope wave.
+Public Class SourceTests
+    Private Shared Function Arr(ByVal f As Form1, ByVal name As String) As Double()
+        Return CType(CType(Field(f, name), Double()).Clone(), Double())
+    End Function
+
+    ''' <summary>The panel's pixels on screen.</summary>
+    Private Shared Function Shot(ByVal pic As PictureBox) As Integer()
+        Dim r As Rectangle = pic.RectangleToScreen(pic.ClientRectangle)
+        Using bmp As New Bitmap(r.Width, r.Height), g As Graphics = Graphics.FromImage(bmp)
+            g.CopyFromScreen(r.Location, Point.Empty, r.Size)
+            Return (From x In Enumerable.Range(0, r.Width) From y In Enumerable.Range(0, r.Height) Select bmp.GetPixel(x, y).ToArgb()).ToArray()
+        End Using
+    End Function
+
+    ' Job 3: each source button computes its own wave in XX and the receive chain in XAI, and
+    ' Label19 shows XAI's extremes; Ext without a loaded wave only warns; a parameter box steps with
+    ' the keys and the wheel, and the calculation follows.
+    <Fact>
+    Public Sub SourceButtonsAndParameterKeysRecomputeTheWaves()
+        Scratch()
+        OnUi(Sub()
+                 Dim f As Form1 = FilesTests.Started(True)
+                 Dim n As Integer = CInt(Field(f, "NoOfDataOfOneWave") * Val(f.TextBox15.Text))
+                 Dim waves As New List(Of Double())
+                 For Each b As RadioButton In {f.RadioButton2, f.RadioButton3, f.RadioButton4, f.RadioButton5, f.RadioButton10, f.RadioButton11, f.RadioButton12,
+                                               f.RadioButton13, f.RadioButton14, f.RadioButton15, f.RadioButton16, f.RadioButton22, f.RadioButton33, f.RadioButton1}
+                     Dim xai() As Double = Arr(f, "XAI")
+                     Assert.Empty(Answering({}, Sub() b.Checked = True))
+                     Dim xx() As Double = Arr(f, "XX").Take(n).ToArray()
+                     Assert.False(waves.Any(Function(w) w.SequenceEqual(xx)), b.Text)
+                     waves.Add(xx)
+                     Assert.False(xai.SequenceEqual(Arr(f, "XAI")), b.Text)
+                     Dim amp As Double() = Arr(f, "XAI").Take(n).ToArray()
+                     Assert.Equal(" max=" & Format(amp.Max(), "0.0e0") & " min=" & Format(amp.Min(), "0.0e0"), f.Label19.Text)
+                 Next
+                 Dim spike() As Double = Arr(f, "XX")
+                 Assert.Equal({"Caution:Please Load Wave File at first"}, Answering({}, Sub() f.RadioButton6.Checked = True))
+                 Assert.Equal(spike, Arr(f, "XX"))
+                 ' Pulse width, TextBox17, counts for the burst.
+                 f.RadioButton5.Checked = True
+                 Dim width As Double = Val(f.TextBox17.Text)
+                 For Each raise As Action In {Sub() CallPrivate(f.TextBox17, "OnKeyUp", New KeyEventArgs(Keys.Up)),
+                                              Sub() CallPrivate(f.TextBox17, "OnKeyUp", New KeyEventArgs(Keys.PageDown)),
+                                              Sub() CallPrivate(f.TextBox17, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 120))}
+                     Dim xx() As Double = Arr(f, "XX"), xai() As Double = Arr(f, "XAI")
+                     raise()
+                     Assert.NotEqual(width, Val(f.TextBox17.Text))
+                     width = Val(f.TextBox17.Text)
+                     Assert.False(xx.SequenceEqual(Arr(f, "XX")) Or xai.SequenceEqual(Arr(f, "XAI")), f.TextBox17.Text)
+                 Next
+                 f.Close()
+             End Sub)
+    End Sub
+End Class
