@@ -53,4 +53,35 @@ Public Class SourceTests
                  f.Close()
              End Sub)
     End Sub
+
+    ' Job 7: Label19 follows each sweep; Button6 and CheckBox11 redraw its peak curves; Button9 Best
+    ' Z (Free) puts the pair the search reports into the Z boxes.
+    <Fact>
+    Public Sub PeakRedrawsLabelAndBestZ()
+        Scratch()
+        OnUi(Sub()
+                 Dim f As Form1 = FilesTests.Started(True)
+                 For Each sweep As String() In {({"Button7_Click", "Z="}), ({"Button3_Click", "Th="})}
+                     Assert.Empty(Answering({}, Sub() CallPrivate(f, sweep(0), f, EventArgs.Empty)))
+                     Assert.StartsWith(sweep(1), f.Label19.Text)
+                     f.PictureBox11.Refresh() : f.PictureBox12.Refresh()
+                     f.Button6.PerformClick()
+                     Assert.True(CalcTests.Drawn(f.PictureBox11) And CalcTests.Drawn(f.PictureBox12), sweep(0))
+                     Dim plain() As Integer = Shot(f.PictureBox12)
+                     f.PictureBox11.Refresh() : f.PictureBox12.Refresh()
+                     f.CheckBox11.Checked = Not f.CheckBox11.Checked
+                     Assert.True(CalcTests.Drawn(f.PictureBox11), sweep(0))
+                     Assert.False(plain.SequenceEqual(Shot(f.PictureBox12)), sweep(0))
+                     f.CheckBox11.Checked = Not f.CheckBox11.Checked
+                 Next
+                 Assert.False(f.Button9.Enabled)
+                 ' The search runs the receive chain for every pair of the two sweeps; 8 x 8 pairs here.
+                 GetType(Form1).GetField("iCurveDotNumber", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, 9)
+                 Dim box As String = Answering({"OK"}, Sub() CallPrivate(f, "Button9_Click", f, EventArgs.Empty)).Single()
+                 Dim z() As String = box.Split(ChrW(13)).Where(Function(l) l.Contains("Z= ")).Select(Function(l) l.Substring(l.IndexOf("Z= ") + 3)).ToArray()
+                 Assert.Equal({f.TextBox5.Text, f.TextBox8.Text}, z)
+                 Assert.True(z.All(Function(v) Val(v) > 0), box)
+                 f.Close()
+             End Sub)
+    End Sub
 End Class
