@@ -47,6 +47,9 @@ Partial Public Class Form1
         ElseIf sFuncType = "PINK" Then
             RadioButton16.Checked = True
 
+        ElseIf sFuncType = "TRIANGLE" Then
+            RadioButton33.Checked = True
+
         Else
             ' Any unrecognised code, including an empty string or Nothing, falls back to the
             ' external button, the same one EXT selects.

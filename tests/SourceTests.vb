@@ -84,4 +84,29 @@ Public Class SourceTests
                  f.Close()
              End Sub)
     End Sub
+
+    ' Job 10: a settings file dropped on the window is opened; the File menu's save and Button20's
+    ' open go through the file dialogs.
+    <Fact>
+    Public Sub DroppedOrOpenedSettingsFileRestoresTheValues()
+        Dim dir As String = Scratch()
+        Dim dropped As String = Path.Combine(dir, "d.sta"), saved As String = Path.Combine(dir, "m.sta")
+        OnUi(Sub()
+                 Dim f1 As Form1 = FilesTests.Started(True), f2 As Form1 = FilesTests.Started(True)
+                 Answering({}, Sub()
+                                   f1.RadioButton33.Checked = True
+                                   f1.TextBox17.Text = "3.5"
+                                   CallPrivate(f1, "DataSave", "STATUS", dropped)
+                               End Sub)
+                 Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {dropped}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
+                 Answering({}, Sub() CallPrivate(f2, "OnDragDrop", drop))
+                 Assert.True(f2.RadioButton33.Checked, "Triangle")
+                 Assert.Equal(3.5, Val(f2.TextBox17.Text))
+                 f1.TextBox17.Text = "4.5"
+                 Answering({saved}, Sub() f1.ToolStripMenuItem1.PerformClick())
+                 Answering({saved}, Sub() f2.Button20.PerformClick())
+                 Assert.Equal(4.5, Val(f2.TextBox17.Text))
+                 f1.Close() : f2.Close()
+             End Sub)
+    End Sub
 End Class
