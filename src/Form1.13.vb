@@ -953,7 +953,7 @@ Partial Public Class Form1
                 MessageBox.Show("File type error", "Caution", MessageBoxButtons.OK)
             Else
                 For DataIndex = 0 To 1
-                    aa = Mid(bb, 1, InStr(bb, ".") - 1)
+                    aa = Mid(bb, 1, InStr(bb, vbLf) - 1)
                     If InStr(aa, ",") <> 0 Then aa = Mid(aa, InStr(aa, ",") + 1)
                     DataArray(DataIndex) = aa
                     bb = Mid(bb, InStr(bb, vbLf) + 1)
@@ -988,11 +988,11 @@ Partial Public Class Form1
                     Next
                     Dim Invoke_Stertpoint As Integer
                     ' With resolution 128, 4 waves and delay 2 this is 128 × 6 − 1 = 767. From
-                    ' there on XXX(766) is repeated.
+                    ' there on the last sample read, XXX(511), is repeated.
                     Invoke_Stertpoint = iResol * (iWaveNumber + Val(TextBox25.Text)) - 1
                     For DataIndex = CInt(NoOfDataOfOneWave) * Val(TextBox25.Text) To CInt(NoOfDataOfOneWave) * Val(TextBox15.Text) - 1
                         If DataIndex >= Invoke_Stertpoint Then
-                            XEXT(DataIndex) = XXX(Invoke_Stertpoint - 1)
+                            XEXT(DataIndex) = XXX(iResol * iWaveNumber - 1)
                         Else
                             ' Counts from the end of the delay, so the first resampled point is
                             ' XXX(0).

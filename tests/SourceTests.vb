@@ -109,4 +109,27 @@ Public Class SourceTests
                  f1.Close() : f2.Close()
              End Sub)
     End Sub
+
+    ' Job 13: an oscilloscope CSV ("Agilent", Free) read from the offset the InputBox names, placed
+    ' after the delay and held at its last sample, becomes the Ext source.
+    <Fact>
+    Public Sub OscilloscopeCsvBecomesTheExtSource()
+        Dim csv As String = Path.Combine(Scratch(), "scope.csv")
+        Dim v As Func(Of Integer, Double) = Function(k) k Mod 50 - 20
+        IO.File.WriteAllText(csv, "x-axis,1" & vbLf & "second,Volt" & vbLf & String.Concat(Enumerable.Range(0, 600).Select(Function(k) k & "," & v(k) & vbLf)))
+        OnUi(Sub()
+                 Dim f As Form1 = FilesTests.Started(True)
+                 Dim n As Integer = CInt(Field(f, "NoOfDataOfOneWave")), d As Integer = CInt(Val(f.TextBox25.Text) * n), total As Integer = CInt(n * Val(f.TextBox15.Text))
+                 Dim shown As List(Of String) = Answering({"3," & n & ",4"}, Sub() CallPrivate(f, "DataOpen", "PULSERA", csv))
+                 Assert.Equal("caution:Please input 'start point' 'resolution' and 'wave number'", shown.Single())
+                 Assert.True(f.RadioButton6.Checked AndAlso CBool(Field(f, "ExtFileLoaded")))
+                 Dim ext() As Double = Arr(f, "XEXT")
+                 ' Samples 3 to 3 + 4n - 1 of the file: the first fills the delay, the last holds on.
+                 Dim expected = Enumerable.Range(0, total).Select(Function(i) v(3 + Math.Min(Math.Max(i - d, 0), 4 * n - 1)))
+                 Assert.Equal(expected, ext.Take(total))
+                 f.Button2.PerformClick()
+                 Assert.Equal(ext.Skip(d).Take(total - d), Arr(f, "XX").Take(total - d))
+                 f.Close()
+             End Sub)
+    End Sub
 End Class
