@@ -3,9 +3,8 @@ Public Class CalcTests
     ' True when the panel on screen carries a curve: marks off its background colour in at least
     ' half its columns and a quarter of its rows (a label or an axis line alone is less).
     Friend Shared Function Drawn(ByVal pic As PictureBox) As Boolean
-        Dim r As Rectangle = pic.RectangleToScreen(pic.ClientRectangle)
-        Using bmp As New Bitmap(r.Width, r.Height), g As Graphics = Graphics.FromImage(bmp)
-            g.CopyFromScreen(r.Location, Point.Empty, r.Size)
+        Using bmp As Bitmap = Panel(pic)
+            Dim r As New Rectangle(Point.Empty, bmp.Size)
             Dim bg As Integer = bmp.GetPixel(r.Width \ 2, 1).ToArgb()
             Dim cols As New HashSet(Of Integer), rows As New HashSet(Of Integer)
             For x As Integer = 0 To r.Width - 1

@@ -17,12 +17,10 @@ Public Class JobTests
 
     ''' <summary>The panel's pixels on screen, counted by colour.</summary>
     Private Shared Function Ink(ByVal pic As PictureBox) As Dictionary(Of Color, Integer)
-        Dim r As Rectangle = pic.RectangleToScreen(pic.ClientRectangle)
         Dim counts As New Dictionary(Of Color, Integer)
-        Using bmp As New Bitmap(r.Width, r.Height), g As Graphics = Graphics.FromImage(bmp)
-            g.CopyFromScreen(r.Location, Point.Empty, r.Size)
-            For x As Integer = 0 To r.Width - 1
-                For y As Integer = 0 To r.Height - 1
+        Using bmp As Bitmap = Panel(pic)
+            For x As Integer = 0 To bmp.Width - 1
+                For y As Integer = 0 To bmp.Height - 1
                     Dim c As Color = Color.FromArgb(bmp.GetPixel(x, y).ToArgb())
                     counts(c) = If(counts.ContainsKey(c), counts(c), 0) + 1
                 Next
@@ -47,15 +45,9 @@ Public Class JobTests
 
     ''' <summary>Rows of the panel holding pixels of the colour: the height of a trace drawn in it.</summary>
     Private Shared Function TraceHeight(ByVal pic As PictureBox, ByVal cl As Color) As Integer
-        Dim r As Rectangle = pic.RectangleToScreen(pic.ClientRectangle)
-        Using bmp As New Bitmap(r.Width, r.Height), g As Graphics = Graphics.FromImage(bmp)
-            g.CopyFromScreen(r.Location, Point.Empty, r.Size)
-            Return Enumerable.Range(0, r.Height).Count(Function(y) Enumerable.Range(0, r.Width).Any(Function(x) bmp.GetPixel(x, y).ToArgb() = cl.ToArgb()))
+        Using bmp As Bitmap = Panel(pic)
+            Return Enumerable.Range(0, bmp.Height).Count(Function(y) Enumerable.Range(0, bmp.Width).Any(Function(x) bmp.GetPixel(x, y).ToArgb() = cl.ToArgb()))
         End Using
-    End Function
-
-    Private Shared Function Arr(ByVal f As Form1, ByVal name As String) As Double()
-        Return CType(CType(Field(f, name), Double()).Clone(), Double())
     End Function
 
     Private Shared Function LeftClick() As MouseEventArgs

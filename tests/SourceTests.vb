@@ -1,16 +1,10 @@
 ' Jobs 3, 7, 10 and 13: the source buttons and parameter boxes, the peak sweeps' extras, settings
 ' through a dropped file and the dialogs, and the oscilloscope wave.
 Public Class SourceTests
-    Private Shared Function Arr(ByVal f As Form1, ByVal name As String) As Double()
-        Return CType(CType(Field(f, name), Double()).Clone(), Double())
-    End Function
-
     ''' <summary>The panel's pixels on screen.</summary>
     Private Shared Function Shot(ByVal pic As PictureBox) As Integer()
-        Dim r As Rectangle = pic.RectangleToScreen(pic.ClientRectangle)
-        Using bmp As New Bitmap(r.Width, r.Height), g As Graphics = Graphics.FromImage(bmp)
-            g.CopyFromScreen(r.Location, Point.Empty, r.Size)
-            Return (From x In Enumerable.Range(0, r.Width) From y In Enumerable.Range(0, r.Height) Select bmp.GetPixel(x, y).ToArgb()).ToArray()
+        Using bmp As Bitmap = Panel(pic)
+            Return (From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb()).ToArray()
         End Using
     End Function
 

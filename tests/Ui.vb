@@ -67,6 +67,21 @@ Friend Module Ui
         End Try
     End Function
 
+    ''' <summary>A copy of one of the form's Private arrays.</summary>
+    Function Arr(ByVal f As Form1, ByVal name As String) As Double()
+        Return CType(CType(Field(f, name), Double()).Clone(), Double())
+    End Function
+
+    ''' <summary>The panel as it stands on the screen; the caller disposes it.</summary>
+    Function Panel(ByVal pic As PictureBox) As Bitmap
+        Dim r As Rectangle = pic.RectangleToScreen(pic.ClientRectangle)
+        Dim bmp As New Bitmap(r.Width, r.Height)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            g.CopyFromScreen(r.Location, Point.Empty, r.Size)
+        End Using
+        Return bmp
+    End Function
+
     ''' <summary>A Private field of the form.</summary>
     Function Field(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
