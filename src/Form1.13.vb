@@ -987,9 +987,9 @@ Partial Public Class Form1
                         XEXT(DataIndex) = XXX(0)
                     Next
                     Dim Invoke_Stertpoint As Integer
-                    ' With resolution 128, 4 waves and delay 2 this is 128 × 6 − 1 = 767. From
-                    ' there on the last sample read, XXX(511), is repeated.
-                    Invoke_Stertpoint = iResol * (iWaveNumber + Val(TextBox25.Text)) - 1
+                    ' Counted in NoOfDataOfOneWave like the loop below: where the resampled waves
+                    ' end, and from there on the last sample read, XXX(iResol × iWaveNumber − 1), is repeated.
+                    Invoke_Stertpoint = CInt(NoOfDataOfOneWave) * (iWaveNumber + Val(TextBox25.Text)) - 1
                     For DataIndex = CInt(NoOfDataOfOneWave) * Val(TextBox25.Text) To CInt(NoOfDataOfOneWave) * Val(TextBox15.Text) - 1
                         If DataIndex >= Invoke_Stertpoint Then
                             XEXT(DataIndex) = XXX(iResol * iWaveNumber - 1)

@@ -114,12 +114,12 @@ Public Class SourceTests
         OnUi(Sub()
                  Dim f As Form1 = FilesTests.Started(True)
                  Dim n As Integer = CInt(Field(f, "NoOfDataOfOneWave")), d As Integer = CInt(Val(f.TextBox25.Text) * n), total As Integer = CInt(n * Val(f.TextBox15.Text))
-                 Dim shown As List(Of String) = Answering({"3," & n & ",4"}, Sub() CallPrivate(f, "DataOpen", "PULSERA", csv))
+                 Dim shown As List(Of String) = Answering({"3," & 2 * n & ",2"}, Sub() CallPrivate(f, "DataOpen", "PULSERA", csv))
                  Assert.Equal("caution:Please input 'start point' 'resolution' and 'wave number'", shown.Single())
                  Assert.True(f.RadioButton6.Checked AndAlso CBool(Field(f, "ExtFileLoaded")))
                  Dim ext() As Double = Arr(f, "XEXT")
-                 ' Samples 3 to 3 + 4n - 1 of the file: the first fills the delay, the last holds on.
-                 Dim expected = Enumerable.Range(0, total).Select(Function(i) v(3 + Math.Min(Math.Max(i - d, 0), 4 * n - 1)))
+                 ' Samples 3 to 3 + 4n - 1 of the file, at 2n a wave taken every other one: the first fills the delay, the last holds on.
+                 Dim expected = Enumerable.Range(0, total).Select(Function(i) v(3 + If(i - d >= 2 * n - 1, 4 * n - 1, 2 * Math.Max(i - d, 0))))
                  Assert.Equal(expected, ext.Take(total))
                  f.Button2.PerformClick()
                  Assert.Equal(ext.Skip(d).Take(total - d), Arr(f, "XX").Take(total - d))
