@@ -19,10 +19,6 @@ Public Class FilesTests
         Return Field(f, "_" & name)
     End Function
 
-    Private Shared Function Arr(ByVal f As Form1, ByVal name As String) As Double()
-        Return CType(Field(f, name), Double())
-    End Function
-
     Private Shared Sub SetField(ByVal f As Form1, ByVal name As String, ByVal value As Object)
         GetType(Form1).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, value)
     End Sub
@@ -92,7 +88,7 @@ Public Class FilesTests
         Dim file As String = Path.Combine(Scratch(), "p.wtf")
         OnUi(Sub()
                  Dim f As Form1 = Started(True)
-                 Dim xx() As Double = Arr(f, "XX").ToArray()
+                 Dim xx() As Double = Arr(f, "XX")
                  Assert.Empty(Answering({}, Sub()
                                                 CallPrivate(f, "DataSave", "PULSER", file)
                                                 CallPrivate(f, "DataOpen", "PULSER", file)
@@ -113,15 +109,16 @@ Public Class FilesTests
         OnUi(Sub()
                  Dim f As Form1 = Started(True)
                  Dim n As Integer = CInt(Field(f, "NoOfDataOfOneWave"))
-                 Dim xx() As Double = Arr(f, "XX"), xco() As Double = Arr(f, "XCO")
+                 Dim xx() As Double = Arr(f, "XX")
                  CallPrivate(f, "DataSave", "WAVEXX", Path.Combine(dir, "r.wtf"))
                  Assert.Single(Answering({CStr(n)}, Sub() CallPrivate(f, "DataOpen", "RECEIVE", Path.Combine(dir, "r.wtf"))))
+                 Dim xco() As Double = Arr(f, "XCO")
                  For i As Integer = 0 To n * Val(f.TextBox15.Text) - 1
                      Assert.Equal(xx(i), xco(i), 0.000001)
                  Next
                  Assert.True(CBool(Field(f, "bRcvDataAvalable")))
                  Assert.Single(Answering({"0,3"}, Sub() CallPrivate(f, "DataOpen", "REC2K", k)))
-                 Assert.Equal({-2.0, -0.5, 0.4}, xco.Take(3).Select(Function(v) Math.Round(v, 9)))
+                 Assert.Equal({-2.0, -0.5, 0.4}, Arr(f, "XCO").Take(3).Select(Function(v) Math.Round(v, 9)))
                  Assert.Empty(Answering({}, Sub() CallPrivate(f, "DataOpen", "CnvREC2K", k)))
                  Assert.Equal({"Converted data,", "No.,L,T", " 0, 2, 5", " 1, 2.5, 6", " 2, 2.1, 7"}, IO.File.ReadAllLines(Path.Combine(dir, "k.csv")))
                  f.Close()
