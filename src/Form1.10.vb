@@ -74,10 +74,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox11_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox11.MouseWheel
-        ' The wheel stops at 200, while the arrow keys allow up to 500.
+        ' The wheel stops at 500, as the arrow keys do.
         TextBox11.Text = Val(TextBox11.Text) + e.Delta / 1200
         If Val(TextBox11.Text) < 10 ^ -5 Then TextBox11.Text = "0.00001"
-        If Val(TextBox11.Text) > 200 Then TextBox11.Text = "200"
+        If Val(TextBox11.Text) > 500 Then TextBox11.Text = "500"
     End Sub
 
 

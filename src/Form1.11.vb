@@ -390,7 +390,7 @@ Partial Public Class Form1
             ' The control text and comment blocks are added only when isDebug is set.
             If isDebug Then
                 If CheckBox18.Checked Then Fdata = Fdata & "##-ControlText-##" & TextBox43.Text & "##-ControlText-##" & vbCrLf
-                If TextBox42.Text <> "comment" Or TextBox42.Text <> "" Then Fdata = Fdata & "#-#Comment#-#" & TextBox42.Text & "#-#Comment#-#" & vbCrLf
+                If TextBox42.Text <> "comment" And TextBox42.Text <> "" Then Fdata = Fdata & "#-#Comment#-#" & TextBox42.Text & "#-#Comment#-#" & vbCrLf
             End If
         ElseIf Index = "PULSER" Then
             Fdata = "Pulser Wave Data File =," & FileName & vbCrLf

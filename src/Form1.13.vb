@@ -102,6 +102,8 @@ Partial Public Class Form1
             End If
             DataProp = Val(Mid(bb, 1, InStr(bb, vbCrLf) - 1))
             Dim InputMsg As String = InputBox("Input data number for one Lamda", "Lamda#", Str(NoOfDataOfOneWave))
+            ' Cancel gives an empty answer and ends the load with no data changed.
+            If InputMsg = "" Then GoTo lineEnd
             ' The file must hold at least points-per-lambda times Width values: 100 per lambda
             ' with Width 8 needs 800.
             If DataProp < Val(InputMsg) * Val(TextBox15.Text) Then
@@ -127,8 +129,8 @@ Partial Public Class Form1
                 XCO(DataIndex) = XXX(DataIndex * iLamdaNo / CInt(NoOfDataOfOneWave))
             Next
             Functions1.calcMaxMin(XCO, 32768, Old_Max_XX, Old_Min_XX)
-            ' LargeScalePitch is four times the Pitch box value.
-            LargeScalePitch = 4 * Val(TextBox27.Text)
+            ' LargeScalePitch is the points per wave times the Pitch box value, as in the transmit path.
+            LargeScalePitch = NoOfDataOfOneWave * Val(TextBox27.Text)
             ' Marks received data as present and clears both calculated flags so the next
             ' calculation starts again from this wave.
             bRcvDataAvalable = True
@@ -243,9 +245,11 @@ Partial Public Class Form1
                 bb = Mid(bb, InStr(bb, vbCr) + 1)
                 If Mid(bb, 1, 1) = vbLf Then bb = Mid(bb, 2)
             Next
+            ' Clears the rest of XCO, so values from an earlier, longer load do not remain.
+            Array.Clear(XCO, iDataNumber, 32767 - iDataNumber)
             'Amp limit
             Functions1.calcMaxMin(XCO, 32768, Old_Max_XX, Old_Min_XX)
-            LargeScalePitch = 4 * Val(TextBox27.Text)
+            LargeScalePitch = NoOfDataOfOneWave * Val(TextBox27.Text)
             bRcvDataAvalable = True
             bRcvDataCalclated = False
             bXmitDataCalclated = False
@@ -926,10 +930,10 @@ Partial Public Class Form1
                 XXX(0) = 0.0#
                 ' Resamples into XEXT over NoOfDataOfOneWave × Width points, rounding the index to
                 ' even. With NoOfDataOfOneWave 100 and 50 file points per wave, XEXT(7) takes
-                ' XXX(4), since 3.5 rounds to 4. From output index iDataTotal on, the last file
-                ' sample is repeated.
+                ' XXX(4), since 3.5 rounds to 4. Where that index reaches iDataTotal, past the
+                ' samples read, the last file sample is repeated.
                 For DataIndex = 0 To CInt(NoOfDataOfOneWave) * Val(TextBox15.Text) - 1
-                    If DataIndex >= iDataTotal Then '#+20120703
+                    If CInt(DataIndex * iWaveResol / CInt(NoOfDataOfOneWave)) >= iDataTotal Then '#+20120703
                         XEXT(DataIndex) = XXX(iDataTotal - 1) '#+20120703
                     Else
                         XEXT(DataIndex) = XXX(DataIndex * iWaveResol / CInt(NoOfDataOfOneWave))

@@ -35,14 +35,14 @@ Partial Public Class Form1
 
         ' Records are split on the first colon and the next comma, so "Tau:0.5,Wait:2," gives name
         ' "Tau" and value "0.5", leaving "Wait:2,". Text after the last comma is never read. A
-        ' record with no colon before a comma makes Mid receive a length of -1 and raise an
-        ' exception.
+        ' record with no colon before its comma is read as a name with an empty value.
         Do While (InStr(sContScript, ",") <> 0)
             ' sLine still holds the previous record's name here, so an END record stops the loop
             ' before the next record is read. The check is case-insensitive, unlike every other
             ' name below.
             If ((StrConv(Trim(sLine), VbStrConv.Uppercase) = "END") Or StrConv(Trim(sLine), VbStrConv.Uppercase) = "END:") Then Exit Do
 
+            If InStr(Mid(sContScript, 1, InStr(sContScript, ",")), ":") = 0 Then sContScript = Replace(sContScript, ",", ":,", 1, 1)
             sLine = Mid(sContScript, 1, InStr(sContScript, ":") - 1)
             sContScript = Mid(sContScript, InStr(sContScript, ":") + 1)
 

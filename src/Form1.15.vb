@@ -44,6 +44,7 @@ Partial Public Class Form1
         Else
             Me.TextBox29.Enabled = False
         End If
+        Me.TextBox30.Enabled = False
         Me.TextBox61.Enabled = True
         Me.TextBox62.Enabled = False
         ' Both the cleared and the newly checked button raise CheckedChanged. Testing Checked

@@ -406,8 +406,11 @@ Partial Public Class Form1
             TextBox40.Text = Str(Val(TextBox40.Text) / 2.0)
         ElseIf e.KeyCode = Keys.Next Then
             TextBox40.Text = Str(Val(TextBox40.Text) / 10.0)
+        Else
+            Exit Sub
         End If
-        ' The key handler clamps to the same range of 1e-13 to 1e13 as the wheel handler.
+        ' After a step, the key handler clamps to the same range of 1e-13 to 1e13 as the wheel
+        ' handler; a typed value is left as it is.
         If Val(TextBox40.Text) < 0.0000000000001 Then TextBox40.Text = "1e-13"
         ' The leading space matches the form Str gives positive numbers.
         If Val(TextBox40.Text) > 10000000000000.0 Then TextBox40.Text = " 1e13"

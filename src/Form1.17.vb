@@ -15,11 +15,10 @@ Partial Public Class Form1
 
         Dim r1 As Double, r2 As Double
 
-        Button7.BackColor = Color.Yellow
-        Me.Cursor = Cursors.WaitCursor
-
         If CheckBox10.Checked And RadioButton9.Checked Then MsgBox("Please use Delay", , "caution") : Exit Sub
         If CheckBox10.Checked = False And RadioButton7.Checked = False Then MsgBox("Please use Couplant", , "caution") : Exit Sub
+        Button7.BackColor = Color.Yellow
+        Me.Cursor = Cursors.WaitCursor
         Dim r_Test2, zo2, offset1 As Double                          '2012.4
         Dim delay2, z2 As Double
         r_Test2 = Val(TextBox2.Text)
@@ -194,7 +193,6 @@ Partial Public Class Form1
         ' This is the number of XAI samples checked for the peak: one wave's points times the peak
         ' count from TextBox15.
         iCount = CInt(NoOfDataOfOneWave) * nPeeks
-        Button7.BackColor = Color.Yellow
         Dim r_Test2, zo2, offset1 As Double                          '2012.4
         Dim delay2, z2a As Double
         r_Test2 = Val(TextBox2.Text)
@@ -203,6 +201,7 @@ Partial Public Class Form1
         offset1 = Val(TextBox11.Text)
         If CheckBox10.Checked And RadioButton9.Checked Then MsgBox("Please use Delay", , "caution") : Exit Sub
         If CheckBox10.Checked = False And RadioButton7.Checked = False Then MsgBox("Please use Couplant", , "caution") : Exit Sub
+        Button7.BackColor = Color.Yellow
         Me.Cursor = Cursors.WaitCursor
         ' Only the couplant centre uses the offset here; the delay centre stays at TextBox5.
         If RadioButton8.Checked Then z2a = offset1
@@ -510,11 +509,10 @@ Partial Public Class Form1
         If RefrectionInBackingBToolStripMenuItem.Checked Then
             Dim s As String
             sZb = TextBox64.Text
-            ' A cancelled prompt returns an empty string. Val gives 0, so it passes the range
-            ' check.
+            ' A cancelled prompt returns an empty string and leaves the setting as it was.
             s = InputBox("Please input Velocity Distribution of Backing" & vbLf _
                          & "value= 0.00...9.99", "Velocity Distribution of Backing", sZb)
-            If Val(s) < 0.0# Or Val(s) > 9.99 Then
+            If s = "" Or Val(s) < 0.0# Or Val(s) > 9.99 Then
                 Exit Sub
             End If
             TextBox64.Text = s

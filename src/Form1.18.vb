@@ -271,7 +271,7 @@ Partial Public Class Form1
         If (Val(TextBox68.Text) < 0.00001 Or Val(TextBox68.Text) > 200) And CheckBox45.Checked = True Then strMemo = strMemo & "50:ElectrodeF Z,"
         If (Val(TextBox76.Text) < 0.00001 Or Val(TextBox76.Text) > 200) And CheckBox43.Checked = True Then strMemo = strMemo & "51:BackingR Vel Dist,"
         If (Val(TextBox78.Text) < 0.1 Or Val(TextBox78.Text) > 99.9) And CheckBox43.Checked = True Then strMemo = strMemo & "52:BackingR Th,"
-        If (Val(TextBox62.Text) < 0.00001 Or Val(TextBox62.Text) > 200) And CheckBox31.Checked = True Then strMemo = strMemo & "53:BackingR Z,"
+        If (Val(TextBox63.Text) < 0.00001 Or Val(TextBox63.Text) > 200) And CheckBox31.Checked = True Then strMemo = strMemo & "53:BackingR Z,"
         If (Val(TextBox60.Text) < 0.00001 Or Val(TextBox60.Text) > 200) And CheckBox31.Checked = True Then strMemo = strMemo & "54:XtalR Z,"
         If (Val(TextBox61.Text) < 0.00001 Or Val(TextBox61.Text) > 200) And CheckBox31.Checked = True Then strMemo = strMemo & "55:DelayR Z,"
         If (Val(TextBox62.Text) < 0.00001 Or Val(TextBox62.Text) > 200) And CheckBox31.Checked = True Then strMemo = strMemo & "56:CouplantR Z,"
@@ -326,10 +326,10 @@ Partial Public Class Form1
         If (Len(sBuf) = 0) Then Exit Sub
         ' The entry must be "delay : rs : rt". Each value is cut at the next colon, and whatever
         ' follows the second colon is taken as rt.
-        Dim sValue1 As String = Mid(sBuf, 1, InStr(sBuf, ":") - 1)
-        sBuf = Mid(sBuf, InStr(sBuf, ":") + 1)
-        Dim sValue2 As String = Mid(sBuf, 1, InStr(sBuf, ":") - 1)
-        sBuf = Mid(sBuf, InStr(sBuf, ":") + 1)
+        Dim sValue1 As String = Mid(sBuf, 1, InStr(sBuf & ":", ":") - 1)
+        sBuf = Mid(sBuf, InStr(sBuf & ":", ":") + 1)
+        Dim sValue2 As String = Mid(sBuf, 1, InStr(sBuf & ":", ":") - 1)
+        sBuf = Mid(sBuf, InStr(sBuf & ":", ":") + 1)
         ' If any part is non-numeric, the entry is dropped without a message and nothing is
         ' changed.
         If IsNumeric(sValue1) = True And IsNumeric(sValue2) = True And IsNumeric(sBuf) = True Then

@@ -30,10 +30,10 @@ Partial Public Class Form1
             ' Expects "delay : ra : rt". Each step takes the text before the first colon and keeps
             ' the rest. If the input has a fourth field, its colon stays in strVal0 and the
             ' IsNumeric check rejects the whole entry.
-            strVal1 = Mid(strVal0, 1, InStr(strVal0, ":") - 1)
-            strVal0 = Mid(strVal0, InStr(strVal0, ":") + 1)
-            strVal2 = Mid(strVal0, 1, InStr(strVal0, ":") - 1)
-            strVal0 = Mid(strVal0, InStr(strVal0, ":") + 1)
+            strVal1 = Mid(strVal0, 1, InStr(strVal0 & ":", ":") - 1)
+            strVal0 = Mid(strVal0, InStr(strVal0 & ":", ":") + 1)
+            strVal2 = Mid(strVal0, 1, InStr(strVal0 & ":", ":") - 1)
+            strVal0 = Mid(strVal0, InStr(strVal0 & ":", ":") + 1)
             '''check2
             If (IsNumeric(strVal1) = True) And (IsNumeric(strVal2) = True) And (IsNumeric(strVal0) = True) Then
 
@@ -302,7 +302,8 @@ Partial Public Class Form1
             TextBox53.Text = Str(Val(TextBox53.Text) - 0.1)
         End If
         ' Clamped after stepping, so the high limit stays within 0.01 to 99.99. Up from 99.95
-        ' gives 99.99.
+        ' gives 99.99. A typed value is left as it is.
+        If e.KeyCode <> 38 And e.KeyCode <> 40 And e.KeyCode <> 33 And e.KeyCode <> 34 Then Exit Sub
         If Val(TextBox53.Text) < 0.01 Then
             TextBox53.Text = "0.01"
         End If
@@ -537,8 +538,8 @@ Partial Public Class Form1
         Else
             ' Splits "low : high" at the first colon. Any later colon stays in the high field and
             ' makes it non-numeric.
-            strVal1 = Mid(strVal0, 1, InStr(strVal0, ":") - 1)
-            strVal0 = Mid(strVal0, InStr(strVal0, ":") + 1)
+            strVal1 = Mid(strVal0, 1, InStr(strVal0 & ":", ":") - 1)
+            strVal0 = Mid(strVal0, InStr(strVal0 & ":", ":") + 1)
             'check 2
             If (IsNumeric(strVal1) = True) And (IsNumeric(strVal0) = True) Then
                 ' Each limit must lie in 0 to 9.99. Unlike the cable dialog, a rejected or

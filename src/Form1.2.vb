@@ -160,21 +160,20 @@ Partial Public Class Form1
                 Exit Sub
             End If
 
-            ' The file format follows the chosen filter entry, not the extension typed, so
-            ' FilterIndex 2 always writes JPEG data.
-            If .FilterIndex = 1 Then
+            ' The file format follows the extension of the name, whichever filter entry is chosen.
+            If Path.GetExtension(sImgFile) = ".bmp" Then
                 CapImage.Save(sImgFile, System.Drawing.Imaging.ImageFormat.Bmp)
             End If
 
-            If .FilterIndex = 2 Then
+            If Path.GetExtension(sImgFile) = ".jpg" Then
                 CapImage.Save(sImgFile, System.Drawing.Imaging.ImageFormat.Jpeg)
             End If
 
-            If .FilterIndex = 3 Then
+            If Path.GetExtension(sImgFile) = ".gif" Then
                 CapImage.Save(sImgFile, System.Drawing.Imaging.ImageFormat.Gif)
             End If
 
-            If .FilterIndex = 4 Then
+            If Path.GetExtension(sImgFile) = ".tif" Then
                 CapImage.Save(sImgFile, System.Drawing.Imaging.ImageFormat.Tiff)
             End If
         End With
@@ -246,6 +245,7 @@ L0:
         ' The rectangle is in screen coordinates and is copied to the bitmap origin; for example
         ' (100, 50, 300, 200) gives a 300x200 image of the screen area starting at (100, 50).
         g.CopyFromScreen(rc.X, rc.Y, 0, 0, rc.Size)
+        g.Dispose()
         Return bmp
     End Function
 

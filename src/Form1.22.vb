@@ -40,7 +40,7 @@ Partial Public Class Form1
         If d > 999.999 Then d = 999.999
         ' Writing Text runs TextBox59_TextChanged, which recalculates only while CheckBox46 is
         ' checked.
-        TextBox59.Text = Format(d, "0.000")
+        TextBox59.Text = Format(d, "0.000#")
     End Sub
 
     Private Sub TextBox59_TextChanged(sender As Object, e As System.EventArgs) Handles TextBox59.TextChanged

@@ -220,9 +220,9 @@ Partial Public Class Form1
                 End If
             End If
             For i = 1 To N - 1
-                If i Mod (M / 4) = 0 Then
+                If i Mod M = 0 Then
                     g.Line(i, -(max - min) / 40#, i, 0, Color.Red, 1)
-                ElseIf i Mod M = 0 Then
+                ElseIf i Mod (M / 4) = 0 Then
                     g.Line(i, -(max - min) / 80#, i, 0, Color.Red, 1)
                 End If
             Next i
@@ -310,7 +310,7 @@ Partial Public Class Form1
         Dim DataWaves As Integer
         Dim i As Integer
         DataWaves = CInt(Val(TextBox15.Text))
-        LargeScalePitch = CInt(4 * Val(TextBox27.Text))
+        LargeScalePitch = CInt(NoOfDataOfOneWave * Val(TextBox27.Text))
         For i = 0 To CInt(NoOfDataOfOneWave * DataWaves - 1)
             XX(i) = 0.0#
         Next i
@@ -586,15 +586,16 @@ LLL:
         Dim Max, Min As Double
         Dim DataWaves As Integer
         DataWaves = CInt(Val(TextBox15.Text))
-        ' Negates XAI itself, not a copy. Every call with the box checked flips the stored data
-        ' again.
+        ' Draws a negated copy, so XAI keeps its polarity however often it is redrawn.
+        Dim X() As Double = XAI
         If CheckBox16.Checked Then
             Dim i As Integer
+            X = XAI.Clone()
             For i = 0 To CInt(NoOfDataOfOneWave * DataWaves) - 1
-                XAI(i) = -XAI(i)
+                X(i) = -XAI(i)
             Next i
         End If
-        Call Functions1.calcMaxMin(XAI, CInt(NoOfDataOfOneWave * DataWaves), Max, Min)
+        Call Functions1.calcMaxMin(X, CInt(NoOfDataOfOneWave * DataWaves), Max, Min)
         ' Appends to the label on every call.
         Label19.Text += " max=" + Format(Max, "0.0e0") + " min=" + Format(Min, "0.0e0")
         Label19.Refresh()
@@ -618,7 +619,7 @@ LLL:
         ' An all-zero signal has no range to scale, so nothing is drawn.
         If Max = 0 And Min = 0 Then
         Else
-            Call Functions1.DrawData(PictureBox10, XAI, CInt(0), CInt(NoOfDataOfOneWave * DataWaves) - 1, CInt(NoOfDataOfOneWave), cForeColor, Max, Min, GraphTitleTxt, 0, LargeScalePitch, Color.LightGray)
+            Call Functions1.DrawData(PictureBox10, X, CInt(0), CInt(NoOfDataOfOneWave * DataWaves) - 1, CInt(NoOfDataOfOneWave), cForeColor, Max, Min, GraphTitleTxt, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
 

@@ -356,7 +356,7 @@ Partial Public Class Form1
         e = (Dval - FrA) / (FrA + Dval)
         a = 2 * Dval / (FrA + Dval)
 
-        Array.Clear(XXI, 0, NoOfDataOfOneWave * Nmlt)
+        Array.Clear(XDI, 0, NoOfDataOfOneWave * Nmlt)
         Dim omg As Double
         omg = (2 * nnx)
         ' Zeroes 5*Ndf+1 entries starting at the last plotted sample, so the look-ahead below

@@ -133,11 +133,11 @@ Partial Public Class Form1
 
 
             ElseIf RadioButton17.Checked Then
-                ' In this branch and the two below, Sum1 includes the Ro and etta factors, so
-                ' after the division the weights add up to 1.
+                ' In this branch and the two below, Sum1 leaves out the Ro and etta factors, so
+                ' after the division the weights add up to (1-|etta|)*Ro and Ro*etta, as above.
                 Sum1 = 0
                 For kmin1 = 0 To ioutmax - 1
-                    X = (1 - Abs(etta)) * Ro * NominalDistribution(ioutmax / 2, ioutmax, kmin1)
+                    X = NominalDistribution(ioutmax / 2, ioutmax, kmin1)
                     Sum1 = Sum1 + X
                 Next
                 For kmin1 = 0 To ioutmax - 1
@@ -153,7 +153,7 @@ Partial Public Class Form1
 
                 Sum1 = 0
                 For kmin1 = 0 To iinmax - 1
-                    X = Ro * etta * NominalDistribution(iinmax / 2, iinmax, kmin1)
+                    X = NominalDistribution(iinmax / 2, iinmax, kmin1)
                     Sum1 = Sum1 + X
                 Next
                 For kmin1 = 0 To iinmax - 1
@@ -173,7 +173,7 @@ Partial Public Class Form1
                 ' cut, 9*e^-9 ≈ 0.0011, is about 0.3% of the peak e^-1 ≈ 0.37 at x=1. The
                 ' 1/Sqrt(ioutmax) factor cancels in the normalisation.
                 For kmin1 = 0 To 3 * ioutmax - 1
-                    X = Ro * (1 - Abs(etta)) / Sqrt(CDbl(ioutmax)) * (CDbl(kmin1) / ioutmax) ^ 2 * Exp(-(CDbl(kmin1) / ioutmax) ^ 2)
+                    X = 1 / Sqrt(CDbl(ioutmax)) * (CDbl(kmin1) / ioutmax) ^ 2 * Exp(-(CDbl(kmin1) / ioutmax) ^ 2)
                     If X < 0 Then X = 0
                     Sum1 = Sum1 + X
                 Next
@@ -190,7 +190,7 @@ Partial Public Class Form1
 
                 Sum1 = 0
                 For kmin1 = 0 To 3 * iinmax - 1
-                    X = Ro * etta / Sqrt(CDbl(iinmax)) * (CDbl(kmin1) / iinmax) ^ 2 * Exp(-(CDbl(kmin1) / iinmax) ^ 2)
+                    X = 1 / Sqrt(CDbl(iinmax)) * (CDbl(kmin1) / iinmax) ^ 2 * Exp(-(CDbl(kmin1) / iinmax) ^ 2)
                     Sum1 = Sum1 + X
                 Next
                 For kmin1 = 0 To 3 * iinmax - 1
@@ -208,7 +208,7 @@ Partial Public Class Form1
                 For kmin1 = 0 To 3 * ioutmax - 1
                     ' The kernel is x^4*exp(-x^2), cut at x=3. It peaks at x=√2 with 4e^-2 ≈ 0.54,
                     ' and the cut value 81e^-9 ≈ 0.010 is about 1.8% of that.
-                    X = Ro * (1 - Abs(etta)) / ioutmax * (CDbl(kmin1) / ioutmax) ^ 2 * (CDbl(kmin1) / ioutmax) ^ 2 * Exp(-(CDbl(kmin1) / ioutmax) ^ 2)
+                    X = 1 / ioutmax * (CDbl(kmin1) / ioutmax) ^ 2 * (CDbl(kmin1) / ioutmax) ^ 2 * Exp(-(CDbl(kmin1) / ioutmax) ^ 2)
                     If X < 0 Then X = 0
                     Sum1 = Sum1 + X
                 Next
@@ -225,7 +225,7 @@ Partial Public Class Form1
 
                 Sum1 = 0
                 For kmin1 = 0 To 3 * iinmax - 1
-                    X = Ro * etta / iinmax * (CDbl(kmin1) / iinmax) ^ 2 * (CDbl(kmin1) / iinmax) ^ 2 * Exp(-(CDbl(kmin1) / iinmax) ^ 2)
+                    X = 1 / iinmax * (CDbl(kmin1) / iinmax) ^ 2 * (CDbl(kmin1) / iinmax) ^ 2 * Exp(-(CDbl(kmin1) / iinmax) ^ 2)
                     Sum1 = Sum1 + X
                 Next
                 For kmin1 = 0 To 3 * iinmax - 1
@@ -458,7 +458,7 @@ Partial Public Class Form1
                     For ctrS = 0 To 2 * k - 1
                         Ak = PoisonDistribution(k, ctrS)
                         If Ak > 0 And Ak < 1 Then
-                            Dout(i + ctrS) = Dout(i + ctrS) + Din(i) * Ak
+                            If i + ctrS < n * nn Then Dout(i + ctrS) = Dout(i + ctrS) + Din(i) * Ak
                         End If
                     Next
                 Else
@@ -489,7 +489,7 @@ Partial Public Class Form1
                 k = CInt(Int((i - Delay) * XD))
                 If k > 1 Then
                     For ctrS = 0 To k - 1
-                        Dout(i + ctrS) = Dout(i + ctrS) + Din(i) / k
+                        If i + ctrS < n * nn Then Dout(i + ctrS) = Dout(i + ctrS) + Din(i) / k
                     Next
                 Else
                     Dout(i) = Din(i)

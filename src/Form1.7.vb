@@ -121,10 +121,10 @@ Partial Public Class Form1
                     For NT = 0 To nnx * 2 - 1
 
                         If NT Mod 2 = 1 Then
-                            ' Here / is floating division, so an odd NT gives a half-integer
-                            ' exponent (NT = 3 gives 1.5). The later branch uses \ and whole round
-                            ' trips instead.
-                            R2 = RTIP * (RTOUT * RTIP) ^ (NT / 2) * TRA1
+                            ' Here \ is integer division, so an odd NT counts whole round trips
+                            ' (NT = 3 gives 1) after the first backing reflection, as in the later
+                            ' branch.
+                            R2 = RTIP * (RTOUT * RTIP) ^ (NT \ 2) * TRA1
                         Else
                             R2 = (RTOUT * RTIP) ^ (NT / 2) * TRA3
                         End If
@@ -158,7 +158,7 @@ Partial Public Class Form1
                 Else
                     For NT = 0 To nnx * 2 - 1
                         If NT Mod 2 = 1 Then
-                            R2 = RTIP * (RTOP * RTIP) ^ (NT / 2) * TRA1
+                            R2 = RTIP * (RTOP * RTIP) ^ (NT \ 2) * TRA1
                         Else
                             R2 = (RTOP * RTIP) ^ (NT / 2) * TRA1
                         End If
@@ -387,7 +387,7 @@ Partial Public Class Form1
                         For IX = 0 To NX2 - 1
 
 
-                            AMT = NominalDistribution(NX2 / 2, NX2, IX)
+                            AMT = NominalDistribution(NX2 / 2, NX2, IX) / Z
 
                             For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                                 NS = II - IX - 2 * JY
@@ -475,7 +475,7 @@ Partial Public Class Form1
                         Next IX
 
                         For IX = 0 To 3 * NX1 - 1
-                            AMT = (1 / NX1) * (IX / NX1) ^ 2 * (IX / NX1) ^ 2 * Math.Exp(-((IX / NX1) ^ 2))
+                            AMT = (1 / NX1) * (IX / NX1) ^ 2 * (IX / NX1) ^ 2 * Math.Exp(-((IX / NX1) ^ 2)) / Z
 
                             If (AMT < 0) Then
                                 AMT = 0

@@ -164,14 +164,14 @@ Partial Public Class Form1
                 For i = upCnt - 1 To 0 Step -1
                     ' Copies from the end backward so each sample is moved before it is
                     ' overwritten. The last Lam samples of the span drop off.
-                    For i2 = CInt(NoOfDataOfOneWave * ZO_Width) - 1 - Lam To IUP(upCnt - 1) Step -1
+                    For i2 = CInt(NoOfDataOfOneWave * ZO_Width) - 1 - Lam To IUP(i) Step -1
 
                         XCR(i2 + Lam) = XCR(i2)
 
                     Next i2
                     ' Holds the peak value over Lam+1 samples, flattening its top.
-                    For i2 = IUP(upCnt - 1) To IUP(upCnt - 1) + Lam
-                        XCR(i2) = XCR(IUP(upCnt - 1))
+                    For i2 = IUP(i) To IUP(i) + Lam
+                        XCR(i2) = XCR(IUP(i))
 
                     Next i2
                 Next i
@@ -179,13 +179,13 @@ Partial Public Class Form1
         End If
         If CheckBox34.Checked = True Then
             Dim deltaX, VOC, VOD As Double
-            deltaX = CalcPeekSlope(XCR, 0, CInt(NoOfDataOfOneWave * ZO_Width) - 1)
+            deltaX = CalcPeekSlope(XCR, 0, CInt(NoOfDataOfOneWave * ZO_Width) - 2)
             ' XXX keeps the unlimited waveform as the reference, because XCR is rebuilt in place
             ' from its own previous sample.
-            Array.Copy(XCR, XXX, CInt(NoOfDataOfOneWave * ZO_Width) - 1)
+            Array.Copy(XCR, XXX, CInt(NoOfDataOfOneWave * ZO_Width))
             VOC = Val(TextBox69.Text) * deltaX
             VOD = Val(TextBox70.Text) * deltaX
-            For i = 0 To CInt(NoOfDataOfOneWave * ZO_Width) - 1
+            For i = 0 To CInt(NoOfDataOfOneWave * ZO_Width) - 2
                 If XXX(i + 1) < XXX(i) Then
                     ' VOC is compared with a negative difference, so it limits falls. VOD limits
                     ' rises. Because the output builds on XCR(i), a clipped step leaves a lasting
@@ -470,8 +470,6 @@ Partial Public Class Form1
         ' sweep.
         If bStartUpFlg = True Then Exit Sub
 
-        Button3.BackColor = Color.Yellow
-        Me.Cursor = Cursors.WaitCursor
         If CheckBox10.Checked = True And RadioButton9.Checked = True Then
             MsgBox("Please use Delay", MsgBoxStyle.OkOnly, "caution")
             Exit Sub
@@ -480,6 +478,8 @@ Partial Public Class Form1
             MsgBox("Please use Couplant", MsgBoxStyle.OkOnly, "caution")
             Exit Sub
         End If
+        Button3.BackColor = Color.Yellow
+        Me.Cursor = Cursors.WaitCursor
         bStartUpFlg = True
 
         Dim StartVal As String
@@ -601,15 +601,15 @@ Partial Public Class Form1
             Next j
         Else
 
-            ' Grid lines at quarter steps of the span, counted up from zero.
-            For i = (Max - Min) / 4.0# To (Max - Min) Step (Max - Min) / 4.0#
+            ' Grid lines at quarter steps of the span, counted up from Min.
+            For i = Min + (Max - Min) / 4.0# To Max Step (Max - Min) / 4.0#
                 g.Line(0, i, N, i, Color.LightGray, 1)
             Next i
         End If
         For j = 1 To N - 1
-            If j Mod (M / 4.0#) = 0 Then
+            If j Mod M = 0 Then
                 g.Line(j, -(Max - Min) / 40.0#, j, 0, Color.Red, 1)
-            ElseIf j Mod M = 0 Then
+            ElseIf j Mod (M / 4.0#) = 0 Then
                 g.Line(j, -(Max - Min) / 80.0#, j, 0, Color.Red, 1)
             End If
         Next j

@@ -33,6 +33,10 @@ Module Functions1
 
             HypergeometricDistribution = -1.0
 
+        ElseIf (j > K Or m - j > N - K) Then
+
+            HypergeometricDistribution = 0.0
+
         Else
             ' Example: N = 10, K = 4, m = 3 and j = 1 give 4 * 15 / 120 = 0.5.
             HypergeometricDistribution = Combination(K, j) * Combination(N - K, m - j) / Combination(N, m)
@@ -92,13 +96,13 @@ Module Functions1
     Public Function PoisonDistribution(ByVal R As Double, ByVal x As Double) As Double
 
 
-        If (R < 1 Or x < 0) Then
+        If (R < 0 Or x < 0) Then
 
             PoisonDistribution = -1
 
         Else
 
-            ' Example: R = 2 and x = 3 give 8 * e^-2 / 6, about 0.180. A mean below 1 returns -1.
+            ' Example: R = 2 and x = 3 give 8 * e^-2 / 6, about 0.180. A negative mean returns -1.
             PoisonDistribution = R ^ x * Math.Exp(-R) / Factproal(x)
 
         End If
@@ -245,7 +249,7 @@ Module Functions1
 
         Const pi As Double = 3.141592653589793 '円周率
 
-        GaussDistribution = 1 / (Math.Sqrt(2 * pi) * t2) * Math.Exp(-(x - m) ^ 2 / 2 / t2)
+        GaussDistribution = 1 / Math.Sqrt(2 * pi * t2) * Math.Exp(-(x - m) ^ 2 / 2 / t2)
 
     End Function
 
@@ -274,7 +278,7 @@ Module Functions1
         For n0 = 0 To N - 1
             ' Values are added into x, so the caller must clear it first. f is the number of
             ' cycles across N samples.
-            x(n0) = x(n0) + k * Math.Sin(arg * (n0 - 1) / N + phi)
+            x(n0) = x(n0) + k * Math.Sin(arg * n0 / N + phi)
         Next n0
 
     End Sub
@@ -724,9 +728,9 @@ Module Functions1
                 Filter(i + DW) = 0.5 / (DW)
             Next i
         ElseIf (s = "SAVGO") Then
-            ' Example: DW = 2 gives FilterNorm of about 17.33, with raw weights 17 at i = 0, 12 at
+            ' Example: DW = 2 gives FilterNorm of 35, with raw weights 17 at i = 0, 12 at
             ' i = ±1 and -3 at i = ±2.
-            FilterNorm = 4 * DW ^ 2 - 1 + (2.0 * DW + 3) / 3
+            FilterNorm = (4 * DW ^ 2 - 1) * (2.0 * DW + 3) / 3
             For i = -DW To DW
                 Filter(i + DW) = (3.0 * DW * (DW + 1.0) - 1 - 5 * i ^ 2) / FilterNorm
             Next i

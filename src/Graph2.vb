@@ -153,6 +153,7 @@ Public Class Graph
         ' ScaleTransform restores the flip.
         g.ScaleTransform(1, -1)           ' 文字は逆さまになるのでそれを避ける
         g.DrawString(s, MyFont, MyBrush, kx * x, -ky * y)
+        MyFont.Dispose()
         g.ScaleTransform(1, -1)
     End Sub
     '// テキストの描画 (角度指定あり)                     2004/05/29 //
@@ -166,6 +167,7 @@ Public Class Graph
         g.TranslateTransform(kx * x, -ky * y)
         g.RotateTransform(fAngle)
         g.DrawString(s, MyFont, MyBrush, 0, 0)
+        MyFont.Dispose()
         g.RotateTransform(-fAngle)
         g.TranslateTransform(-kx * x, ky * y)
         g.ScaleTransform(1, -1)
@@ -177,7 +179,7 @@ Public Class Graph
         Dim MyFont As New Font("System", fsize, FontStyle.Regular)
         MyBrush.Color = cl
         Dim X1 As Single = kx * x
-        Dim Y1 As Single = ky * y
+        Dim Y1 As Single = -ky * y
         ' Text width is estimated at 0.8*fsize per character. For example, fsize 10 and "abc" give
         ' 24.
         Dim w As Single = fsize * Len(s) * 0.8
@@ -216,6 +218,7 @@ Public Class Graph
                 Y1 = Y1 + ys
         End Select
         g.DrawString(s, MyFont, MyBrush, X1, Y1)
+        MyFont.Dispose()
         g.ScaleTransform(1, -1)
     End Sub
 End Class                      ' ------------- end of class graph --------------- ''
@@ -307,7 +310,7 @@ Public Class Graph3
         Dim XX22 As Single = xx2
         Dim YY11 As Single = yy1
         Dim YY22 As Single = yy2
-        PCnv(x1, y1, x2, y2)                   '  座標変換
+        PCnv(0, 0, 0, 0)                       '  原点の座標変換
         index = StrConv(index, vbProperCase)         '  頭文字を大きく
         Select Case index                                  '  座標軸描画
             Case "T"                                       '     上辺での枠
@@ -336,7 +339,8 @@ Public Class Graph3
     '//  枠の描画     2006/02/03                    //
     Sub ClearFrame(ByVal cl As Color)
         Dim MyBrush As New SolidBrush(cl)
-        g.FillRectangle(MyBrush, Lx1, Ly1, Lx2, Ly2)
+        g.FillRectangle(MyBrush, Lx1, Ly1, Lx2 - Lx1, Ly2 - Ly1)
+        MyBrush.Dispose()
     End Sub
     '//  四角の描画	 2006/01/23                    //
     Sub DrawBox(ByVal x1 As Double, ByVal y1 As Double, _
@@ -345,8 +349,8 @@ Public Class Graph3
         PCnv(x1, y1, x2, y2)                                 '座標変換
         ' The box is drawn only when both corners lie strictly inside the padded frame. There is
         ' no partial clipping, so a box touching the edge is skipped whole.
-        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly2 And yy1 < Ly1 _
-            And xx2 > Lx1 And xx2 < Lx2 And yy2 > Ly2 And yy2 < Ly1 Then
+        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly1 And yy1 < Ly2 _
+            And xx2 > Lx1 And xx2 < Lx2 And yy2 > Ly1 And yy2 < Ly2 Then
             MyPen.Color = cl
             MyPen.Width = wl
             g.DrawLine(MyPen, xx1, yy1, xx1, yy2)
@@ -364,7 +368,7 @@ Public Class Graph3
          And xx2 > Lx1 And xx2 < Lx2 And yy2 < Ly2 And yy2 > Ly1 Then
             MyPen.Color = cl
             MyPen.Width = wl
-            g.DrawEllipse(MyPen, xx1, yy1, xx2, yy2)
+            g.DrawEllipse(MyPen, Math.Min(xx1, xx2), Math.Min(yy1, yy2), Math.Abs(xx2 - xx1), Math.Abs(yy2 - yy1))
         End If
     End Sub
     '//	点の描画	 2006/01/23                    //
@@ -375,7 +379,7 @@ Public Class Graph3
         ' The second pair is a placeholder; only xx1 and yy1 are used.
         PCnv(x, y, 0, 0)                      '座標変換
         '内部点なら描画
-        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly2 And yy1 < Ly1 Then
+        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly1 And yy1 < Ly2 Then
             ' The line joins from the previous pixel position, so successive points form a
             ' polyline.
             g.DrawLine(MyPen, xOld, yOld, xx1, yy1)
@@ -393,8 +397,8 @@ Public Class Graph3
         PCnv(x1, y1, x2, y2)
         MyPen.Color = cl
         MyPen.Width = wl
-        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly2 And yy1 < Ly1 _
-            And xx2 > Lx1 And xx2 < Lx2 And yy2 > Ly2 And yy2 < Ly1 Then
+        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly1 And yy1 < Ly2 _
+            And xx2 > Lx1 And xx2 < Lx2 And yy2 > Ly1 And yy2 < Ly2 Then
             g.DrawLine(MyPen, xx1, yy1, xx2, yy2)
         End If
         ' The end point is kept even when the line is not drawn, so DrawLineTo continues from x2,
@@ -409,8 +413,8 @@ Public Class Graph3
         MyPen.Width = wl
         PCnv(x, y, 0, 0)
         ' Both the new point and the previous point must be inside the frame.
-        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly2 And yy1 < Ly1 _
-           And xOld > Lx1 And xOld < Lx2 And yOld > Ly2 And yOld < Ly1 Then
+        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly1 And yy1 < Ly2 _
+           And xOld > Lx1 And xOld < Lx2 And yOld > Ly1 And yOld < Ly2 Then
             g.DrawLine(MyPen, xOld, yOld, xx1, yy1)
         End If
         xOld = xx1
@@ -458,6 +462,7 @@ Public Class Graph3
         End Select
         ' No flip is undone here, because the negative ky already maps y to screen direction.
         g.DrawString(s, MyFont, MyBrush, xx1, yy1)
+        MyFont.Dispose()
     End Sub
 
 
@@ -467,9 +472,12 @@ Public Class Graph3
         Dim MyFont As New Font("MS明朝", fsize, FontStyle.Regular)
         MyBrush.Color = cl
         PCnv(x, y, 0, 0)
-        ' Rotation is about the surface origin.
+        ' Rotation is about the converted point.
+        g.TranslateTransform(xx1, yy1)
         g.RotateTransform(fAngle)
         g.DrawString(s, MyFont, MyBrush, 0, 0)
+        MyFont.Dispose()
         g.RotateTransform(-fAngle)
+        g.TranslateTransform(-xx1, -yy1)
     End Sub
 End Class

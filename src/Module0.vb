@@ -13,7 +13,10 @@ Module Module0
         Dim temp As String
         Dim DValue As Double
         Dim DMetfix As String
-        If InStr(s, "d") > 0 Then
+        If InStr(s, "da") > 0 Then
+            DValue = 10
+            DMetfix = Val(Mid(s, 1, InStr(s, "da") - 1))
+        ElseIf InStr(s, "d") > 0 Then
             DValue = 0.1
             DMetfix = Val(Mid(s, 1, InStr(s, "d") - 1))
         ElseIf InStr(s, "c") > 0 Then
@@ -46,9 +49,6 @@ Module Module0
         ElseIf InStr(s, "y") > 0 Then
             DValue = 1.0E-24
             DMetfix = Val(Mid(s, 1, InStr(s, "y") - 1))
-        ElseIf InStr(s, "da") > 0 Then
-            DValue = 10
-            DMetfix = Val(Mid(s, 1, InStr(s, "da") - 1))
         ElseIf InStr(s, "h") > 0 Then
             DValue = 100
             DMetfix = Val(Mid(s, 1, InStr(s, "h") - 1))
@@ -154,7 +154,7 @@ Module Module0
         Dim isamp As Long 'サンプル数
         y(0) = x(0)
         For isamp = 1 To iDataNo - 1
-            y(isamp) = x(isamp) - RCfactor * y(isamp - 1) - (1 - RCfactor) * x(isamp)
+            y(isamp) = x(isamp) - RCfactor * (x(isamp - 1) - y(isamp - 1)) - (1 - RCfactor) * x(isamp)
         Next isamp
     End Sub
     Public Sub CalcFIRfilter(ByVal RCfactor As Integer, ByVal iWaveLength As Integer, ByVal iWaveResolution As Integer, ByRef Data() As Double, ByVal h() As Double)
@@ -201,7 +201,7 @@ Module Module0
             i = iWaveLength - Avefactor
             Do While i >= Avefactor
                 Sum = 0.0
-                For j = 0 To Avefactor
+                For j = 0 To Avefactor - 1
                     Sum = Sum + Data(i - j)
                 Next j
                 Data(i) = Sum / Avefactor
@@ -225,9 +225,9 @@ Module Module0
         Dim eTime As Double
         sTime = DateAndTime.Timer
         eTime = sTime + DelayTime
-        If sTime > 86400 Then '24時間
+        If eTime >= 86400 Then '24時間
             eTime = eTime - 86400
-            Do While DateAndTime.Timer > sTime
+            Do While DateAndTime.Timer >= sTime
                 Application.DoEvents()
             Loop
             Do While eTime > DateAndTime.Timer
@@ -325,6 +325,8 @@ Module Module0
         'incS:上下キー増分　　incL:ページ上下キー増分
         '  出力　 　文字列
         Dim t As Double
+        ' Only the stepping keys change the text; a value being typed is left as it is.
+        If e <> 38 And e <> 40 And e <> 33 And e <> 34 Then Return s
         t = Val(s)
         If e = 38 Then t = t + incS
         If e = 40 Then t = t - incS
@@ -342,6 +344,8 @@ Module Module0
         'incS:上下キー増分　　incL:ページ上下キー増分,incM：左右キー各分
         '  出力　 　文字列
         Dim t As Double
+        ' Only the stepping keys change the text; a value being typed is left as it is.
+        If e <> 38 And e <> 40 And e <> 33 And e <> 34 And e <> 37 And e <> 39 Then Return s
         t = Val(s)
         If e = 38 Then t = t + incS
         If e = 40 Then t = t - incS
@@ -877,27 +881,27 @@ nocheck_PC2:
     End Function
     Public Function Arcsec(ByVal X As Double) As Double
         '逆三角関数 
-        Arcsec = Math.Atan(X / Math.Sqrt(X * X - 1)) + Math.Sign(X - 1) * (2 * Math.Atan(1))
+        Arcsec = -Math.Atan(Math.Sign(X) / Math.Sqrt(X * X - 1)) + 2 * Math.Atan(1)
     End Function
     Public Function sArcsec(ByVal X As Single) As Single
         '逆三角関数 
-        sArcsec = Math.Atan(X / Math.Sqrt(X * X - 1)) + Math.Sign(X - 1) * (2 * Math.Atan(1))
+        sArcsec = -Math.Atan(Math.Sign(X) / Math.Sqrt(X * X - 1)) + 2 * Math.Atan(1)
     End Function
     Public Function Arccosec(ByVal X As Double) As Double
         '逆三角関数 
-        Arccosec = Math.Atan(X / Math.Sqrt(X * X - 1)) + (Math.Sign(X) - 1) * (2 * Math.Atan(1))
+        Arccosec = Math.Atan(Math.Sign(X) / Math.Sqrt(X * X - 1))
     End Function
     Public Function sArccosec(ByVal X As Single) As Single
         '逆三角関数 
-        sArccosec = Math.Atan(X / Math.Sqrt(X * X - 1)) + (Math.Sign(X) - 1) * (2 * Math.Atan(1))
+        sArccosec = Math.Atan(Math.Sign(X) / Math.Sqrt(X * X - 1))
     End Function
     Public Function Arccotan(ByVal X As Double) As Double
         '逆三角関数 
-        Arccotan = Math.Atan(X) + 2 * Math.Atan(1)
+        Arccotan = -Math.Atan(X) + 2 * Math.Atan(1)
     End Function
     Public Function sArccotan(ByVal X As Single) As Single
         '逆三角関数 
-        sArccotan = Math.Atan(X) + 2 * Math.Atan(1)
+        sArccotan = -Math.Atan(X) + 2 * Math.Atan(1)
     End Function
     Public Function LogN(ByVal X As Double, ByVal n As Single) As Double
         'logE  

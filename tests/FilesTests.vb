@@ -79,6 +79,11 @@ Public Class FilesTests
                  Assert.Equal("DamperZ2:7.5,ObjectTh:3.5,", f.TextBox43.Text)
                  CallPrivate(f, "Button10_Click", f, EventArgs.Empty)
                  Assert.Equal({"7.5", "3.5"}, {f.TextBox63.Text, f.TextBox10.Text})
+                 ' A record without a colon is skipped, and the records after it still run.
+                 f.TextBox43.Text = "stray,DamperZ2:2.5,typo,ObjectTh:1.5,,"
+                 CallPrivate(f, "Button10_Click", f, EventArgs.Empty)
+                 Assert.Equal({"2.5", "1.5"}, {f.TextBox63.Text, f.TextBox10.Text})
+                 Assert.False(CBool(Field(f, "bStartUpFlg")))
                  f.Close()
              End Sub)
     End Sub
@@ -97,6 +102,12 @@ Public Class FilesTests
                  For i As Integer = 0 To CInt(Field(f, "NoOfDataOfOneWave") * Val(f.TextBox15.Text)) - 1
                      Assert.Equal(xx(i) - xx(0), Arr(f, "XEXT")(i), 9)
                  Next
+                 ' A file at half the points per wave is stretched over all the waves, holding its last sample at the end.
+                 Dim n As Integer = CInt(Field(f, "NoOfDataOfOneWave")), total As Integer = CInt(n / 2 * Val(f.TextBox15.Text))
+                 IO.File.WriteAllText(file, "Pulser Wave Data File =,h" & vbCrLf & "Data Number/Cycle =," & Str(n / 2) & vbCrLf & "Number Cycle=," & f.TextBox15.Text & vbCrLf &
+                                      String.Concat(Enumerable.Range(0, total).Select(Function(k) Str(k) & " , " & Str(k Mod 7) & vbCrLf)))
+                 Assert.Empty(Answering({}, Sub() CallPrivate(f, "DataOpen", "PULSER", file)))
+                 Assert.Equal(Enumerable.Range(0, 2 * total).Select(Function(i) CDbl(Math.Min(CInt(i / 2), total - 1) Mod 7)), Arr(f, "XEXT").Take(2 * total))
                  f.Close()
              End Sub)
     End Sub
@@ -109,8 +120,12 @@ Public Class FilesTests
         OnUi(Sub()
                  Dim f As Form1 = Started(True)
                  Dim n As Integer = CInt(Field(f, "NoOfDataOfOneWave"))
-                 Dim xx() As Double = Arr(f, "XX")
+                 Dim xx() As Double = Arr(f, "XX"), before() As Double = Arr(f, "XCO")
                  CallPrivate(f, "DataSave", "WAVEXX", Path.Combine(dir, "r.wtf"))
+                 ' Cancel in the points-per-lambda prompt loads nothing.
+                 Assert.Single(Answering({"Cancel"}, Sub() CallPrivate(f, "DataOpen", "RECEIVE", Path.Combine(dir, "r.wtf"))))
+                 Assert.Equal(before, Arr(f, "XCO"))
+                 Assert.False(CBool(Field(f, "bRcvDataAvalable")))
                  Assert.Single(Answering({CStr(n)}, Sub() CallPrivate(f, "DataOpen", "RECEIVE", Path.Combine(dir, "r.wtf"))))
                  Dim xco() As Double = Arr(f, "XCO")
                  For i As Integer = 0 To n * Val(f.TextBox15.Text) - 1
@@ -118,7 +133,9 @@ Public Class FilesTests
                  Next
                  Assert.True(CBool(Field(f, "bRcvDataAvalable")))
                  Assert.Single(Answering({"0,3"}, Sub() CallPrivate(f, "DataOpen", "REC2K", k)))
+                 ' The three rows replace the longer wave loaded before, which leaves nothing behind.
                  Assert.Equal({-2.0, -0.5, 0.4}, Arr(f, "XCO").Take(3).Select(Function(v) Math.Round(v, 9)))
+                 Assert.True(Arr(f, "XCO").Skip(3).All(Function(v) v = 0))
                  Assert.Empty(Answering({}, Sub() CallPrivate(f, "DataOpen", "CnvREC2K", k)))
                  Assert.Equal({"Converted data,", "No.,L,T", " 0, 2, 5", " 1, 2.5, 6", " 2, 2.1, 7"}, IO.File.ReadAllLines(Path.Combine(dir, "k.csv")))
                  f.Close()

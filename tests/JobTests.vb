@@ -231,6 +231,14 @@ Public Class JobTests
                                                         End Sub)
             Assert.True(shown.Count >= answers.Length, c(0) & " asked only " & String.Join(" / ", shown))
         Next
+        ' An entry short of its colons is dropped and changes no box.
+        For Each menu As String In {"ToolStripMenuItem19_Click", "ToolStripMenuItem20_Click", "ToolStripMenuItem22_Click"}
+            Run({"5"}, Sub(f)
+                           Dim before As String = f.TextBox46.Text & f.TextBox51.Text & f.TextBox53.Text & f.TextBox54.Text
+                           CallPrivate(f, menu, f, EventArgs.Empty)
+                           Assert.Equal(before, f.TextBox46.Text & f.TextBox51.Text & f.TextBox53.Text & f.TextBox54.Text)
+                       End Sub)
+        Next
         Dim resolution As Object = Nothing
         Run({"8"}, Sub(f)
                        f.ResolutionRToolStripMenuItem.PerformClick()

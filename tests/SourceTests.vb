@@ -44,6 +44,16 @@ Public Class SourceTests
                      width = Val(f.TextBox17.Text)
                      Assert.False(xx.SequenceEqual(Arr(f, "XX")) Or xai.SequenceEqual(Arr(f, "XAI")), f.TextBox17.Text)
                  Next
+                 ' The wheel moves Zo*Co2 within its lowest band; a gain, a filter limit or a box
+                 ' stepped by the shared key helper keeps a value typed from a zero.
+                 f.TextBox59.Text = "0.005"
+                 CallPrivate(f.TextBox59, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 120))
+                 Assert.Equal(0.0051, Val(f.TextBox59.Text))
+                 For Each box As TextBox In {f.TextBox40, f.TextBox53, f.TextBox8}
+                     box.Text = "0"
+                     CallPrivate(box, "OnKeyUp", New KeyEventArgs(Keys.D0))
+                     Assert.Equal("0", box.Text)
+                 Next
                  f.Close()
              End Sub)
     End Sub
