@@ -223,39 +223,6 @@ Public Class CalcTests
     End Sub
 
     <Fact>
-    Public Sub ScatteringWithNoInnerShareKeepsTheCouplantInputFinite()
-        Scratch()
-        OnUi(Sub()
-                 Dim f As Form1 = FilesTests.Started(True)
-                 f.CheckBox13.Checked = True
-                 f.TextBox41.Text = "0"
-                 For Each kernel As RadioButton In {f.RadioButton17, f.RadioButton19, f.RadioButton21}
-                     kernel.Checked = True
-                     f.CalcCouplantInput()
-                     Assert.True(Live(f, "XCI"), kernel.Name)
-                 Next
-                 f.Close()
-             End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub QualityFactorWithABackingAboveTheCrystalKeepsTheOutputPressureFinite()
-        Scratch()
-        OnUi(Sub()
-                 Dim f As Form1 = FilesTests.Started(True)
-                 f.TextBox68.Text = "2.3"
-                 f.TextBox19.Text = "30"
-                 f.CheckBox30.Checked = True
-                 For Each viaDelay As Boolean In {False, True}
-                     f.CheckBox45.Checked = viaDelay
-                     f.CalcOutputPress()
-                     Assert.True(Live(f, "XOP"), "CheckBox45 " & viaDelay)
-                 Next
-                 f.Close()
-             End Sub)
-    End Sub
-
-    <Fact>
     Public Sub SecondNormalBackingEchoIsTheFirstTimesTheBackingReflection()
         Scratch()
         OnUi(Sub()
@@ -279,8 +246,10 @@ Public Class CalcTests
              End Sub)
     End Sub
 
+    ' Boxes at the ends of their ranges: no inner scattering share, a backing above the crystal
+    ' with the quality factor on, a wide backing spread with the stored energy on.
     <Fact>
-    Public Sub StoredEnergyWithAWideBackingSpreadStaysInsideTheArrays()
+    Public Sub CalculationsAtTheEndsOfTheirBoxesStayFiniteAndInsideTheArrays()
         Scratch()
         OnUi(Sub()
                  Dim f As Form1 = FilesTests.Started(True)
@@ -288,6 +257,21 @@ Public Class CalcTests
                  f.CheckBox42.Checked = True
                  f.CalcXtalInternal()
                  Assert.True(Live(f, "XII"))
+                 f.TextBox68.Text = "2.3"
+                 f.TextBox19.Text = "30"
+                 f.CheckBox30.Checked = True
+                 For Each viaDelay As Boolean In {False, True}
+                     f.CheckBox45.Checked = viaDelay
+                     f.CalcOutputPress()
+                     Assert.True(Live(f, "XOP"), "CheckBox45 " & viaDelay)
+                 Next
+                 f.CheckBox13.Checked = True
+                 f.TextBox41.Text = "0"
+                 For Each kernel As RadioButton In {f.RadioButton17, f.RadioButton19, f.RadioButton21}
+                     kernel.Checked = True
+                     f.CalcCouplantInput()
+                     Assert.True(Live(f, "XCI"), kernel.Name)
+                 Next
                  f.Close()
              End Sub)
     End Sub
