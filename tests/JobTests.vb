@@ -360,10 +360,12 @@ Public Class JobTests
         start.EnvironmentVariables("JOBTESTS_EXIT") = "1"
         start.EnvironmentVariables("JOBTESTS_DIR") = dir
         Using child As Diagnostics.Process = Diagnostics.Process.Start(start)
-            Dim output As String = child.StandardOutput.ReadToEnd()
-            Assert.True(child.WaitForExit(120000))
-            Assert.True(File.Exists(Path.Combine(dir, "shown")), output)
-            Assert.DoesNotContain("Finished:", output)
+            Dim output As Threading.Tasks.Task(Of String) = child.StandardOutput.ReadToEndAsync()
+            Dim ended As Boolean = child.WaitForExit(120000)
+            If Not ended Then child.Kill()
+            Assert.True(ended, "the child run did not end")
+            Assert.True(File.Exists(Path.Combine(dir, "shown")), output.Result)
+            Assert.DoesNotContain("Finished:", output.Result)
             Assert.Equal(0, child.ExitCode)
         End Using
     End Sub
