@@ -313,9 +313,9 @@ Partial Public Class Form1
                         Shell("Explorer.exe " & My.Application.Info.DirectoryPath & "\StudyE.mht", AppWinStyle.NormalFocus)
                     End If
                 Else
-                    ' Without a comment block TextBox42 gets a close hint; its position comes from
-                    ' entry 94 below.
-                    TextBox42.Text = "to close, double click!" & Chr(13) & "ダブルクリックでこのボックスは消えます。"
+                    ' Without a comment block TextBox42 gets a close hint, in English and Japanese on
+                    ' two lines; its position comes from entry 94 below.
+                    TextBox42.Text = "to close, double click!" & vbCrLf & "ダブルクリックでこのボックスは消えます。"
                 End If
 
                 ' Unlike the script branch, this control text is kept in aa and run at the end of
