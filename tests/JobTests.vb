@@ -291,10 +291,12 @@ Public Class JobTests
                 End Sub)
     End Sub
 
-    ' Job 17: Button13 shows and hides the comment, Button11/12/14/15 and the position menu move it.
+    ' Job 17: the comment box holds its two-line hint; Button13 shows and hides it, Button11/12/14/15
+    ' and the position menu move it.
     <Fact>
     Public Sub CommentBoxIsShownMovedAndHidden()
         Run({"120:250"}, Sub(f)
+                             Assert.Equal(2, f.TextBox42.Lines.Length)
                              f.Button13.PerformClick()
                              Assert.Equal(200, f.TextBox42.Top)
                              Assert.True(f.Button11.Enabled And f.Button12.Enabled And f.Button14.Enabled And f.Button15.Enabled)
