@@ -20,22 +20,10 @@ Partial Public Class Form1
     '使用する変数*(宣言)
     Private Const maxdata As Double = 32768         ''短整数データのフルスケール
 
-    ''' <summary>
-    ''' As an Integer constant, 7 / CalcWaveLength gives the Double 1.4, while 7 \ CalcWaveLength
-    ''' truncates to 1.
-    ''' </summary>
     Private Const CalcWaveLength As Integer = 5 'この波形数を１行に指定する
 
-    ''' <summary>
-    ''' Starts as Nothing, like the other String fields. Compare with = rather than calling members
-    ''' on it before assignment.
-    ''' </summary>
     Private sFuncType As String
 
-    ''' <summary>
-    ''' Starts at 0. Integer division with \ or Mod by it throws DivideByZeroException, while /
-    ''' converts to Double and gives Infinity.
-    ''' </summary>
     Private LargeScalePitch As Integer          '横軸ラージスケールの刻み幅
 
     Private Old_Max_AI As Double
@@ -74,10 +62,6 @@ Partial Public Class Form1
     Private Old_Max_FFT2 As Double
     Private Old_Min_FFT2 As Double
 
-    ''' <summary>
-    ''' S_max and S_min also start at 0. With equal ends, a factor such as 100 / (S_max - S_min)
-    ''' becomes Infinity rather than an error.
-    ''' </summary>
     Private S_max As Double
     Private S_min As Double
 
@@ -112,10 +96,6 @@ Partial Public Class Form1
 
 #Region "ChartListBox3より転記してた変数"
 
-    ''' <summary>
-    ''' At class level Dim declares a Private field, the same access as the Private fields above.
-    ''' Single keeps about seven significant digits, so 12345.678 is stored as about 12345.68.
-    ''' </summary>
     Dim TimerOflistbox3 As Single               'タイマー用  ListBox3解析関数
     Dim CurrentItemforList3 As String           'ListBox3の現在の表示
 
@@ -125,9 +105,6 @@ Partial Public Class Form1
 
     '使用する変数(宣言)
     Dim TimerOflistbox5 As Single               'タイマー用
-    ''' <summary>
-    ''' Dim here is also a Private field.
-    ''' </summary>
     Dim CurrentItemforList5 As String           'ListBox5の現在の表示
 
 #End Region
@@ -136,9 +113,6 @@ Partial Public Class Form1
 
     '形式　警報　自己診断　等
 
-    ''' <summary>
-    ''' These start as Nothing; comparisons with = treat that as "".
-    ''' </summary>
     Private sZstart As String
     Private sZstop As String
     Private sZmiddle As String
@@ -160,10 +134,6 @@ Partial Public Class Form1
     Private iADDnum As Integer             '※PictureBoxに表示する最大音圧
     '関数を使用する場合に相対の移動量を求める
     Dim CurrentText2MouseX As Single 'マウスの現在のX座標を格納
-    ''' <summary>
-    ''' Also Private through Dim. Mouse coordinates arrive as Integer and widen to Single without
-    ''' loss at screen sizes.
-    ''' </summary>
     Dim CurrentText2MouseY As Single 'マウスの現在のY座標を格納
     Private FFTN As Integer     'FFT計算係数
 
@@ -194,10 +164,6 @@ Partial Public Class Form1
 #End Region
 
 #Region "Useing Data Copy in to the Plug-in-Strofe"
-    ''' <summary>
-    ''' An Image holds GDI+ resources. Dispose the previous Image before replacing this reference,
-    ''' or its handle stays in use until the finalizer runs.
-    ''' </summary>
     Private CapImage As Image
 #End Region
 
@@ -211,11 +177,6 @@ Partial Public Class Form1
 #Region "Windows フォーム デザイナーで必要です。"
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' WithEvents lets methods attach through Handles clauses. Assigning a new control to one of
-    ''' these fields detaches those handlers from the old object and attaches them to the new one.
-    ''' Renaming a field here breaks every Handles clause that names it.
-    ''' </summary>
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
@@ -247,10 +208,6 @@ Partial Public Class Form1
     Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents Button2 As System.Windows.Forms.Button
-    ''' <summary>
-    ''' A Process raises Exited, which a Handles clause on this field receives, only when
-    ''' EnableRaisingEvents is True.
-    ''' </summary>
     Friend WithEvents Process1 As System.Diagnostics.Process
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents Button4 As System.Windows.Forms.Button
@@ -279,10 +236,6 @@ Partial Public Class Form1
     Friend WithEvents PictureBox11 As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox12 As System.Windows.Forms.PictureBox
     Friend WithEvents CheckBox9 As System.Windows.Forms.CheckBox
-    ''' <summary>
-    ''' SelectedIndex is -1 and SelectedItem is Nothing while no item is selected. The same holds
-    ''' for ListBox3, ListBox4 and ListBox5.
-    ''' </summary>
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
     Friend WithEvents ListBox2 As System.Windows.Forms.ListBox
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
