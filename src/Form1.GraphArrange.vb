@@ -11,9 +11,7 @@ Partial Public Class Form1
    ''' lays out the whole grid from the current form size and box texts.
    ''' </summary>
    Public Sub SetGraphArrange(ByVal w As Integer, ByVal h As Integer)
-      ' This reads as (bStartUpFlg = False) = True, so the layout runs only when bStartUpFlg is
-      ' False. While it is True, the call changes nothing.
-      If bStartUpFlg = False = True Then
+      If Not bStartUpFlg Then
          Dim LocalY As Single, LocalSpace As Single
          ' h is held to 2..6 because only six row tops exist, LocalY to LocalY5. The lower bound
          ' also keeps the division below away from zero.
@@ -54,29 +52,29 @@ Partial Public Class Form1
          ' Each settings box holds the panel number for one slot, and only the exact text "1" to
          ' "12" places a panel. Empty text, spaces, "01" or "13" match nothing and leave the slot
          ' empty. The left column always sits at x = 2. TextBox85 is the top-left slot at LocalY.
-         If TextBox85.Text = "1" = True Then
+         If TextBox85.Text = "1" Then
             PictureBox1.Left = 2 : PictureBox1.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "2" = True Then
+         ElseIf TextBox85.Text = "2" Then
             PictureBox2.Left = 2 : PictureBox2.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "3" = True Then
+         ElseIf TextBox85.Text = "3" Then
             PictureBox3.Left = 2 : PictureBox3.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "4" = True Then
+         ElseIf TextBox85.Text = "4" Then
             PictureBox4.Left = 2 : PictureBox4.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "5" = True Then
+         ElseIf TextBox85.Text = "5" Then
             PictureBox5.Left = 2 : PictureBox5.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "6" = True Then
+         ElseIf TextBox85.Text = "6" Then
             PictureBox6.Left = 2 : PictureBox6.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "7" = True Then
+         ElseIf TextBox85.Text = "7" Then
             PictureBox7.Left = 2 : PictureBox7.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "8" = True Then
+         ElseIf TextBox85.Text = "8" Then
             PictureBox8.Left = 2 : PictureBox8.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "9" = True Then
+         ElseIf TextBox85.Text = "9" Then
             PictureBox9.Left = 2 : PictureBox9.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "10" = True Then
+         ElseIf TextBox85.Text = "10" Then
             PictureBox10.Left = 2 : PictureBox10.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "11" = True Then
+         ElseIf TextBox85.Text = "11" Then
             PictureBox11.Left = 2 : PictureBox11.Top = CInt(LocalY)
-         ElseIf TextBox85.Text = "12" = True Then
+         ElseIf TextBox85.Text = "12" Then
             PictureBox12.Left = 2 : PictureBox12.Top = CInt(LocalY)
          End If
 
@@ -84,141 +82,141 @@ Partial Public Class Form1
          ' not grid order. If the same panel number is typed into two boxes, the block that runs
          ' later decides where that panel ends up, and the earlier slot stays empty. For example,
          ' "3" in both TextBox85 and TextBox88 leaves PictureBox3 at the top of the right column.
-         If TextBox86.Text = "1" = True Then
+         If TextBox86.Text = "1" Then
             PictureBox1.Left = 2 : PictureBox1.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "2" = True Then
+         ElseIf TextBox86.Text = "2" Then
             PictureBox2.Left = 2 : PictureBox2.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "3" = True Then
+         ElseIf TextBox86.Text = "3" Then
             PictureBox3.Left = 2 : PictureBox3.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "4" = True Then
+         ElseIf TextBox86.Text = "4" Then
             PictureBox4.Left = 2 : PictureBox4.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "5" = True Then
+         ElseIf TextBox86.Text = "5" Then
             PictureBox5.Left = 2 : PictureBox5.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "6" = True Then
+         ElseIf TextBox86.Text = "6" Then
             PictureBox6.Left = 2 : PictureBox6.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "7" = True Then
+         ElseIf TextBox86.Text = "7" Then
             PictureBox7.Left = 2 : PictureBox7.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "8" = True Then
+         ElseIf TextBox86.Text = "8" Then
             PictureBox8.Left = 2 : PictureBox8.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "9" = True Then
+         ElseIf TextBox86.Text = "9" Then
             PictureBox9.Left = 2 : PictureBox9.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "10" = True Then
+         ElseIf TextBox86.Text = "10" Then
             PictureBox10.Left = 2 : PictureBox10.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "11" = True Then
+         ElseIf TextBox86.Text = "11" Then
             PictureBox11.Left = 2 : PictureBox11.Top = CInt(LocalY1)
-         ElseIf TextBox86.Text = "12" = True Then
+         ElseIf TextBox86.Text = "12" Then
             PictureBox12.Left = 2 : PictureBox12.Top = CInt(LocalY1)
          End If
 
          ' The right column's x is half of the form's width less 16, plus 2. Width 816 gives 402.
          ' Width 817 gives 402.5, which CInt rounds to even, giving 402. Only Left, Top and Height
          ' are set here; panel widths are left as they are.
-         If TextBox88.Text = "1" = True Then
+         If TextBox88.Text = "1" Then
             PictureBox1.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox1.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "2" = True Then
+         ElseIf TextBox88.Text = "2" Then
             PictureBox2.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox2.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "3" = True Then
+         ElseIf TextBox88.Text = "3" Then
             PictureBox3.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox3.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "4" = True Then
+         ElseIf TextBox88.Text = "4" Then
             PictureBox4.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox4.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "5" = True Then
+         ElseIf TextBox88.Text = "5" Then
             PictureBox5.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox5.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "6" = True Then
+         ElseIf TextBox88.Text = "6" Then
             PictureBox6.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox6.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "7" = True Then
+         ElseIf TextBox88.Text = "7" Then
             PictureBox7.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox7.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "8" = True Then
+         ElseIf TextBox88.Text = "8" Then
             PictureBox8.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox8.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "9" = True Then
+         ElseIf TextBox88.Text = "9" Then
             PictureBox9.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox9.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "10" = True Then
+         ElseIf TextBox88.Text = "10" Then
             PictureBox10.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox10.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "11" = True Then
+         ElseIf TextBox88.Text = "11" Then
             PictureBox11.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox11.Top = CInt(LocalY)
-         ElseIf TextBox88.Text = "12" = True Then
+         ElseIf TextBox88.Text = "12" Then
             PictureBox12.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox12.Top = CInt(LocalY)
          End If
 
          ' Second row, right column. It runs after the top-right block, so a number repeated in
          ' TextBox88 ends up here.
-         If TextBox89.Text = "1" = True Then
+         If TextBox89.Text = "1" Then
             PictureBox1.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox1.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "2" = True Then
+         ElseIf TextBox89.Text = "2" Then
             PictureBox2.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox2.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "3" = True Then
+         ElseIf TextBox89.Text = "3" Then
             PictureBox3.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox3.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "4" = True Then
+         ElseIf TextBox89.Text = "4" Then
             PictureBox4.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox4.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "5" = True Then
+         ElseIf TextBox89.Text = "5" Then
             PictureBox5.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox5.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "6" = True Then
+         ElseIf TextBox89.Text = "6" Then
             PictureBox6.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox6.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "7" = True Then
+         ElseIf TextBox89.Text = "7" Then
             PictureBox7.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox7.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "8" = True Then
+         ElseIf TextBox89.Text = "8" Then
             PictureBox8.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox8.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "9" = True Then
+         ElseIf TextBox89.Text = "9" Then
             PictureBox9.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox9.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "10" = True Then
+         ElseIf TextBox89.Text = "10" Then
             PictureBox10.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox10.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "11" = True Then
+         ElseIf TextBox89.Text = "11" Then
             PictureBox11.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox11.Top = CInt(LocalY1)
-         ElseIf TextBox89.Text = "12" = True Then
+         ElseIf TextBox89.Text = "12" Then
             PictureBox12.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox12.Top = CInt(LocalY1)
          End If
 
          ' Third row, with TextBox87 on the left and TextBox90 on the right. Boxes for rows past h
          ' are not read at all, so a panel named only there stays at Top -500.
          If h >= 3 Then
-            If TextBox87.Text = "1" = True Then
+            If TextBox87.Text = "1" Then
                PictureBox1.Left = 2 : PictureBox1.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "2" = True Then
+            ElseIf TextBox87.Text = "2" Then
                PictureBox2.Left = 2 : PictureBox2.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "3" = True Then
+            ElseIf TextBox87.Text = "3" Then
                PictureBox3.Left = 2 : PictureBox3.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "4" = True Then
+            ElseIf TextBox87.Text = "4" Then
                PictureBox4.Left = 2 : PictureBox4.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "5" = True Then
+            ElseIf TextBox87.Text = "5" Then
                PictureBox5.Left = 2 : PictureBox5.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "6" = True Then
+            ElseIf TextBox87.Text = "6" Then
                PictureBox6.Left = 2 : PictureBox6.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "7" = True Then
+            ElseIf TextBox87.Text = "7" Then
                PictureBox7.Left = 2 : PictureBox7.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "8" = True Then
+            ElseIf TextBox87.Text = "8" Then
                PictureBox8.Left = 2 : PictureBox8.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "9" = True Then
+            ElseIf TextBox87.Text = "9" Then
                PictureBox9.Left = 2 : PictureBox9.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "10" = True Then
+            ElseIf TextBox87.Text = "10" Then
                PictureBox10.Left = 2 : PictureBox10.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "11" = True Then
+            ElseIf TextBox87.Text = "11" Then
                PictureBox11.Left = 2 : PictureBox11.Top = CInt(LocalY2)
-            ElseIf TextBox87.Text = "12" = True Then
+            ElseIf TextBox87.Text = "12" Then
                PictureBox12.Left = 2 : PictureBox12.Top = CInt(LocalY2)
             End If
 
-            If TextBox90.Text = "1" = True Then
+            If TextBox90.Text = "1" Then
                PictureBox1.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox1.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "2" = True Then
+            ElseIf TextBox90.Text = "2" Then
                PictureBox2.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox2.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "3" = True Then
+            ElseIf TextBox90.Text = "3" Then
                PictureBox3.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox3.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "4" = True Then
+            ElseIf TextBox90.Text = "4" Then
                PictureBox4.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox4.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "5" = True Then
+            ElseIf TextBox90.Text = "5" Then
                PictureBox5.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox5.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "6" = True Then
+            ElseIf TextBox90.Text = "6" Then
                PictureBox6.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox6.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "7" = True Then
+            ElseIf TextBox90.Text = "7" Then
                PictureBox7.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox7.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "8" = True Then
+            ElseIf TextBox90.Text = "8" Then
                PictureBox8.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox8.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "9" = True Then
+            ElseIf TextBox90.Text = "9" Then
                PictureBox9.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox9.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "10" = True Then
+            ElseIf TextBox90.Text = "10" Then
                PictureBox10.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox10.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "11" = True Then
+            ElseIf TextBox90.Text = "11" Then
                PictureBox11.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox11.Top = CInt(LocalY2)
-            ElseIf TextBox90.Text = "12" = True Then
+            ElseIf TextBox90.Text = "12" Then
                PictureBox12.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox12.Top = CInt(LocalY2)
             End If
          End If
@@ -226,55 +224,55 @@ Partial Public Class Form1
          ' Fourth row, with TextBox92 on the left and TextBox91 on the right; these are used only
          ' when h is 4 or more.
          If h >= 4 Then
-            If TextBox92.Text = "1" = True Then
+            If TextBox92.Text = "1" Then
                PictureBox1.Left = 2 : PictureBox1.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "2" = True Then
+            ElseIf TextBox92.Text = "2" Then
                PictureBox2.Left = 2 : PictureBox2.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "3" = True Then
+            ElseIf TextBox92.Text = "3" Then
                PictureBox3.Left = 2 : PictureBox3.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "4" = True Then
+            ElseIf TextBox92.Text = "4" Then
                PictureBox4.Left = 2 : PictureBox4.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "5" = True Then
+            ElseIf TextBox92.Text = "5" Then
                PictureBox5.Left = 2 : PictureBox5.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "6" = True Then
+            ElseIf TextBox92.Text = "6" Then
                PictureBox6.Left = 2 : PictureBox6.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "7" = True Then
+            ElseIf TextBox92.Text = "7" Then
                PictureBox7.Left = 2 : PictureBox7.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "8" = True Then
+            ElseIf TextBox92.Text = "8" Then
                PictureBox8.Left = 2 : PictureBox8.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "9" = True Then
+            ElseIf TextBox92.Text = "9" Then
                PictureBox9.Left = 2 : PictureBox9.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "10" = True Then
+            ElseIf TextBox92.Text = "10" Then
                PictureBox10.Left = 2 : PictureBox10.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "11" = True Then
+            ElseIf TextBox92.Text = "11" Then
                PictureBox11.Left = 2 : PictureBox11.Top = CInt(LocalY3)
-            ElseIf TextBox92.Text = "12" = True Then
+            ElseIf TextBox92.Text = "12" Then
                PictureBox12.Left = 2 : PictureBox12.Top = CInt(LocalY3)
             End If
 
-            If TextBox91.Text = "1" = True Then
+            If TextBox91.Text = "1" Then
                PictureBox1.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox1.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "2" = True Then
+            ElseIf TextBox91.Text = "2" Then
                PictureBox2.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox2.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "3" = True Then
+            ElseIf TextBox91.Text = "3" Then
                PictureBox3.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox3.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "4" = True Then
+            ElseIf TextBox91.Text = "4" Then
                PictureBox4.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox4.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "5" = True Then
+            ElseIf TextBox91.Text = "5" Then
                PictureBox5.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox5.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "6" = True Then
+            ElseIf TextBox91.Text = "6" Then
                PictureBox6.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox6.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "7" = True Then
+            ElseIf TextBox91.Text = "7" Then
                PictureBox7.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox7.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "8" = True Then
+            ElseIf TextBox91.Text = "8" Then
                PictureBox8.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox8.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "9" = True Then
+            ElseIf TextBox91.Text = "9" Then
                PictureBox9.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox9.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "10" = True Then
+            ElseIf TextBox91.Text = "10" Then
                PictureBox10.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox10.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "11" = True Then
+            ElseIf TextBox91.Text = "11" Then
                PictureBox11.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox11.Top = CInt(LocalY3)
-            ElseIf TextBox91.Text = "12" = True Then
+            ElseIf TextBox91.Text = "12" Then
                PictureBox12.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox12.Top = CInt(LocalY3)
             End If
          End If
@@ -282,55 +280,55 @@ Partial Public Class Form1
          ' Fifth row, with TextBox94 on the left and TextBox93 on the right; these are used only
          ' when h is 5 or more.
          If h >= 5 Then
-            If TextBox94.Text = "1" = True Then
+            If TextBox94.Text = "1" Then
                PictureBox1.Left = 2 : PictureBox1.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "2" = True Then
+            ElseIf TextBox94.Text = "2" Then
                PictureBox2.Left = 2 : PictureBox2.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "3" = True Then
+            ElseIf TextBox94.Text = "3" Then
                PictureBox3.Left = 2 : PictureBox3.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "4" = True Then
+            ElseIf TextBox94.Text = "4" Then
                PictureBox4.Left = 2 : PictureBox4.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "5" = True Then
+            ElseIf TextBox94.Text = "5" Then
                PictureBox5.Left = 2 : PictureBox5.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "6" = True Then
+            ElseIf TextBox94.Text = "6" Then
                PictureBox6.Left = 2 : PictureBox6.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "7" = True Then
+            ElseIf TextBox94.Text = "7" Then
                PictureBox7.Left = 2 : PictureBox7.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "8" = True Then
+            ElseIf TextBox94.Text = "8" Then
                PictureBox8.Left = 2 : PictureBox8.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "9" = True Then
+            ElseIf TextBox94.Text = "9" Then
                PictureBox9.Left = 2 : PictureBox9.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "10" = True Then
+            ElseIf TextBox94.Text = "10" Then
                PictureBox10.Left = 2 : PictureBox10.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "11" = True Then
+            ElseIf TextBox94.Text = "11" Then
                PictureBox11.Left = 2 : PictureBox11.Top = CInt(LocalY4)
-            ElseIf TextBox94.Text = "12" = True Then
+            ElseIf TextBox94.Text = "12" Then
                PictureBox12.Left = 2 : PictureBox12.Top = CInt(LocalY4)
             End If
 
-            If TextBox93.Text = "1" = True Then
+            If TextBox93.Text = "1" Then
                PictureBox1.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox1.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "2" = True Then
+            ElseIf TextBox93.Text = "2" Then
                PictureBox2.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox2.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "3" = True Then
+            ElseIf TextBox93.Text = "3" Then
                PictureBox3.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox3.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "4" = True Then
+            ElseIf TextBox93.Text = "4" Then
                PictureBox4.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox4.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "5" = True Then
+            ElseIf TextBox93.Text = "5" Then
                PictureBox5.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox5.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "6" = True Then
+            ElseIf TextBox93.Text = "6" Then
                PictureBox6.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox6.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "7" = True Then
+            ElseIf TextBox93.Text = "7" Then
                PictureBox7.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox7.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "8" = True Then
+            ElseIf TextBox93.Text = "8" Then
                PictureBox8.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox8.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "9" = True Then
+            ElseIf TextBox93.Text = "9" Then
                PictureBox9.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox9.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "10" = True Then
+            ElseIf TextBox93.Text = "10" Then
                PictureBox10.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox10.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "11" = True Then
+            ElseIf TextBox93.Text = "11" Then
                PictureBox11.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox11.Top = CInt(LocalY4)
-            ElseIf TextBox93.Text = "12" = True Then
+            ElseIf TextBox93.Text = "12" Then
                PictureBox12.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox12.Top = CInt(LocalY4)
             End If
          End If
@@ -338,55 +336,55 @@ Partial Public Class Form1
          ' Sixth row, with TextBox96 on the left and TextBox95 on the right. Since h is clamped to
          ' at most 6, this test is the same as h >= 6.
          If h = 6 Then
-            If TextBox96.Text = "1" = True Then
+            If TextBox96.Text = "1" Then
                PictureBox1.Left = 2 : PictureBox1.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "2" = True Then
+            ElseIf TextBox96.Text = "2" Then
                PictureBox2.Left = 2 : PictureBox2.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "3" = True Then
+            ElseIf TextBox96.Text = "3" Then
                PictureBox3.Left = 2 : PictureBox3.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "4" = True Then
+            ElseIf TextBox96.Text = "4" Then
                PictureBox4.Left = 2 : PictureBox4.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "5" = True Then
+            ElseIf TextBox96.Text = "5" Then
                PictureBox5.Left = 2 : PictureBox5.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "6" = True Then
+            ElseIf TextBox96.Text = "6" Then
                PictureBox6.Left = 2 : PictureBox6.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "7" = True Then
+            ElseIf TextBox96.Text = "7" Then
                PictureBox7.Left = 2 : PictureBox7.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "8" = True Then
+            ElseIf TextBox96.Text = "8" Then
                PictureBox8.Left = 2 : PictureBox8.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "9" = True Then
+            ElseIf TextBox96.Text = "9" Then
                PictureBox9.Left = 2 : PictureBox9.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "10" = True Then
+            ElseIf TextBox96.Text = "10" Then
                PictureBox10.Left = 2 : PictureBox10.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "11" = True Then
+            ElseIf TextBox96.Text = "11" Then
                PictureBox11.Left = 2 : PictureBox11.Top = CInt(LocalY5)
-            ElseIf TextBox96.Text = "12" = True Then
+            ElseIf TextBox96.Text = "12" Then
                PictureBox12.Left = 2 : PictureBox12.Top = CInt(LocalY5)
             End If
 
-            If TextBox95.Text = "1" = True Then
+            If TextBox95.Text = "1" Then
                PictureBox1.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox1.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "2" = True Then
+            ElseIf TextBox95.Text = "2" Then
                PictureBox2.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox2.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "3" = True Then
+            ElseIf TextBox95.Text = "3" Then
                PictureBox3.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox3.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "4" = True Then
+            ElseIf TextBox95.Text = "4" Then
                PictureBox4.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox4.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "5" = True Then
+            ElseIf TextBox95.Text = "5" Then
                PictureBox5.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox5.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "6" = True Then
+            ElseIf TextBox95.Text = "6" Then
                PictureBox6.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox6.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "7" = True Then
+            ElseIf TextBox95.Text = "7" Then
                PictureBox7.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox7.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "8" = True Then
+            ElseIf TextBox95.Text = "8" Then
                PictureBox8.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox8.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "9" = True Then
+            ElseIf TextBox95.Text = "9" Then
                PictureBox9.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox9.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "10" = True Then
+            ElseIf TextBox95.Text = "10" Then
                PictureBox10.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox10.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "11" = True Then
+            ElseIf TextBox95.Text = "11" Then
                PictureBox11.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox11.Top = CInt(LocalY5)
-            ElseIf TextBox95.Text = "12" = True Then
+            ElseIf TextBox95.Text = "12" Then
                PictureBox12.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox12.Top = CInt(LocalY5)
             End If
          End If
