@@ -42,7 +42,7 @@ Partial Public Class Form1
          ' out of view. This step must come before the slot blocks, which only overwrite Left and
          ' Top for the panels they pick. If it ran after them, it would hide the chosen panels as
          ' well.
-         PictureBox1.Top = (-500) : PictureBox2.Top = (-500) : PictureBox3.Top = (-500) : PictureBox4.Top = (-500) : PictureBox5.Top = (-500) : PictureBox6.Top = (-500) : PictureBox7.Top = (-500) : PictureBox8.Top = (-500) : PictureBox9.Top = (-500) : PictureBox10.Top = (-500) : PictureBox11.Top = (-500) : PictureBox12.Top = (-500)
+         PictureBox1.Top = -500 : PictureBox2.Top = -500 : PictureBox3.Top = -500 : PictureBox4.Top = -500 : PictureBox5.Top = -500 : PictureBox6.Top = -500 : PictureBox7.Top = -500 : PictureBox8.Top = -500 : PictureBox9.Top = -500 : PictureBox10.Top = -500 : PictureBox11.Top = -500 : PictureBox12.Top = -500
 
          ' Every panel gets the same height, whether or not a slot names it. CInt rounds the
          ' Single half to even, so 114.5 becomes 114 and 115.5 becomes 116.
