@@ -23,15 +23,11 @@ Partial Public Class Form1
          ' The grid top is 8 pixels below Button2's bottom edge, in form coordinates.
          LocalY = Button2.Top + Button2.Height + 8
          ' Row height is the space from LocalY down to the form's outer height, less 28 and 8,
-         ' divided over h rows, with 2 taken off each row for the gap. Example: Height 600 and
-         ' LocalY 100 with h = 4 give (600 - 100 - 36) / 4 - 2 = 114. Me.Height is the whole
-         ' window's height, not ClientSize.height.
+         ' divided over h rows, with 2 taken off each row for the gap.
          LocalSpace = CSng((Me.Height - LocalY - 28 - 8) / h - 2)
 
          Dim LocalY1 As Single, LocalY2 As Single, LocalY3 As Single, LocalY4 As Single, LocalY5 As Single
-         ' Each row starts one row height plus 2 below the one above it. With LocalY 100 and
-         ' LocalSpace 114, the tops are 216, 332, 448, 564 and 680. All five are computed even
-         ' when h is smaller; only the rows that h allows are used.
+         ' Each row starts one row height plus 2 below the one above it.
          LocalY1 = LocalSpace + LocalY + 2
          LocalY2 = LocalSpace + LocalY1 + 2
          LocalY3 = LocalSpace + LocalY2 + 2
@@ -39,13 +35,10 @@ Partial Public Class Form1
          LocalY5 = LocalSpace + LocalY4 + 2
 
          ' Every panel is first moved to Top -500, so any panel that no active slot names stays
-         ' out of view. This step must come before the slot blocks, which only overwrite Left and
-         ' Top for the panels they pick. If it ran after them, it would hide the chosen panels as
-         ' well.
+         ' out of view.
          PictureBox1.Top = -500 : PictureBox2.Top = -500 : PictureBox3.Top = -500 : PictureBox4.Top = -500 : PictureBox5.Top = -500 : PictureBox6.Top = -500 : PictureBox7.Top = -500 : PictureBox8.Top = -500 : PictureBox9.Top = -500 : PictureBox10.Top = -500 : PictureBox11.Top = -500 : PictureBox12.Top = -500
 
-         ' Every panel gets the same height, whether or not a slot names it. CInt rounds the
-         ' Single half to even, so 114.5 becomes 114 and 115.5 becomes 116.
+         ' Every panel gets the same height, whether or not a slot names it.
          PictureBox1.Height = CInt(LocalSpace) : PictureBox2.Height = CInt(LocalSpace) : PictureBox3.Height = CInt(LocalSpace) : PictureBox4.Height = CInt(LocalSpace) : PictureBox5.Height = CInt(LocalSpace) : PictureBox6.Height = CInt(LocalSpace)
          PictureBox7.Height = CInt(LocalSpace) : PictureBox8.Height = CInt(LocalSpace) : PictureBox9.Height = CInt(LocalSpace) : PictureBox10.Height = CInt(LocalSpace) : PictureBox11.Height = CInt(LocalSpace) : PictureBox12.Height = CInt(LocalSpace)
 
@@ -80,8 +73,7 @@ Partial Public Class Form1
 
          ' The blocks run in the order 85, 86, 88, 89, 87, 90, 92, 91, 94, 93, 96, 95, which is
          ' not grid order. If the same panel number is typed into two boxes, the block that runs
-         ' later decides where that panel ends up, and the earlier slot stays empty. For example,
-         ' "3" in both TextBox85 and TextBox88 leaves PictureBox3 at the top of the right column.
+         ' later decides where that panel ends up, and the earlier slot stays empty.
          If TextBox86.Text = "1" Then
             PictureBox1.Left = 2 : PictureBox1.Top = CInt(LocalY1)
          ElseIf TextBox86.Text = "2" Then
@@ -108,9 +100,7 @@ Partial Public Class Form1
             PictureBox12.Left = 2 : PictureBox12.Top = CInt(LocalY1)
          End If
 
-         ' The right column's x is half of the form's width less 16, plus 2. Width 816 gives 402.
-         ' Width 817 gives 402.5, which CInt rounds to even, giving 402. Only Left, Top and Height
-         ' are set here; panel widths are left as they are.
+         ' The right column's x is half of the form's width less 16, plus 2.
          If TextBox88.Text = "1" Then
             PictureBox1.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox1.Top = CInt(LocalY)
          ElseIf TextBox88.Text = "2" Then
@@ -137,8 +127,7 @@ Partial Public Class Form1
             PictureBox12.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox12.Top = CInt(LocalY)
          End If
 
-         ' Second row, right column. It runs after the top-right block, so a number repeated in
-         ' TextBox88 ends up here.
+         ' Second row, right column.
          If TextBox89.Text = "1" Then
             PictureBox1.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox1.Top = CInt(LocalY1)
          ElseIf TextBox89.Text = "2" Then
@@ -165,8 +154,7 @@ Partial Public Class Form1
             PictureBox12.Left = CInt((Me.Width - 16) / 2 + 2) : PictureBox12.Top = CInt(LocalY1)
          End If
 
-         ' Third row, with TextBox87 on the left and TextBox90 on the right. Boxes for rows past h
-         ' are not read at all, so a panel named only there stays at Top -500.
+         ' Third row, with TextBox87 on the left and TextBox90 on the right.
          If h >= 3 Then
             If TextBox87.Text = "1" Then
                PictureBox1.Left = 2 : PictureBox1.Top = CInt(LocalY2)
@@ -333,8 +321,7 @@ Partial Public Class Form1
             End If
          End If
 
-         ' Sixth row, with TextBox96 on the left and TextBox95 on the right. Since h is clamped to
-         ' at most 6, this test is the same as h >= 6.
+         ' Sixth row, with TextBox96 on the left and TextBox95 on the right.
          If h = 6 Then
             If TextBox96.Text = "1" Then
                PictureBox1.Left = 2 : PictureBox1.Top = CInt(LocalY5)
