@@ -146,7 +146,7 @@ Partial Public Class Form1
                    Path.GetExtension(D.FileName) = ".jpg" Or _
                    Path.GetExtension(D.FileName) = ".gif" Or _
                    Path.GetExtension(D.FileName) = ".tif" Then
-                    sImgFile = (D.FileName)
+                    sImgFile = D.FileName
                 Else
                     MsgBox("BPM,JPGを指定ください。", MsgBoxStyle.OkOnly, "注意")
                     Exit Sub
@@ -155,7 +155,7 @@ Partial Public Class Form1
                 Exit Sub
             End If
 
-            sImgFile = (.FileName)
+            sImgFile = .FileName
             If .FileName = "" Then
                 Exit Sub
             End If
@@ -302,7 +302,7 @@ L0:
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Last.ini goes to the current directory, and the save dialog here sets RestoreDirectory
         ' so it does not leave that directory moved.
-        DataSave("STATUS", System.Environment.CurrentDirectory.ToString & "\" & "Last.ini")
+        DataSave("STATUS", System.Environment.CurrentDirectory & "\" & "Last.ini")
     End Sub
 
 #End Region
