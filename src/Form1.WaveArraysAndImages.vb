@@ -256,11 +256,9 @@ L0:
 
     Public Sub AraCapturetoImage(ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer)
         Try
-            Dim rc As Rectangle
-            rc = New Rectangle(x, y, w, h)
             ' CapImage is kept so that SaveImage can later write the same picture that was put on
             ' the clipboard.
-            CapImage = CapterImage(rc)
+            CapImage = CapterImage(New Rectangle(x, y, w, h))
             My.Computer.Clipboard.SetImage(CapImage)
         Catch ex As Exception
             ' A bare Throw passes the exception on to the caller with its stack trace kept.
@@ -270,11 +268,9 @@ L0:
 
     Public Sub ImagePrint(ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer)
         Try
-            Dim rc As Rectangle
-            rc = New Rectangle(x, y, w, h)
             ' This does the same as AraCapturetoImage, capturing to the clipboard, not to a
             ' printer.
-            CapImage = CapterImage(rc)
+            CapImage = CapterImage(New Rectangle(x, y, w, h))
             My.Computer.Clipboard.SetImage(CapImage)
         Catch ex As Exception
             Throw
