@@ -11,9 +11,6 @@ Partial Public Class Form1
     'Matrix Basicで書いたテストプログラムの移植時に使用するもの
     'NoOfDataOfOneWave を１波長の分解能nを16&512にし その４倍の値の数で数値区切り位置をセットする。
     Private nnx As Integer = 15 : Private NoOfDataOfOneWave As Double = 128.0
-    ''' <summary>
-    ''' A bound of 32768 gives 32769 elements, indices 0 to 32768.
-    ''' </summary>
     Private XXX(32768) As Double, XXY(32768) As Double, XEXT(32768) As Double, XF(32768) As Double
     Private XX(32768) As Double, XCR(32768) As Double, XIP(32768) As Double, XOP(32768) As Double, XTB(32768) As Double, BTX(32768) As Double, XDO(32768) As Double
     Private XCO(32768) As Double, XCI(32768) As Double, XDI(32768) As Double
@@ -32,10 +29,6 @@ Partial Public Class Form1
     Private iCurveOneLamda As Double = 32  '一波長の中の32ポイントをXXY()にとっている。
     'イメージ画面Pic1～Pic12の (Max-Min)/2の値を格納している
     Private NPXX(iCurveDotNumber) As Double : Private PPXX(iCurveDotNumber) As Double
-    ''' <summary>
-    ''' These arrays are sized from iCurveDotNumber's initial value of 64, giving 65 elements, and
-    ''' changing iCurveDotNumber later does not resize them.
-    ''' </summary>
     Private NPXCR(iCurveDotNumber) As Double : Private PPXCR(iCurveDotNumber) As Double
     Private NPXOP(iCurveDotNumber) As Double : Private PPXOP(iCurveDotNumber) As Double
     Private NPXIP(iCurveDotNumber) As Double : Private PPXIP(iCurveDotNumber) As Double
@@ -101,10 +94,6 @@ Partial Public Class Form1
     'Image Captureing function
     Private sSelectedImage As String = "10"   'sSelectedImage = "10" :画面全体
     Private isFocedGraphBackColor As Boolean = False        'グラフ背景を放電色に固定
-    ''' <summary>
-    ''' This is read once when the form is created and leaves out the taskbar area of the primary
-    ''' screen.
-    ''' </summary>
     Private workingRectangle As Rectangle = Screen.PrimaryScreen.WorkingArea
 #End Region
 
@@ -123,8 +112,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub SaveImage()
-        ' Any error from the dialog or from Save, including CapImage still being Nothing before
-        ' any capture, jumps to L0 and shows a message box.
         On Error GoTo L0
         Dim sImgFile As String
         Dim D As SaveFileDialog = SaveFileDialog1
@@ -133,15 +120,11 @@ Partial Public Class Form1
             .RestoreDirectory = True
             '既存のファイル名を指定された時は警告を行う
             .OverwritePrompt = True
-            ' RestoreDirectory, set above, puts the process's current directory back after the
-            ' dialog closes.
             .Title = "ﾌｧｲﾙを名を付け画像保存"
             .Filter = "BMP(*.bmp)|*.bmp|JPG(*.jpg)|*.jpg|GIF(*.gif)|*.gif|TIF(*.tif)|*.tif"
             .FilterIndex = 1
 
             If .ShowDialog = System.Windows.Forms.DialogResult.OK Then
-                ' The comparison is case-sensitive, so a name typed as ".BMP" or ".Jpg" is refused
-                ' here.
                 If Path.GetExtension(D.FileName) = ".bmp" Or _
                    Path.GetExtension(D.FileName) = ".jpg" Or _
                    Path.GetExtension(D.FileName) = ".gif" Or _
@@ -177,7 +160,6 @@ Partial Public Class Form1
                 CapImage.Save(sImgFile, System.Drawing.Imaging.ImageFormat.Tiff)
             End If
         End With
-        ' Normal completion leaves here, so L0 runs only after an error.
         Exit Sub
 
 L0:
@@ -238,19 +220,16 @@ L0:
 #Region "画像のコピー処理が含まれます"
     '画像のコピー処理が含まれます
     Private Function CapterImage(ByVal rc As Rectangle) As Image
-        ' A zero or negative width or height makes the Bitmap constructor throw.
         Dim bmp As New Bitmap(rc.Width, rc.Height)
         '取り込まれる場所の画像を取り込む
         Dim g As Graphics = Graphics.FromImage(bmp)
-        ' The rectangle is in screen coordinates and is copied to the bitmap origin; for example
-        ' (100, 50, 300, 200) gives a 300x200 image of the screen area starting at (100, 50).
+        ' The rectangle is in screen coordinates and is copied to the bitmap origin.
         g.CopyFromScreen(rc.X, rc.Y, 0, 0, rc.Size)
         g.Dispose()
         Return bmp
     End Function
 
     Private Function CapterImage() As Image
-        ' My.Computer.Screen is the primary screen, so other monitors are not captured.
         Return CapterImage(My.Computer.Screen.Bounds)
     End Function
 
@@ -261,7 +240,6 @@ L0:
             CapImage = CapterImage(New Rectangle(x, y, w, h))
             My.Computer.Clipboard.SetImage(CapImage)
         Catch ex As Exception
-            ' A bare Throw passes the exception on to the caller with its stack trace kept.
             Throw
         End Try
     End Sub
@@ -287,8 +265,6 @@ L0:
 
     Private Sub Form1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-            ' DragDrop is raised only when the effect is not None, so DragDrop always receives a
-            ' file list.
             e.Effect = DragDropEffects.All
         Else
             e.Effect = DragDropEffects.None
@@ -296,8 +272,6 @@ L0:
     End Sub
 
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Last.ini goes to the current directory, and the save dialog here sets RestoreDirectory
-        ' so it does not leave that directory moved.
         DataSave("STATUS", System.Environment.CurrentDirectory & "\" & "Last.ini")
     End Sub
 
