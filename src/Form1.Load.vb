@@ -398,10 +398,10 @@ Partial Public Class Form1
         Call DataOpen("STATUS", Environment.CurrentDirectory.ToString + "\Last.ini")
         ' If none of these radio buttons is checked after the settings are read, RadioButton1 is
         ' used as the default.
-        If (RadioButton1.Checked Or RadioButton2.Checked Or RadioButton3.Checked Or RadioButton4.Checked _
+        If Not (RadioButton1.Checked Or RadioButton2.Checked Or RadioButton3.Checked Or RadioButton4.Checked _
             Or RadioButton5.Checked Or RadioButton10.Checked Or RadioButton11.Checked Or RadioButton12.Checked _
             Or RadioButton13.Checked Or RadioButton14.Checked Or RadioButton15.Checked Or RadioButton16.Checked _
-            Or RadioButton22.Checked Or RadioButton33.Checked) = False Then
+            Or RadioButton22.Checked Or RadioButton33.Checked) Then
             RadioButton1.Checked = True
         End If
         CheckBox2.Checked = True
@@ -412,7 +412,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If bStartUpFlg = True Then Exit Sub
+        If bStartUpFlg Then Exit Sub
         ' Clears bLoaded2Kdata and sets Old_Max_XX back to 1 before every recompute, so
         ' CalcAndDisp does not start from values left by an earlier run.
         bLoaded2Kdata = False : Old_Max_XX = 1
@@ -425,11 +425,11 @@ Partial Public Class Form1
         ' Indices below 5 are transmit-side waves and above 5 are receive-side waves. Index 5
         ' (Out.Couplant) is accepted when either bXmitDataCalclated or bRcvDataAvalable is set.
         If ListBox1.SelectedIndex > 5 Then
-            If bRcvDataCalclated = False Then Exit Sub
+            If Not bRcvDataCalclated Then Exit Sub
         ElseIf ListBox1.SelectedIndex < 5 Then
-            If bXmitDataCalclated = False Then Exit Sub
+            If Not bXmitDataCalclated Then Exit Sub
         Else
-            If (bXmitDataCalclated Or bRcvDataAvalable) = False Then Exit Sub
+            If Not (bXmitDataCalclated Or bRcvDataAvalable) Then Exit Sub
         End If
         idx = 7
         ' Val returns 0 for empty or non-numeric text. That makes N zero, so nothing is computed.
