@@ -2,11 +2,9 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim currentProcess As System.Diagnostics.Process
-        currentProcess = System.Diagnostics.Process.GetCurrentProcess()
         ' GetProcessesByName also returns the current process, so a count above 1 means another
         ' process with the same name is already running.
-        If System.Diagnostics.Process.GetProcessesByName(currentProcess.ProcessName).Length > 1 Then
+        If System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess().ProcessName).Length > 1 Then
             ' Only Cancel stops; OK continues loading a second instance. End stops the process at
             ' once, without the usual form closing events.
             If MsgBox("既に起動しています。" + vbCr + "このまま続けますか？Yes" + vbCr + "中止しますか？Cancel", MsgBoxStyle.OkCancel, "選択") = MsgBoxResult.Cancel Then
@@ -395,7 +393,7 @@ Partial Public Class Form1
         Me.Text = Me.Text + "  (C)Fabrikam Corporation"
         ' Environment.CurrentDirectory is the working directory at launch, which need not be the
         ' executable's folder. A different shortcut or start location reads a different Last.ini.
-        Call DataOpen("STATUS", Environment.CurrentDirectory.ToString + "\Last.ini")
+        Call DataOpen("STATUS", Environment.CurrentDirectory + "\Last.ini")
         ' If none of these radio buttons is checked after the settings are read, RadioButton1 is
         ' used as the default.
         If Not (RadioButton1.Checked Or RadioButton2.Checked Or RadioButton3.Checked Or RadioButton4.Checked _
@@ -440,7 +438,7 @@ Partial Public Class Form1
             ' 2^(idx+1) is the smallest power of two not below N. For example, 500 samples per
             ' wave times 15 repeats gives N = 7500; the loop stops at idx 12 (4096), so FFTNum is
             ' 8192.
-            If (2 ^ idx) < CInt(NoOfDataOfOneWave * nRep) Then
+            If 2 ^ idx < CInt(NoOfDataOfOneWave * nRep) Then
                 Exit Do
             End If
             idx = idx - 1
