@@ -2,11 +2,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' GetProcessesByName also returns the current process, so a count above 1 means another
-        ' process with the same name is already running.
         If System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess().ProcessName).Length > 1 Then
-            ' Only Cancel stops; OK continues loading a second instance. End stops the process at
-            ' once, without the usual form closing events.
             If MsgBox("既に起動しています。" + vbCr + "このまま続けますか？Yes" + vbCr + "中止しますか？Cancel", MsgBoxStyle.OkCancel, "選択") = MsgBoxResult.Cancel Then
                 End
             End If
@@ -19,8 +15,6 @@ Partial Public Class Form1
         Label27.BackColor = Color.FromArgb(&HFA, &HE6, &HE6)
         Label29.BackColor = Color.FromArgb(&HFA, &HE6, &HE6)
         Label28.BackColor = Color.LightCyan
-        ' A negative Top moves a control above the client area. It is hidden from view but keeps
-        ' its Enabled and Checked state, unlike Visible = False.
         Button1.Top = -100
         Button4.Top = -100
         CheckBox3.Top = -100
@@ -281,8 +275,7 @@ Partial Public Class Form1
         ListBox5.Items.Add("End:,")
         ListBox5.Hide()
         ' Entries read "name : velocity m/S impedance MRayls". Lines made of dashes are group
-        ' headings and Above/Bellow come first. Impedance is density times velocity: water at 1000
-        ' kg/m³ and 1480 m/s gives 1.48 MRayls.
+        ' headings and Above/Bellow come first.
         ListBox3.Items.Clear()
         ListBox3.Items.Add("Above  :Same as above")
         ListBox3.Items.Add("Bellow :Same as Bellow")
@@ -391,8 +384,6 @@ Partial Public Class Form1
         Next
         Call FormSizePosAdjust(150)
         Me.Text = Me.Text + "  (C)Fabrikam Corporation"
-        ' Environment.CurrentDirectory is the working directory at launch, which need not be the
-        ' executable's folder. A different shortcut or start location reads a different Last.ini.
         Call DataOpen("STATUS", Environment.CurrentDirectory + "\Last.ini")
         ' If none of these radio buttons is checked after the settings are read, RadioButton1 is
         ' used as the default.
@@ -430,14 +421,11 @@ Partial Public Class Form1
             If Not (bXmitDataCalclated Or bRcvDataAvalable) Then Exit Sub
         End If
         idx = 7
-        ' Val returns 0 for empty or non-numeric text. That makes N zero, so nothing is computed.
         nRep = Val(TextBox15.Text)
         idx = 16
         Do
             ' Finds the largest idx from 16 down to 5 with 2^idx below the sample count N, so
-            ' 2^(idx+1) is the smallest power of two not below N. For example, 500 samples per
-            ' wave times 15 repeats gives N = 7500; the loop stops at idx 12 (4096), so FFTNum is
-            ' 8192.
+            ' 2^(idx+1) is the smallest power of two not below N.
             If 2 ^ idx < CInt(NoOfDataOfOneWave * nRep) Then
                 Exit Do
             End If
