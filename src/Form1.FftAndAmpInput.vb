@@ -208,12 +208,12 @@ Partial Public Class Form1
                 d3 = (max - min) / 4
                 f = d1
                 If d3 >= 0 Then
-                    Do While (f) <= d2
+                    Do While f <= d2
                         g.Line(0, f, N, f, Color.LightGray, 1)
                         f = f + d3
                     Loop
                 Else
-                    Do While (f) >= d2
+                    Do While f >= d2
                         g.Line(0, f, N, f, Color.LightGray, 1)
                         f = f + d3
                     Loop
@@ -230,7 +230,7 @@ Partial Public Class Form1
             If Type = "LINE" Then
                 g.PutAPoint(0.0, x(0), cl, 1)
                 For i = 0 To N - 2
-                    g.Line(i, x(i), i + 1, x((i + 1)), cl, 1)
+                    g.Line(i, x(i), i + 1, x(i + 1), cl, 1)
                 Next i
             Else
                 For i = 0 To N - 1
@@ -255,7 +255,7 @@ Partial Public Class Form1
             g.Drawtext("fo", M, 0.0!, Color.Green, 12, "TC", 0, 3)
             ' Draws the "0" label only when harmonics are more than 14 pixels apart, so it does
             ' not overlap "fo".
-            If (pic.Width / N * M > 14) Then g.Drawtext("0", -5.0!, 0.0!, Color.Green, 12, "TC", 0, 3)
+            If pic.Width / N * M > 14 Then g.Drawtext("0", -5.0!, 0.0!, Color.Green, 12, "TC", 0, 3)
             For i = 0 To N Step sa
                 ' fo and 0 are drawn separately, so only harmonics above M are labelled here.
                 If i Mod M = 0 And i > M Then
@@ -489,11 +489,11 @@ Partial Public Class Form1
             Call calcAbs(XFx, XFy, XFsp, CInt(N / 2))
             Dim FFTe As Integer
             FFTe = FFTrange * 1
-            If (CheckBox25.Checked) And (CheckBox26.Checked) Then
+            If CheckBox25.Checked And CheckBox26.Checked Then
                 Call CalcFilter("GAUSS", XFx, XFy, XFx2, XFy2, Val(TextBox54.Text), Val(TextBox53.Text), N, NoOfDataOfOneWave, 0)
-            ElseIf (CheckBox25.Checked) Then
+            ElseIf CheckBox25.Checked Then
                 Call CalcFilter("GAUSS", XFx, XFy, XFx2, XFy2, 00, Val(TextBox53.Text), N, NoOfDataOfOneWave, 0)
-            ElseIf (CheckBox26.Checked) Then
+            ElseIf CheckBox26.Checked Then
                 Call CalcFilter("GAUSS", XFx, XFy, XFx2, XFy2, Val(TextBox54.Text), 100, N, NoOfDataOfOneWave, 0)
             End If
             ' The inverse transform (direction 1) returns to the time domain. Only the real part
@@ -619,7 +619,7 @@ LLL:
         ' An all-zero signal has no range to scale, so nothing is drawn.
         If Max = 0 And Min = 0 Then
         Else
-            Call Functions1.DrawData(PictureBox10, X, CInt(0), CInt(NoOfDataOfOneWave * DataWaves) - 1, CInt(NoOfDataOfOneWave), cForeColor, Max, Min, GraphTitleTxt, 0, LargeScalePitch, Color.LightGray)
+            Call Functions1.DrawData(PictureBox10, X, 0, CInt(NoOfDataOfOneWave * DataWaves) - 1, CInt(NoOfDataOfOneWave), cForeColor, Max, Min, GraphTitleTxt, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
 
