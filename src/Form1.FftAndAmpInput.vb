@@ -452,16 +452,16 @@ Partial Public Class Form1
         End If
         '   最大音圧最小音圧を固定値とする
         If CheckBox47.Checked Then
-            Dim MAXMIN_VALUE, min As Double
-            Call Functions1.calcMaxMin(XAI, CInt(NoOfDataOfOneWave * DataWaves), MAXMIN_VALUE, min)
-            MAXMIN_VALUE = MAXMIN_VALUE * Val(TextBox83.Text)
+            Dim max, min As Double
+            Call Functions1.calcMaxMin(XAI, CInt(NoOfDataOfOneWave * DataWaves), max, min)
+            max = max * Val(TextBox83.Text)
             ' Both clip limits are kept on their own side of zero, so the clip range always
             ' contains 0.
-            If MAXMIN_VALUE < 0 Then MAXMIN_VALUE = 0
+            If max < 0 Then max = 0
             min = min * Val(TextBox82.Text)
             If min > 0 Then min = 0
             For i = 0 To CInt(NoOfDataOfOneWave * DataWaves - 1)
-                If XAI(i) > MAXMIN_VALUE Then XAI(i) = MAXMIN_VALUE
+                If XAI(i) > max Then XAI(i) = max
                 If XAI(i) < min Then XAI(i) = min
             Next i
         End If
