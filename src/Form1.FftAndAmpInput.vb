@@ -45,8 +45,8 @@ Partial Public Class Form1
             If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox11, Pic11BackColor)
             End If
-            ' M = FFTN / NoOfDataOfOneWave is the bin index of the fundamental fo. Example: FFTN
-            ' 1024 at 64 samples per wave puts fo at bin 16. N shows FFTrange harmonics.
+            ' M = FFTN / NoOfDataOfOneWave is the bin index of the fundamental fo.
+            ' N shows FFTrange harmonics.
             Call DrawFFT(PictureBox11, FFT1sp, CInt(FFTrange * FFTN / NoOfDataOfOneWave), CInt(FFTN / NoOfDataOfOneWave), cForeColor, "LINE", Label, max, min, GraphTitleTxt)
         Else
             If Not CheckBox14.Checked Then
@@ -83,8 +83,8 @@ Partial Public Class Form1
         DataWaves = CInt(Val(TextBox15.Text))
 
         ' Finds the largest power of two below the sample count, then doubles it so FFTN covers
-        ' every sample. Example: 64 samples per wave times 10 waves is 640; 2^9 = 512 < 640, so
-        ' FFTN = 1024. The rest is zero padding.
+        ' every sample.
+        ' The rest is zero padding.
         For M = 16 To 5 Step -1
             If 2 ^ M < NoOfDataOfOneWave * DataWaves Then
                 Exit For
@@ -440,8 +440,7 @@ Partial Public Class Form1
             For i0 = 0 To CInt(Val(TextBox26.Text)) - 1
                 For i = 0 To CInt(NoOfDataOfOneWave * DataWaves) - 1
                     ' Adds TextBox26 copies of the signal. Copy i0 is delayed by 2*dd samples per
-                    ' step and scaled by (db*dr)^i0. Example: dd = 64 puts copy 1 at sample 128
-                    ' and copy 2 at 256.
+                    ' step and scaled by (db*dr)^i0.
                     ii = i - i0 * 2 * dd
                     If ii >= 0 Then
                         XXX(i) = XXX(i) + XAI(ii) * (db * dr) ^ i0
@@ -528,7 +527,7 @@ LLL:
             '       移動平均
             Dim NN0 As Integer
             Dim TypeName As String
-            ' NN0 is half the window in samples. Example: 0.5 waves at 64 samples gives 16.
+            ' NN0 is half the window in samples.
             NN0 = CInt(NoOfDataOfOneWave * Val(TextBox55.Text) / 2)
             TypeName = "RC"
             If RadioButton27.Checked Then
@@ -549,8 +548,7 @@ LLL:
     '
     Public Sub CalcRCfilter(ByVal RCfactor As Double, ByVal iOneWavelength As Integer, ByVal iWavelength As Integer, ByRef x() As Double, ByRef y() As Double)
         Dim K As Long
-        ' Smoothing factor alpha = RCfactor * 2π / samples per wave. Example: 1 at 64 samples
-        ' gives about 0.098.
+        ' Smoothing factor alpha = RCfactor * 2π / samples per wave.
         RCfactor *= 2 * Math.PI / iOneWavelength
         ' Starting from x(0) avoids a start-up transient from zero.
         y(0) = x(0)
