@@ -9,7 +9,6 @@ Partial Public Class Form1
                 components.Dispose()
             End If
         Finally
-            ' The base Dispose sits in Finally so it runs even if disposing the components throws.
             MyBase.Dispose(disposing)
         End Try
     End Sub
@@ -58,8 +57,7 @@ Partial Public Class Form1
         TextBox91.Text = "9"
         TextBox93.Text = "10"
         TextBox95.Text = "12"
-        ' A 2 by 6 grid gives 12 panels, one for each of the twelve numbers set above. The arrange
-        ' and draw calls come after every assignment, so the display sees the complete order.
+        ' A 2 by 6 grid gives 12 panels, one for each of the twelve numbers set above.
         Call SetGraphArrange(2, 6)
         Call DisplayGraphs()
 
@@ -110,9 +108,6 @@ Partial Public Class Form1
 
     Private Sub TextBox97_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox97.TextChanged
         If bStartUpFlg Then Exit Sub
-        ' Val yields 0 for empty or non-numeric text, so clearing the box selects background 0.
-        ' CInt then rounds a fraction to the nearest even whole number: "1.5" and "2.5" both
-        ' become 2.
         Call SetBackColor(CInt(Val(TextBox97.Text)))
         Call DisplayGraphs()
     End Sub
@@ -163,8 +158,6 @@ Partial Public Class Form1
     Private Sub CheckBox48_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox48.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If CheckBox48.Checked Then
-            ' Setting Checked in code raises no Click event, so this cannot loop back into
-            ' ToolStripMenuItem46_Click.
             ToolStripMenuItem46.Checked = True
         Else
             ToolStripMenuItem46.Checked = False
