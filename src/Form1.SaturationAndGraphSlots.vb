@@ -188,11 +188,11 @@ Partial Public Class Form1
     ''' The value moves by one inc per 120 of wheel delta and is then clamped. At 3, a delta of -240
     ''' with inc 1 gives 1. Text that is not a number reads as 0 and so becomes min.
     ''' </summary>
-    Function ChangeText(ByVal s As String, ByVal e As Double, min As Double, max As Double, inc As Double) As String
+    Function ChangeText(ByVal s As String, ByVal delta As Double, min As Double, max As Double, inc As Double) As String
         Dim c As Double
 
         c = Val(s)
-        c = c + (e / 120.0) * inc
+        c = c + (delta / 120.0) * inc
         If c < min Then c = min
         If c > max Then c = max
         ' Str puts a leading space before non-negative numbers, which Trim removes.
