@@ -25,8 +25,6 @@ Partial Public Class Form1
             d = CLng(d)
         ElseIf Math.Abs(d) <= 700.0 Then
             d = d + e.Delta / 12
-            ' Integer division cuts toward zero, so 105 plus one notch gives 115, which becomes
-            ' 110.
             d = (CLng(d) \ 10) * 10
         Else
             d = d + e.Delta / 1.2
@@ -35,8 +33,7 @@ Partial Public Class Form1
         ' The clamp keeps the value within 0.001 to 999.999 whatever band it came from.
         If d < 0.001 Then d = 0.001
         ' Each band's step and rounding grid are picked from the value before the step is added.
-        ' With the usual 120 per notch, 0.5 rises by 0.01 to 0.51, and 5 rises by 0.1 to 5.1. The
-        ' lowest band is never rounded.
+        ' The lowest band is never rounded.
         If d > 999.999 Then d = 999.999
         ' Writing Text runs TextBox59_TextChanged, which recalculates only while CheckBox46 is
         ' checked.
@@ -127,7 +124,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
-        ' mode is set before Show so that it is already in place when the window appears.
         Form4.mode = "TextBox13"
         Form4.Show()
     End Sub
@@ -153,8 +149,6 @@ Partial Public Class Form1
 
         s0 = TextBox84.Text
         s = InputBox("Please input Base Period" + vbLf + " 1 is normal:  0.05...9.99" + vbLf + "Power On => set to 1 !!", "Base Period", s0)
-        ' A cancelled prompt returns an empty string and leaves everything unchanged. Text that is
-        ' not a number reads as 0 and is rejected by the range check.
         If Len(s) <> 0 Then
             If (Val(s) < 0.05) Or (Val(s) > 9.99) Then
                 MsgBox("value should be 0.05....9.99 !", MsgBoxStyle.Exclamation, "caution")
@@ -185,8 +179,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The value moves by one inc per 120 of wheel delta and is then clamped. At 3, a delta of -240
-    ''' with inc 1 gives 1. Text that is not a number reads as 0 and so becomes min.
+    ''' The value moves by one inc per 120 of wheel delta and is then clamped.
     ''' </summary>
     Function ChangeText(ByVal s As String, ByVal delta As Double, min As Double, max As Double, inc As Double) As String
         Dim c As Double
@@ -195,7 +188,6 @@ Partial Public Class Form1
         c = c + (delta / 120.0) * inc
         If c < min Then c = min
         If c > max Then c = max
-        ' Str puts a leading space before non-negative numbers, which Trim removes.
         ChangeText = Trim(Str(c))
     End Function
 
