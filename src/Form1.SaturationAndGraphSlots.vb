@@ -144,11 +144,9 @@ Partial Public Class Form1
 
     Private Sub ToolStripMenuItem44_Click(sender As Object, e As System.EventArgs) Handles ToolStripMenuItem44.Click
         Dim s As String
-        Dim s0 As String
         If bStartUpFlg Then Exit Sub
 
-        s0 = TextBox84.Text
-        s = InputBox("Please input Base Period" + vbLf + " 1 is normal:  0.05...9.99" + vbLf + "Power On => set to 1 !!", "Base Period", s0)
+        s = InputBox("Please input Base Period" + vbLf + " 1 is normal:  0.05...9.99" + vbLf + "Power On => set to 1 !!", "Base Period", TextBox84.Text)
         If Len(s) <> 0 Then
             If (Val(s) < 0.05) Or (Val(s) > 9.99) Then
                 MsgBox("value should be 0.05....9.99 !", MsgBoxStyle.Exclamation, "caution")
