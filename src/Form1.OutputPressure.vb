@@ -558,7 +558,7 @@ Partial Public Class Form1
         Dim SL As String
         SS = Val(TextBox15.Text)
         SL = "Backing to Xtal"
-        If (CheckBox5.Checked = True) Then
+        If CheckBox5.Checked Then
             SL = ""
         End If
         Functions1.calcMaxMin(BTX, NoOfDataOfOneWave * SS, MaxVal, MinVal)
@@ -566,21 +566,21 @@ Partial Public Class Form1
         ' When CheckBox2 is checked, the range is auto-scaled and stored. When it is unchecked,
         ' the stored range is divided by the zoom field, so a stored max of 4 with a factor of 2
         ' draws with an axis of 2.
-        If (CheckBox2.Checked = True) Then
+        If CheckBox2.Checked Then
             OLD_Max_BT = MaxVal
             OLD_Min_BT = MinVal
         Else
             MaxVal = OLD_Max_BT / Val(TextBox21.Text)
             MinVal = OLD_Min_BT / Val(TextBox21.Text)
         End If
-        If (isDebug = True And (isFocedGraphBackColor = False)) Then
+        If isDebug And Not isFocedGraphBackColor Then
             ' If CheckBox14 is checked, clearing is skipped and the new trace is drawn over what
             ' the box already shows.
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox2, Pic2BackColor)
             End If
         Else
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox2, Pic2BackColor)
             End If
         End If
@@ -599,14 +599,14 @@ Partial Public Class Form1
 
         SS = Val(TextBox15.Text)
         SL = "X'tal to Backing"
-        If (CheckBox5.Checked = True) Then
+        If CheckBox5.Checked Then
             SL = ""
         End If
         ' MinVal is passed where the other display routines pass MaxVal, and the same swap is used
         ' in DrawData. Positions therefore match the other routines even though the names are
         ' crossed.
         Functions1.calcMaxMin(XTB, NoOfDataOfOneWave * SS, MinVal, MaxVal)
-        If (CheckBox2.Checked = True) Then
+        If CheckBox2.Checked Then
             OLD_Max_TB = MinVal
             OLD_Min_TB = MaxVal
         Else
@@ -614,12 +614,12 @@ Partial Public Class Form1
             MaxVal = OLD_Min_TB / Val(TextBox40.Text)
         End If
 
-        If (isDebug = True And (isFocedGraphBackColor = False)) Then
-            If CheckBox14.Checked = False Then
+        If isDebug And Not isFocedGraphBackColor Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
         Else
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
         End If
@@ -635,12 +635,12 @@ Partial Public Class Form1
         Dim SL As String
         SS = Val(TextBox15.Text)
         SL = "X'tal Output Pressure"
-        If (CheckBox5.Checked = True) Then
+        If CheckBox5.Checked Then
             SL = ""
         End If
         Functions1.calcMaxMin(XOP, NoOfDataOfOneWave * SS, MaxVal, MinVal)
 
-        If (CheckBox2.Checked = True) Then
+        If CheckBox2.Checked Then
             Old_Max_OP = MaxVal
             Old_Min_OP = MinVal
         Else
@@ -648,12 +648,12 @@ Partial Public Class Form1
             MinVal = Old_Min_OP / Val(TextBox21.Text)
         End If
 
-        If (isDebug = True And (isFocedGraphBackColor = False)) Then
-            If CheckBox14.Checked = False Then
+        If isDebug And Not isFocedGraphBackColor Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox4, Pic4BackColor)
             End If
         Else
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox4, Pic4BackColor)
             End If
         End If
@@ -694,24 +694,24 @@ Partial Public Class Form1
 
         SS = Val(TextBox15.Text)
         SL = "X'tal Generated Pressure"
-        If (CheckBox5.Checked = True) Then
+        If CheckBox5.Checked Then
             SL = ""
         End If
         Functions1.calcMaxMin(XIP, NoOfDataOfOneWave * SS, MaxVal, MinVal)
 
-        If (CheckBox2.Checked = True) Then
+        If CheckBox2.Checked Then
             Old_Max_IP = MaxVal
             Old_Min_IP = MinVal
         Else
             MaxVal = Old_Max_IP / Val(TextBox40.Text)
             MinVal = Old_Min_IP / Val(TextBox40.Text)
         End If
-        If (isDebug = True And (isFocedGraphBackColor = False)) Then
-            If CheckBox14.Checked = False Then
+        If isDebug And Not isFocedGraphBackColor Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
         Else
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
         End If

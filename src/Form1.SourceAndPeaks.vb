@@ -20,7 +20,7 @@ Partial Public Class Form1
 
         ' XXX is accumulated with += below, so it must start at zero.
         Array.Clear(XXX, 0, NoOfDataOfOneWave * ZO_Width)
-        If CheckBox28.Checked = True Then
+        If CheckBox28.Checked Then
             Dim ii As Integer
 
             Dim iDly As Integer
@@ -54,7 +54,7 @@ Partial Public Class Form1
         ' gap to the input.
         Coef_ExpLag = Math.Exp(-1.0# / Val(TextBox13.Text) / NoOfDataOfOneWave)
 
-        If CheckBox46.Checked = True Then
+        If CheckBox46.Checked Then
             CoOneIntegParSec = Math.Exp(-1.0# / Val(TextBox59.Text) / NoOfDataOfOneWave)
         Else
             CoOneIntegParSec = Coef_ExpLag
@@ -73,10 +73,10 @@ Partial Public Class Form1
         Array.Clear(XCR, 0, 32768)
         Co_l = Int(Val(TextBox25.Text) * NoOfDataOfOneWave)
 
-        If CheckBox40.Checked = True Then
+        If CheckBox40.Checked Then
 
 
-            If RadioButton1.Checked = True Or RadioButton4.Checked = True Then
+            If RadioButton1.Checked Or RadioButton4.Checked Then
                 For i = 1 To CInt(NoOfDataOfOneWave * ZO_Width) - 1
                     If i < Zo_l + Co_l Then
                         ' First-order low-pass step. XCR(0) stays 0 from the clear above, so the
@@ -110,7 +110,7 @@ Partial Public Class Form1
             End If
         Else
 
-            If RadioButton3.Checked = True Then
+            If RadioButton3.Checked Then
 
                 For i = 1 To CInt(NoOfDataOfOneWave * ZO_Width) - 1
 
@@ -121,7 +121,7 @@ Partial Public Class Form1
                     End If
                 Next
 
-            ElseIf RadioButton5.Checked = True Then
+            ElseIf RadioButton5.Checked Then
 
                 For i = 1 To CInt(NoOfDataOfOneWave * ZO_Width) - 1
                     If (i - Co_l) Mod NoOfDataOfOneWave < NoOfDataOfOneWave / 2 Then
@@ -142,7 +142,7 @@ Partial Public Class Form1
         End If
 
 
-        If CheckBox33.Checked = True Then
+        If CheckBox33.Checked Then
 
             Dim upCnt As Integer = 0
             Dim IUP(5) As Integer
@@ -150,7 +150,7 @@ Partial Public Class Form1
             Dim Lam As Integer = Val(TextBox24.Text) * CInt(NoOfDataOfOneWave)
             ' Peak stretching applies only to the SPIKE source. For other sources, TextBox24 is
             ' used as the dead-zone ratio in CalcSource.
-            If RadioButton1.Checked = True And Val(TextBox24.Text) <> 0 Then
+            If RadioButton1.Checked And Val(TextBox24.Text) <> 0 Then
                 For i = 1 To CInt(NoOfDataOfOneWave * ZO_Width) - 2
                     If Math.Abs(XCR(i - 1)) < Math.Abs(XCR(i)) And Math.Abs(XCR(i)) > Math.Abs(XCR(i + 1)) Then
                         IUP(upCnt) = i
@@ -177,7 +177,7 @@ Partial Public Class Form1
                 Next i
             End If
         End If
-        If CheckBox34.Checked = True Then
+        If CheckBox34.Checked Then
             Dim deltaX, VOC, VOD As Double
             deltaX = CalcPeekSlope(XCR, 0, CInt(NoOfDataOfOneWave * ZO_Width) - 2)
             ' XXX keeps the unlimited waveform as the reference, because XCR is rebuilt in place
@@ -233,19 +233,19 @@ Partial Public Class Form1
         Dim LABEL As String
 
         LABEL = "after Ro*Co Integ."
-        If CheckBox5.Checked = True Then LABEL = ""
+        If CheckBox5.Checked Then LABEL = ""
 
-        If isDebug = True And isFocedGraphBackColor = False Then
-            If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
+        If isDebug And Not isFocedGraphBackColor Then
+            If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
         Else
-            If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
+            If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
         End If
 
 
         ' Scale is taken from the whole 32768 buffer unless the menu item limits it to the plotted
         ' span.
         Functions1.calcMaxMin(XCR, 32768, S_max, S_min) 'Zoマルチリターン、全体の最大値、最小値を取る -> SMAX, SMIN
-        If ToolStripMenuItem19.Checked = True Then
+        If ToolStripMenuItem19.Checked Then
             Functions1.calcMaxMin(XCR, NoOfDataOfOneWave * ZoWidth, S_max, S_min)
         End If
         ' An all-zero waveform is not drawn.
@@ -274,55 +274,55 @@ Partial Public Class Form1
         Temp = "SPIKE"
 
         funTemp = Val(TextBox71.Text)
-        If RadioButton1.Checked = True Then
+        If RadioButton1.Checked Then
             Temp = "SPIKE"
-        ElseIf RadioButton33.Checked = True Then
+        ElseIf RadioButton33.Checked Then
             Temp = "TRIANGLE"
 
-        ElseIf RadioButton22.Checked = True Then
-            If CheckBox48.Checked = True Then
+        ElseIf RadioButton22.Checked Then
+            If CheckBox48.Checked Then
                 Temp = "P2EXTBURSTPM"
             Else
                 Temp = "BURSTPM"
             End If
-        ElseIf RadioButton3.Checked = True Then
+        ElseIf RadioButton3.Checked Then
             Temp = "SQUARE"
-        ElseIf RadioButton4.Checked = True Then
+        ElseIf RadioButton4.Checked Then
             Temp = "STEP"
-        ElseIf RadioButton2.Checked = True Then
-            If CheckBox48.Checked = True Then
+        ElseIf RadioButton2.Checked Then
+            If CheckBox48.Checked Then
                 Temp = "P2EXPCOS"
             Else
                 Temp = "COS"
             End If
-        ElseIf RadioButton5.Checked = True Then
-            If CheckBox48.Checked = True Then
+        ElseIf RadioButton5.Checked Then
+            If CheckBox48.Checked Then
                 Temp = "P2EXPBURST"
             Else
                 Temp = "BURST"
             End If
 
-        ElseIf RadioButton6.Checked = True Then
+        ElseIf RadioButton6.Checked Then
             Temp = "EXT"
-        ElseIf RadioButton10.Checked = True Then
+        ElseIf RadioButton10.Checked Then
             Temp = "EXPSIN"
-        ElseIf RadioButton11.Checked = True Then
+        ElseIf RadioButton11.Checked Then
             Temp = "GAUSIANSIN"
-        ElseIf RadioButton12.Checked = True Then
+        ElseIf RadioButton12.Checked Then
             Temp = "CHIRPSIN"
 
-        ElseIf RadioButton13.Checked = True Then
+        ElseIf RadioButton13.Checked Then
 
             Temp = "CHIRPSQR"
-        ElseIf RadioButton14.Checked = True Then
-            If CheckBox48.Checked = True Then
+        ElseIf RadioButton14.Checked Then
+            If CheckBox48.Checked Then
                 Temp = "P2EXPSIN"
             Else
                 Temp = "SIN"
             End If
-        ElseIf RadioButton15.Checked = True Then
+        ElseIf RadioButton15.Checked Then
             Temp = "WHITE"
-        ElseIf RadioButton16.Checked = True Then
+        ElseIf RadioButton16.Checked Then
             Temp = "PINK"
         End If
         sFuncType = Temp
@@ -363,7 +363,7 @@ Partial Public Class Form1
         ' These extremes are taken before the hold, dead zone and integration below.
         Functions1.calcMaxMin(XX, 32768, Old_Max_XX, Old_Min_XX)
 
-        If CheckBox24.Checked = True And Temp <> "SPIKE" And Temp <> "BURSTPM" And Temp <> "WHITE" And Temp <> "PINK" Then
+        If CheckBox24.Checked And Temp <> "SPIKE" And Temp <> "BURSTPM" And Temp <> "WHITE" And Temp <> "PINK" Then
             Dim dd As Integer
             ' End of the pulse in samples. With TimeWidth=50, PulseWidth=2 and N=100, dd=250, and
             ' every later sample holds XX(249).
@@ -372,8 +372,8 @@ Partial Public Class Form1
                 XX(i) = XX(dd - 1)
             Next
         End If
-        If CheckBox33.Checked = True Then
-            If RadioButton1.Checked = False And Val(TextBox24.Text) <> 0 Then
+        If CheckBox33.Checked Then
+            If Not RadioButton1.Checked And Val(TextBox24.Text) <> 0 Then
 
                 Dim MaxSource As Double, MinSource As Double
                 Functions1.calcMaxMin(XX, NoOfDataOfOneWave * DumVal, MaxSource, MinSource)
@@ -400,7 +400,7 @@ Partial Public Class Form1
                 Next i
             End If
         End If
-        If CheckBox37.Checked = True Then
+        If CheckBox37.Checked Then
             SumVal = 0
             ' Running sum, which integrates the source.
             For i = 0 To CInt(NoOfDataOfOneWave * DumVal) - 1
@@ -420,28 +420,28 @@ Partial Public Class Form1
         Dim GraphLabel As String
 
         GraphLabel = "Source=" + sFuncType
-        If CheckBox5.Checked = True Then GraphLabel = ""
+        If CheckBox5.Checked Then GraphLabel = ""
         Functions1.calcMaxMin(XX, NoOfDataOfOneWave * DumVal, SMAX, SMIN)
 
         ' Stores the source scale in the form fields.
         S_min = SMIN
         S_max = SMAX
 
-        If ReceveOnlyToolStripMenuItem.Checked = True Then
-            If isDebug = True And isFocedGraphBackColor = False Then
-                If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
+        If ReceveOnlyToolStripMenuItem.Checked Then
+            If isDebug And Not isFocedGraphBackColor Then
+                If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
             Else
-                If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
+                If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
             End If
             If SMAX <> 0 Or SMIN <> 0 Then
 
                 DrawData(PictureBox6, XX, 0, NoOfDataOfOneWave * DumVal, NoOfDataOfOneWave, cForeColor, SMAX, SMIN, GraphLabel, 0, LargeScalePitch, Color.LightGray)
             End If
         Else
-            If isDebug = True And isFocedGraphBackColor = False Then
-                If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox1, Pic1BackColor)
+            If isDebug And Not isFocedGraphBackColor Then
+                If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox1, Pic1BackColor)
             Else
-                If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox1, Pic1BackColor)
+                If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox1, Pic1BackColor)
             End If
             If SMAX <> 0 Or SMIN <> 0 Then
 
@@ -461,20 +461,20 @@ Partial Public Class Form1
 
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If bStartUpFlg = True Then Exit Sub
+        If bStartUpFlg Then Exit Sub
         Call ThvsPeek()
     End Sub
 
     Private Sub ThvsPeek()
         ' Re-entry guard. It is set to True below and cleared only at the end of a completed
         ' sweep.
-        If bStartUpFlg = True Then Exit Sub
+        If bStartUpFlg Then Exit Sub
 
-        If CheckBox10.Checked = True And RadioButton9.Checked = True Then
+        If CheckBox10.Checked And RadioButton9.Checked Then
             MsgBox("Please use Delay", MsgBoxStyle.OkOnly, "caution")
             Exit Sub
         End If
-        If CheckBox10.Checked = False And RadioButton7.Checked = False Then
+        If Not CheckBox10.Checked And Not RadioButton7.Checked Then
             MsgBox("Please use Couplant", MsgBoxStyle.OkOnly, "caution")
             Exit Sub
         End If
@@ -484,7 +484,7 @@ Partial Public Class Form1
 
         Dim StartVal As String
         Dim EndVal As String
-        If CheckBox10.Checked = True Then
+        If CheckBox10.Checked Then
             TextBox4.BackColor = Color.Yellow
             StartVal = TextBox4.Text
             EndVal = TextBox29.Text
@@ -511,7 +511,7 @@ Partial Public Class Form1
         ' index 1.
         For i = 1 To iCurveDotNumber - 1
             bStartUpFlg = True
-            If CheckBox10.Checked = True Then
+            If CheckBox10.Checked Then
                 ' Thickness in wavelengths. With iCurveOneLamda=20, i=30 gives "1.50".
                 TextBox4.Text = Format(i / iCurveOneLamda, "0.00")
                 TextBox29.Text = TextBox4.Text
@@ -527,7 +527,7 @@ Partial Public Class Form1
                 TextBox30.Refresh()
             End If
 
-            If ReceveOnlyToolStripMenuItem.Checked = True Then
+            If ReceveOnlyToolStripMenuItem.Checked Then
                 ' Receive-only skips the transmission stages and feeds the source straight into
                 ' XCO.
                 For j = 0 To NoOfDataOfOneWave * iWidth - 1
@@ -546,7 +546,7 @@ Partial Public Class Form1
             CalcAmpInput()
 
             Call CalcPeeks(i)
-            If CheckBox15.Checked = True Then
+            If CheckBox15.Checked Then
                 DispDelayOutput()
                 DispCouplantOutput()
                 DispDelayInput()
@@ -561,8 +561,8 @@ Partial Public Class Form1
         Call DrawPeek2()
 
         ' Restores the values and colours the sweep overwrote.
-        If CheckBox10.Checked = True Then
-            If RadioButton9.Checked = True Then
+        If CheckBox10.Checked Then
+            If RadioButton9.Checked Then
                 TextBox4.BackColor = Me.DefaultBackColor
             Else
                 TextBox4.BackColor = Color.White
@@ -572,7 +572,7 @@ Partial Public Class Form1
             TextBox29.Text = EndVal
 
         Else
-            If RadioButton7.Checked = True Then
+            If RadioButton7.Checked Then
                 TextBox7.BackColor = Color.White
             Else
                 TextBox7.BackColor = Me.DefaultBackColor

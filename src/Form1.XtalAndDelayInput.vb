@@ -39,7 +39,7 @@ Partial Public Class Form1
         Fr5 = Val(TextBox8.Text)
         Frab = Val(TextBox11.Text)
 
-        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
+        If RadioButton7.Checked Then 'A-B-A / A-B-C
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
                 Fr5 = Val(TextBox62.Text)
@@ -47,7 +47,7 @@ Partial Public Class Form1
                 FrA = Val(TextBox5.Text)
                 Fr5 = Val(TextBox8.Text)
             End If
-        ElseIf RadioButton8.Checked = True Then 'A-B-B
+        ElseIf RadioButton8.Checked Then 'A-B-B
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
                 Frab = Val(TextBox11.Text)
@@ -55,7 +55,7 @@ Partial Public Class Form1
                 FrA = Val(TextBox5.Text)
                 Frab = Val(TextBox11.Text)
             End If
-        ElseIf RadioButton9.Checked = True Then 'A-A-A
+        ElseIf RadioButton9.Checked Then 'A-A-A
             FrA = Val(TextBox11.Text)
             Frab = Val(TextBox11.Text)
         End If
@@ -144,19 +144,19 @@ Partial Public Class Form1
         Fr5 = Val(TextBox68.Text)
 
 
-        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
+        If RadioButton7.Checked Then 'A-B-A / A-B-C
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
             Else
                 FrA = Val(TextBox5.Text)
             End If
-        ElseIf RadioButton8.Checked = True Then 'A-B-B
+        ElseIf RadioButton8.Checked Then 'A-B-B
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
             Else
                 FrA = Val(TextBox5.Text)
             End If
-        ElseIf RadioButton9.Checked = True Then 'A-A-A
+        ElseIf RadioButton9.Checked Then 'A-A-A
             FrA = FrB
         End If
 
@@ -201,7 +201,7 @@ Partial Public Class Form1
             XII(Ctr) = Temp / ctr2
         Next Ctr
         'Calculate Stored Energy
-        If CheckBox42.Checked And CheckBox19.Checked = False Then
+        If CheckBox42.Checked And Not CheckBox19.Checked Then
             Dim StoreEnergyCalcStart As Integer
             Dim rho As Double
 
@@ -285,12 +285,12 @@ Partial Public Class Form1
 
         If isDebug And (Not isFocedGraphBackColor) Then
             ' With CheckBox14 checked the old trace stays and the new one is drawn over it.
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox9, Pic9BackColor)
             Else
             End If
         Else
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox9, Pic9BackColor)
             Else
             End If
@@ -326,7 +326,7 @@ Partial Public Class Form1
         Fr5 = Val(TextBox8.Text)
         Frab = Val(TextBox11.Text)
 
-        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
+        If RadioButton7.Checked Then 'A-B-A / A-B-C
             FrA = Val(TextBox5.Text)
             Fr5 = Val(TextBox8.Text)
             If CheckBox7.Checked Then
@@ -334,7 +334,7 @@ Partial Public Class Form1
             Else
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
-        ElseIf RadioButton8.Checked = True Then 'A-B-B
+        ElseIf RadioButton8.Checked Then 'A-B-B
             FrA = Val(TextBox5.Text)
             Fr5 = Val(TextBox11.Text)
             If CheckBox7.Checked Then
@@ -342,7 +342,7 @@ Partial Public Class Form1
             Else
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
-        ElseIf RadioButton9.Checked = True Then 'A-A-A
+        ElseIf RadioButton9.Checked Then 'A-A-A
             FrA = Val(TextBox11.Text)
             Fr5 = Val(TextBox11.Text)
             ' With a one-sample delay the sum above is empty and the result is XXI shifted by one
@@ -415,7 +415,7 @@ Partial Public Class Form1
             Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
         End If
 
-        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
+        If RadioButton7.Checked Then 'A-B-A / A-B-C
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
                 Fr5 = Val(TextBox62.Text)
@@ -429,7 +429,7 @@ Partial Public Class Form1
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
 
-        ElseIf RadioButton8.Checked = True Then 'A-B-B
+        ElseIf RadioButton8.Checked Then 'A-B-B
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
             Else
@@ -442,7 +442,7 @@ Partial Public Class Form1
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
 
-        ElseIf RadioButton9.Checked = True Then 'A-A-A
+        ElseIf RadioButton9.Checked Then 'A-A-A
             FrA = Val(TextBox11.Text)
             Fr5 = Val(TextBox11.Text)
             ' With FrA equal to Fr5, e is 0 and only the n = 0 echo survives, because 0^0
@@ -493,12 +493,12 @@ Partial Public Class Form1
         End If
 
         If isDebug And (Not isFocedGraphBackColor) Then
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox8, Pic8BackColor)
             Else
             End If
         Else
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox8, Pic8BackColor)
             Else
             End If
@@ -535,7 +535,7 @@ Partial Public Class Form1
         Dval = Val(TextBox2.Text)
         Frab = Val(TextBox11.Text)
         Eval = Val(TextBox68.Text)
-        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
+        If RadioButton7.Checked Then 'A-B-A / A-B-C
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
                 Fr5 = Val(TextBox62.Text)
@@ -549,7 +549,7 @@ Partial Public Class Form1
                 Ndf = Val(TextBox7.Text) * NoOfDataOfOneWave
             End If
 
-        ElseIf RadioButton8.Checked = True Then 'A-B-B
+        ElseIf RadioButton8.Checked Then 'A-B-B
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
             Else
@@ -562,7 +562,7 @@ Partial Public Class Form1
                 Ndf = Val(TextBox7.Text) * NoOfDataOfOneWave
             End If
 
-        ElseIf RadioButton9.Checked = True Then 'A-A-A
+        ElseIf RadioButton9.Checked Then 'A-A-A
             FrA = Val(TextBox2.Text)
             Fr5 = Val(TextBox11.Text)
             Ndf = 1
@@ -628,7 +628,7 @@ Partial Public Class Form1
         DelayDvalue = Val(TextBox19.Text)
         Dval = Val(TextBox2.Text)
         Frab = Val(TextBox11.Text)
-        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
+        If RadioButton7.Checked Then 'A-B-A / A-B-C
             FrA = Val(TextBox5.Text)
             Fr5 = Val(TextBox8.Text)
             If CheckBox8.Checked Then
@@ -636,11 +636,11 @@ Partial Public Class Form1
             Else
                 Ndf = Val(TextBox7.Text) * NoOfDataOfOneWave
             End If
-        ElseIf RadioButton8.Checked = True Then 'A-B-B
+        ElseIf RadioButton8.Checked Then 'A-B-B
             FrA = Val(TextBox5.Text)
             Fr5 = Val(TextBox11.Text)
             Ndf = 1
-        ElseIf RadioButton9.Checked = True Then 'A-A-A
+        ElseIf RadioButton9.Checked Then 'A-A-A
             FrA = Val(TextBox2.Text)
             Fr5 = Val(TextBox11.Text)
             Ndf = 1
@@ -706,12 +706,12 @@ Partial Public Class Form1
 
 
         If isDebug And (Not isFocedGraphBackColor) Then
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox7, Pic7BackColor)
             Else
             End If
         Else
-            If CheckBox14.Checked = False Then
+            If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox7, Pic7BackColor)
             Else
             End If
