@@ -397,10 +397,10 @@ Partial Public Class Form1
         R1 = (Zi - Z) / (Z + Zi)   'reflection ratio at the upper/upper interface
         R2 = 2 * Zo / (Zo + Z)     'transmission ratio at the upper/upper interface
         'clear
-        Array.Clear(XO, 0, CInt(n * M))
+        Array.Clear(XO, 0, n * M)
         'CALCULATION OF OUTPUT
-        For i = 0 To CInt(nn - 1)
-            For k = 0 To CInt(n * M - 1)   '2016/01/16 : n⇒n*M
+        For i = 0 To nn - 1
+            For k = 0 To n * M - 1   '2016/01/16 : n⇒n*M
                 j = k - i * 2 * th
                 If j >= 0 Then
                     XO(k) = XO(k) + XI(j) * R2 * (R * R1) ^ i
@@ -450,9 +450,9 @@ Partial Public Class Form1
         ' sample is passed through the short branch.
         Dim dum, Ak, MaxCount As Double
         'Clear Reting data
-        Array.Clear(Dout, 0, CInt(n * nn))
+        Array.Clear(Dout, 0, n * nn)
         If Type = "COS" Then
-            For i = 0 To CInt(n * nn - 1)
+            For i = 0 To n * nn - 1
                 k = CInt(Int((i - Delay) * XD))
                 If k > 3 Then
                     For ctrS = 0 To 2 * k - 1
@@ -467,7 +467,7 @@ Partial Public Class Form1
             Next
         ElseIf Type = "POISON" Then
             'Develop DATA
-            For i = 0 To CInt(n * nn - 1)
+            For i = 0 To n * nn - 1
                 k = CInt(Int((i - Delay) * XD))
                 ' Caps the spread width at Form1Space (150), so the inner loop runs at most 450
                 ' times.
@@ -485,7 +485,7 @@ Partial Public Class Form1
                 End If
             Next
         Else
-            For i = 0 To CInt(n * nn - 1)
+            For i = 0 To n * nn - 1
                 k = CInt(Int((i - Delay) * XD))
                 If k > 1 Then
                     For ctrS = 0 To k - 1
@@ -504,7 +504,7 @@ Partial Public Class Form1
         ' The loop runs downward so that the Dout(i-k) values it reads have not yet been averaged.
         ' For example, an=3 and i=10 give (D10+D9+D8)/3. Indices below an-1 keep their unaveraged
         ' values.
-        For i = CInt(n * nn - 1) To CInt(an - 1) Step -1   'NO=595-2=593  , GO TO 595-1=594
+        For i = n * nn - 1 To an - 1 Step -1   'NO=595-2=593  , GO TO 595-1=594
             Dout(i) = Dout(i) / an
             For k = 1 To an - 1 'k=1, k<2           i=594-(1,1)=593 and 594-(2-1)=593
                 Dout(i) = Dout(i) + Dout(i - k) / an

@@ -594,7 +594,7 @@ Partial Public Class Form1
         Dim j As Integer
         ' Min is clamped to at most 0 so the zero line is always inside the plot.
         If Min > 0 Then Min = 0
-        Dim g As New Graph(pic, 0, CInt(N - 1), CSng(Min), CSng(Max), 20, 20)
+        Dim g As New Graph(pic, 0, N - 1, CSng(Min), CSng(Max), 20, 20)
         If LOG_LIN = "LOG" Then
             For j = 1 To CInt(Fix(Max))
                 g.Line(0, j, N, j, Color.LightGray, 1)
