@@ -64,9 +64,6 @@ Partial Public Class Form1
         e = (FrA - Eval) / (FrA + Eval)
 
         If CheckBox6.Checked Then
-            ' Ndf is Integer, so the product is rounded to whole samples with halves going to
-            ' even. A delay of 1.5 at 100 samples per wave gives 150, and 0.025 gives 2 (2.5
-            ' rounds to 2).
             Ndf = Val(TextBox28.Text) * NoOfDataOfOneWave
         Else
             Ndf = Val(TextBox3.Text) * NoOfDataOfOneWave
@@ -89,9 +86,7 @@ Partial Public Class Form1
         Ctr = NoOfDataOfOneWave * (Nmlt - 2)
         For ctr2 = 0 To (CInt(NoOfDataOfOneWave * 2) - 1)
             ' Tapers the last two waves of XII in place with a quarter cosine running from 1
-            ' toward 0. Example: with 50 samples per wave the window is 100 samples, and ctr2 = 50
-            ' scales by cos(pi/4), about 0.707. XII itself is changed, so a later plot of XII
-            ' shows the tapered data.
+            ' toward 0. XII itself is changed, so a later plot of XII shows the tapered data.
             XII(Ctr + ctr2) = XII(Ctr + ctr2) * Math.Cos(Math.PI / 2 * ctr2 / CInt(NoOfDataOfOneWave * 2))
         Next
         ' Runs from the end backwards so XXI(ctr+1) to XXI(ctr+Ndf-1) are already final when each
@@ -160,7 +155,6 @@ Partial Public Class Form1
             FrA = FrB
         End If
 
-        ' Example: Dval 30 and Eval 10 give D = 0.5. FrA 20 gives E = 10/30, about 0.333.
         D = (Dval - Eval) / (Eval + Dval)
         E = (FrA - Eval) / (FrA + Eval)
 
@@ -180,7 +174,7 @@ Partial Public Class Form1
             End If
             ' Each reflection order n is a box ctr2 samples wide starting n*ctr2 samples back.
             ' Even orders weigh D^n*E^n and odd orders D^n*E^(n-1), so order 1 weighs D alone and
-            ' order 2 weighs D²E² (0.25*0.111, about 0.028, with the values above).
+            ' order 2 weighs D²E².
             For ctr3 = 0 To Nwave - 1
                 If ctr3 Mod 2 = 0 Then
                     For CrtWave = ctr3 * ctr2 To (ctr3 + 1) * ctr2 - 1
@@ -210,7 +204,7 @@ Partial Public Class Form1
 
             D = (Dval - Eval) / (Eval + Dval)
             Dim dd As Double
-            ' Transmission factor into the crystal. Dval 30 and Eval 10 give 1.5.
+            ' Transmission factor into the crystal.
             dd = 2 * Dval / (Dval + Eval)
             Array.Clear(XXX, 0, NoOfDataOfOneWave * Nmlt)
 
@@ -462,8 +456,7 @@ Partial Public Class Form1
         c = 2 * Dval / (FrA + Dval)
         Dim Tmp As Double
         ' Sums omg = 2*nnx echoes of XDI. Echo n is delayed by 2*Ndf*n samples and scaled by
-        ' c*(e*d)^n. Example: e = 0.2 and d = -0.5 give e*d = -0.1, so echoes alternate in sign
-        ' and each is a tenth of the one before.
+        ' c*(e*d)^n.
         For ctr2 = 0 To omg - 1
             For Ctr = 0 To CInt(NoOfDataOfOneWave * Nmlt) - 1
                 ctr3 = Ctr - ctr2 * 2 * Ndf
@@ -588,7 +581,7 @@ Partial Public Class Form1
         du = 2 * FrA / (FrA + Fr5)
 
         ' The same echo train as CalcXtalInput with XCI as the source: echo n is delayed by
-        ' 2*Ndf*n and scaled by du*(d*c)^n. Example: FrA 20 and Fr5 30 give du = 0.8.
+        ' 2*Ndf*n and scaled by du*(d*c)^n.
         For ctr2 = 0 To omg - 1
             For Ctr = 0 To CInt(NoOfDataOfOneWave * Nmlt) - 1
                 ctr3 = Ctr - ctr2 * 2 * Ndf
