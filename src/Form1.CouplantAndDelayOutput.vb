@@ -13,7 +13,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Builds the couplant input XCI from XCO, either by direct transmission or by convolving it
     ''' with a scattering kernel. XCO is read here, so it must already be filled, or be replaced
-    ''' from XX when CheckBox22 is checked. Val turns empty or non-numeric text into 0.
+    ''' from XX when CheckBox22 is checked.
     ''' </summary>
     Sub CalcCouplantInput()
         'x0に入力があり、それが履歴をもって、伝搬していくことを表している。
@@ -34,8 +34,7 @@ Partial Public Class Form1
         ElseIf RadioButton9.Checked Then
             Z2 = Val(TextBox11.Text)
         End If
-        ' Transmission ratio into the couplant. For example, Z1=1 and Z2=3 give Ro = 6/4 = 1.5.
-        ' Z1+Z2 must not be 0.
+        ' Transmission ratio into the couplant. Z1+Z2 must not be 0.
         Ro = (2 * Z2) / (Z1 + Z2)
         '******************************************************************
         'y(n-1)(x-1)→yn(x0)
@@ -71,9 +70,7 @@ Partial Public Class Form1
             If RadioButton20.Checked Or RadioButton18.Checked Then
                 'INPUT CRACK DATA IN
                 For kmin1 = 0 To ioutmax - 1
-                    ' Maps sample index 0..ioutmax-1 onto distribution index 0..kmax. For example,
-                    ' kmax=10, ioutmax=40 and kmin1=20 give dum=5. Round uses banker's rounding,
-                    ' so kmin1=2 (2.5/5 = 0.5) gives 0.
+                    ' Maps sample index 0..ioutmax-1 onto distribution index 0..kmax.
                     dum = Round(CDbl(kmax) * CDbl(kmin1) / ioutmax)
                     If RadioButton20.Checked Then
                         X = BinominalDistribution(kmax, dum, VolumeRatio)
@@ -258,8 +255,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Fills XCO from XDO as a train of multiple reflections. Echo k arrives 2*k*nDelay samples
-    ''' later, weighted RoC*(S32*S3)^k. For example, S32=-0.5 and S3=0.4 give a ratio of -0.2, so
-    ''' echo 2 is weighted RoC*0.04. With nDelay=0, every echo lands on the same sample.
+    ''' later, weighted RoC*(S32*S3)^k. With nDelay=0, every echo lands on the same sample.
     ''' </summary>
     Sub CalcCouplantOutput()
         Dim i, j, k, m As Integer
@@ -389,9 +385,7 @@ Partial Public Class Form1
         'XO is output A-plane Wave at the upper of lower side of physical interface
         Dim i, j, k As Integer
         ' Echo i is shifted 2*i*th samples and weighted R2*(R*R1)^i. XO is cleared and filled in
-        ' place, and since an array passed ByVal still refers to the caller's array, the caller
-        ' sees the result. XI must hold at least n*M samples. For example, Zi=1.5, Z=3 and Zo=1.5
-        ' give R=R1=-1/3 and R2≈0.667, so echo i has weight 0.667*(1/9)^i.
+        ' place. XI must hold at least n*M samples.
         Dim dum, R, R1, R2 As Double
         R = (Zo - Z) / (Zo + Z)    'reflection ratio at lower interface
         R1 = (Zi - Z) / (Z + Zi)   'reflection ratio at the upper/upper interface
@@ -445,9 +439,8 @@ Partial Public Class Form1
         'n is number of node
         'nn is number of wave
         Dim i, k As Integer
-        ' Spreads each Din sample forward over a width k that grows with time past Delay. For
-        ' example, XD=0.1, Delay=100 and i=150 give k=5. Before Delay, k is negative and the
-        ' sample is passed through the short branch.
+        ' Spreads each Din sample forward over a width k that grows with time past Delay. Before
+        ' Delay, k is negative and the sample is passed through the short branch.
         Dim dum, Ak, MaxCount As Double
         'Clear Reting data
         Array.Clear(Dout, 0, n * nn)
@@ -502,8 +495,7 @@ Partial Public Class Form1
         '************************************************************
         If an < 1 Then an = 1
         ' The loop runs downward so that the Dout(i-k) values it reads have not yet been averaged.
-        ' For example, an=3 and i=10 give (D10+D9+D8)/3. Indices below an-1 keep their unaveraged
-        ' values.
+        ' Indices below an-1 keep their unaveraged values.
         For i = n * nn - 1 To an - 1 Step -1   'NO=595-2=593  , GO TO 595-1=594
             Dout(i) = Dout(i) / an
             For k = 1 To an - 1 'k=1, k<2           i=594-(1,1)=593 and 594-(2-1)=593
