@@ -54,8 +54,7 @@ Partial Public Class Form1
 
         SS = Val(TextBox15.Text)
         ' Reflection coefficient between the crystal value (TextBox2) and the backing value
-        ' (TextBox19). For example, 30 and 10 give (30-10)/(30+10) = 0.5, and the matching TRA2 is
-        ' 1.5 = 1 + RTIP. A zero sum yields Infinity or NaN rather than an exception.
+        ' (TextBox19).
         RTIP = (BackPressure - MaxCoeffOfIP) / (BackPressure + MaxCoeffOfIP)
 
         ' If none of RadioButton7/8/9 is checked, InPress stays 0, which gives RTOP = -1 and TRA1
@@ -66,15 +65,14 @@ Partial Public Class Form1
         TRA2 = 2 * BackPressure / (BackPressure + MaxCoeffOfIP)
         TRA3 = 2 * OutPress / (OutPress + MaxCoeffOfIP)
 
-        ' Counts in samples. CInt rounds to the nearest value, with halves going to even; for
-        ' example, 2.5 waves at 100 samples per wave gives 250.
+        ' Counts in samples.
         MaxPassTime = CInt(Val(TextBox67.Text) * NoOfDataOfOneWave)
         MaxLENGTH = CInt(Val(TextBox3.Text) * NoOfDataOfOneWave)
 
         TUT = CInt(Val(TextBox10.Text) * Val(TextBox20.Text) * NoOfDataOfOneWave)
 
-        ' Every buffer is used over NoOfDataOfOneWave * SS samples (100 * 8 = 800), so each array
-        ' must be at least that long. The Double length is rounded to an Integer.
+        ' Every buffer is used over NoOfDataOfOneWave * SS samples, so each array must be at least
+        ' that long.
         Array.Clear(XOP, 0, NoOfDataOfOneWave * SS)
         ''-----------backing------------
         '----------XIP=XOP----------
@@ -82,9 +80,8 @@ Partial Public Class Form1
             If (CheckBox45.Checked) Then
                 Array.Clear(XXX, 0, NoOfDataOfOneWave * SS)
 
-                ' This is a running sum of XIP over the last MaxLENGTH + 1 samples. With MaxLENGTH
-                ' = 50, XOP(120) sums XIP(70) to XIP(120). Skipping NS = 0 loses nothing, because
-                ' XIP(0) is always zero after CalcIntPress.
+                ' This is a running sum of XIP over the last MaxLENGTH + 1 samples. Skipping NS = 0
+                ' loses nothing, because XIP(0) is always zero after CalcIntPress.
                 For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                     DIP = 0
                     For NPP = -MaxLENGTH To 0
@@ -121,9 +118,6 @@ Partial Public Class Form1
                     For NT = 0 To nnx * 2 - 1
 
                         If NT Mod 2 = 1 Then
-                            ' Here \ is integer division, so an odd NT counts whole round trips
-                            ' (NT = 3 gives 1) after the first backing reflection, as in the later
-                            ' branch.
                             R2 = RTIP * (RTOUT * RTIP) ^ (NT \ 2) * TRA1
                         Else
                             R2 = (RTOUT * RTIP) ^ (NT / 2) * TRA3
@@ -140,8 +134,6 @@ Partial Public Class Form1
                                     ' The II - TUTL > 0 test keeps reads inside XIP and also skips
                                     ' XIP(0), which CalcIntPress always leaves at zero.
                                     If NS >= 0 And (NS < CInt(NoOfDataOfOneWave * SS)) And II - TUTL > 0 Then
-                                        ' The weight falls with the target index: NS = 0 gives 1
-                                        ' and NS = 99 gives 0.01.
                                         R1 = 1 / (NS + 1)
                                         XXX(NS) = XXX(NS) + XIP(II - TUTL) * R2 * R1
                                     End If
@@ -194,9 +186,7 @@ Partial Public Class Form1
                         If NS >= 0 Then   '2.8.31
                             ' The lag is split into whole round trips of 2 * MaxLENGTH samples.
                             ' Lags in the second half of a trip carry one extra backing
-                            ' reflection. For example, with MaxLENGTH = 50, lag 130 gives NOU = 1
-                            ' with remainder 30 and weight (RTOP*RTIP)^1, while lag 170 has
-                            ' remainder 70 and adds the RTIP factor.
+                            ' reflection.
                             NOU = (-NT) \ (2 * MaxLENGTH)
                             If (-NT Mod (2 * MaxLENGTH)) >= MaxLENGTH Then
                                 DIP = DIP + XIP(NS) * RTIP * (RTOP * RTIP) ^ NOU
@@ -251,9 +241,7 @@ Partial Public Class Form1
                     'XTB PASSES THE CRYSTAL HERE
                     VolumeRatio = 1 - Val(TextBox44.Text)
                     ' Spread widths of the first and second backing echoes, with the second always
-                    ' twice the first. For example, TextBox20 = 1.5, 100 samples per wave and
-                    ' TextBox64 = 0.2 give NX1 = 60 and NX2 = 120. A width of 0 or less skips the
-                    ' loops and leaves BTX at zero.
+                    ' twice the first. A width of 0 or less skips the loops and leaves BTX at zero.
                     NX1 = 2 * Val(TextBox20.Text) * NoOfDataOfOneWave * Val(TextBox64.Text)
                     NX2 = 4 * Val(TextBox20.Text) * NoOfDataOfOneWave * Val(TextBox64.Text)
                     VolumeRatio = 1 - Val(TextBox44.Text)
@@ -261,8 +249,7 @@ Partial Public Class Form1
                     AMT = 0
                     Z = 0
                     PCK = Val(TextBox52.Text)
-                    ' Delay of the first backing echo in samples (1.5 * 2 * 100 = 300). The second
-                    ' echo starts at 2 * JY.
+                    ' Delay of the first backing echo in samples. The second echo starts at 2 * JY.
                     JY = 2 * Val(TextBox20.Text) * NoOfDataOfOneWave
                     ' RadioButton20 (binomial) and RadioButton18 (Poisson) both take this branch.
                     If (RadioButton20.Checked Or RadioButton18.Checked) Then
@@ -273,8 +260,7 @@ Partial Public Class Form1
                         For IX = 0 To NX1 - 1
 
 
-                            ' Maps IX onto 0..PCK. Math.Round sends halves to even, so PCK = 10,
-                            ' IX = 33 and NX1 = 60 give 5.5, which rounds to 6.
+                            ' Maps IX onto 0..PCK.
                             PCKN = Math.Round(PCK * IX / NX1)
                             If (RadioButton20.Checked) Then
                                 AMT = BinominalDistribution(PCK, PCKN, VolumeRatio)
@@ -529,7 +515,6 @@ Partial Public Class Form1
 
         If CheckBox41.Checked Then
             vs = Val(TextBox75.Text)
-            ' Int floors, so 2.49 waves at 100 samples per wave gives 249.
             H2 = Int(Val(TextBox25.Text) * NoOfDataOfOneWave)
             ' XXX is cleared before it receives the velocity-spread result, which is then copied
             ' back over XOP.
@@ -542,8 +527,6 @@ Partial Public Class Form1
             If CheckBox44.Checked Then
                 MOMA = "POISON"
             End If
-            ' XOP is the input and XXX the output. The value 5 and the mode string are passed
-            ' through unchanged.
             CalcVelocityDistribuiton(XOP, XXX, H2, vs, NoOfDataOfOneWave, SS, 5, MOMA)
 
             Array.Copy(XXX, 0, XOP, 0, CInt(NoOfDataOfOneWave * SS))
@@ -564,8 +547,7 @@ Partial Public Class Form1
         Functions1.calcMaxMin(BTX, NoOfDataOfOneWave * SS, MaxVal, MinVal)
 
         ' When CheckBox2 is checked, the range is auto-scaled and stored. When it is unchecked,
-        ' the stored range is divided by the zoom field, so a stored max of 4 with a factor of 2
-        ' draws with an axis of 2.
+        ' the stored range is divided by the zoom field.
         If CheckBox2.Checked Then
             OLD_Max_BT = MaxVal
             OLD_Min_BT = MinVal
@@ -668,8 +650,7 @@ Partial Public Class Form1
         Dim I As Integer
         Dim GK As Double
         SS = Val(TextBox15.Text)
-        ' Scale is 0.5 divided by the value that also sets MaxLENGTH. For example, TextBox3 = 2
-        ' gives GK = 0.25, so a step in XCR from 0 to 4 gives 1.
+        ' Scale is 0.5 divided by the value that also sets MaxLENGTH.
         GK = 0.5 / Val(TextBox3.Text)
         Array.Clear(XIP, 0, NoOfDataOfOneWave * SS)
 
