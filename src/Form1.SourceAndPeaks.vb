@@ -33,9 +33,7 @@ Partial Public Class Form1
             For iz = 0 To CInt(Val(TextBox26.Text)) - 1
                 For i = 0 To CInt(NoOfDataOfOneWave * ZO_Width) - 1
                     ' Echo iz arrives 2*iz*iDly samples late, after iz round trips, and is scaled
-                    ' by (DrsPW*DrsX)^iz. For example, iDly=50, iz=2 and factors 0.5 and 0.8 give
-                    ' a shift of 200 and a weight of 0.16. iz=0 is the direct signal with weight
-                    ' 1.
+                    ' by (DrsPW*DrsX)^iz. iz=0 is the direct signal with weight 1.
                     ii = i - iz * 2 * iDly
                     If ii >= 0 Then
                         XXX(i) += XX(ii) * Math.Pow(DrsPW * DrsX, iz)
@@ -49,9 +47,7 @@ Partial Public Class Form1
         End If
 
 
-        ' Per-sample lag coefficient from a time constant given in waves: exp(-1/(T*N)). With T=1
-        ' and N=100 samples per wave, a=exp(-0.01)≈0.990, so each sample closes about 1% of the
-        ' gap to the input.
+        ' Per-sample lag coefficient from a time constant given in waves: exp(-1/(T*N)).
         Coef_ExpLag = Math.Exp(-1.0# / Val(TextBox13.Text) / NoOfDataOfOneWave)
 
         If CheckBox46.Checked Then
@@ -89,8 +85,6 @@ Partial Public Class Form1
             Else
                 For i = 1 To CInt(NoOfDataOfOneWave * ZO_Width) - 1
 
-                    ' Before Co_l the offset is negative and VB Mod keeps the dividend's sign, so
-                    ' those samples fall inside this window and take Coef_ExpLag.
                     If ((i - Co_l) Mod (NoOfDataOfOneWave / 2) <= Zo_l) And (i - Co_l <= Zo_L4_Integ_Time) Then
                         ' Inside the window, the first half of each wave after Co_l uses the main
                         ' constant and the second half uses CoOneIntegParSec.
@@ -189,8 +183,7 @@ Partial Public Class Form1
                 If XXX(i + 1) < XXX(i) Then
                     ' VOC is compared with a negative difference, so it limits falls. VOD limits
                     ' rises. Because the output builds on XCR(i), a clipped step leaves a lasting
-                    ' offset. For example, deltaX=0.2 and a factor of -0.5 give VOC=-0.1, so a
-                    ' fall of -0.15 becomes -0.1.
+                    ' offset.
                     If XXX(i + 1) - XXX(i) < VOC Then
                         XCR(i + 1) = XCR(i) + VOC
                     Else
@@ -345,7 +338,7 @@ Partial Public Class Form1
         BuLength = Val(TextBox37.Text)
 
         Dim delay_LO As Integer
-        ' Start offset in samples. With N=100 and TextBox25=0.5 it is 50.
+        ' Start offset in samples.
         delay_LO = Val(TextBox25.Text) * CInt(NoOfDataOfOneWave)
 
         If Temp = "EXT" Then
@@ -365,8 +358,7 @@ Partial Public Class Form1
 
         If CheckBox24.Checked And Temp <> "SPIKE" And Temp <> "BURSTPM" And Temp <> "WHITE" And Temp <> "PINK" Then
             Dim dd As Integer
-            ' End of the pulse in samples. With TimeWidth=50, PulseWidth=2 and N=100, dd=250, and
-            ' every later sample holds XX(249).
+            ' End of the pulse in samples.
             dd = TimeWidth + PulseWidth * NoOfDataOfOneWave
             For i = dd To CInt(NoOfDataOfOneWave * DumVal) - 1
                 XX(i) = XX(dd - 1)
@@ -384,8 +376,7 @@ Partial Public Class Form1
                     TextBox24.Text = "0.99"
                 End If
                 ' Dead zone: values within ±Limit become 0, and larger ones move toward zero by
-                ' Limit, so the waveform stays continuous. With peak 1 and ratio 0.3, 0.8 becomes
-                ' 0.5 and -0.2 becomes 0.
+                ' Limit, so the waveform stays continuous.
                 Limit = Val(TextBox24.Text) * Math.Max(Math.Abs(MaxSource), Math.Abs(MinSource))
 
                 For i = 0 To CInt(NoOfDataOfOneWave * DumVal) - 1
@@ -512,7 +503,7 @@ Partial Public Class Form1
         For i = 1 To iCurveDotNumber - 1
             bStartUpFlg = True
             If CheckBox10.Checked Then
-                ' Thickness in wavelengths. With iCurveOneLamda=20, i=30 gives "1.50".
+                ' Thickness in wavelengths.
                 TextBox4.Text = Format(i / iCurveOneLamda, "0.00")
                 TextBox29.Text = TextBox4.Text
                 Label19.Text = "Th=" + TextBox4.Text
@@ -634,8 +625,7 @@ Partial Public Class Form1
                 g.Line(j, 0, j, NP(j), cN, 1)
             Next j
         End If
-        ' Roughly one label per 40 px. With width 800 there are 20 slots; with N=400 and M=20 (20
-        ' wavelengths), labels fall every 2 wavelengths.
+        ' Roughly one label per 40 px.
         Demi = CInt(Fix(pic.Width / 40.0#))
 
         If Demi > N / M Then
