@@ -293,7 +293,7 @@ Partial Public Class Form1
                                     ' The first echo returns through the crystal with the sign
                                     ' inverted and scaled by TRA2. The later echo at 2 * JY is
                                     ' added with RTIP * TRA2.
-                                    BTX(II) = (BTX(II) - TRA2 * AMT * XTB(NS) / Z)
+                                    BTX(II) = BTX(II) - TRA2 * AMT * XTB(NS) / Z
                                 End If
                             Next II
 
@@ -333,7 +333,7 @@ Partial Public Class Form1
                             For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                                 NS = II - IX - 2 * JY
                                 If (NS >= 0 And NS < CInt(NoOfDataOfOneWave * SS)) Then
-                                    BTX(II) = (BTX(II) + AMT * XTB(NS) / Z)
+                                    BTX(II) = BTX(II) + AMT * XTB(NS) / Z
 
                                 End If
                             Next II
@@ -360,7 +360,7 @@ Partial Public Class Form1
                             For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                                 NS = II - IX - JY
                                 If (NS >= 0 And NS < CInt(NoOfDataOfOneWave * SS)) Then
-                                    BTX(II) = (BTX(II) - TRA2 * AMT * XTB(NS))
+                                    BTX(II) = BTX(II) - TRA2 * AMT * XTB(NS)
                                 End If
                             Next II
                         Next IX
@@ -378,7 +378,7 @@ Partial Public Class Form1
                             For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                                 NS = II - IX - 2 * JY
                                 If (NS >= 0 And NS < CInt(NoOfDataOfOneWave * SS)) Then
-                                    BTX(II) = (BTX(II) + RTIP * TRA2 * AMT * XTB(NS))
+                                    BTX(II) = BTX(II) + RTIP * TRA2 * AMT * XTB(NS)
 
                                 End If
                             Next II
@@ -416,7 +416,7 @@ Partial Public Class Form1
                             For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                                 NS = II - IX - JY
                                 If (NS >= 0 And NS < CInt(NoOfDataOfOneWave * SS)) Then
-                                    BTX(II) = (BTX(II) - TRA2 * AMT * XTB(NS))
+                                    BTX(II) = BTX(II) - TRA2 * AMT * XTB(NS)
                                 End If
                             Next II
                         Next IX
@@ -439,7 +439,7 @@ Partial Public Class Form1
                             For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                                 NS = II - IX - 2 * JY
                                 If (NS >= 0 And NS < CInt(NoOfDataOfOneWave * SS)) Then
-                                    BTX(II) = (BTX(II) + RTIP * TRA2 * AMT * XTB(NS))
+                                    BTX(II) = BTX(II) + RTIP * TRA2 * AMT * XTB(NS)
 
                                 End If
                             Next II
@@ -471,7 +471,7 @@ Partial Public Class Form1
                             For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                                 NS = II - IX - JY
                                 If (NS >= 0 And NS < CInt(NoOfDataOfOneWave * SS)) Then
-                                    BTX(II) = (BTX(II) - TRA2 * AMT * XTB(NS))
+                                    BTX(II) = BTX(II) - TRA2 * AMT * XTB(NS)
 
                                 End If
                             Next II
@@ -491,7 +491,7 @@ Partial Public Class Form1
                             For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1   '2.6.20
                                 NS = II - IX - 2 * JY
                                 If (NS >= 0 And NS < CInt(NoOfDataOfOneWave * SS)) Then
-                                    BTX(II) = (BTX(II) + RTIP * TRA2 * AMT * XTB(NS))
+                                    BTX(II) = BTX(II) + RTIP * TRA2 * AMT * XTB(NS)
 
                                 End If
                             Next II
@@ -567,7 +567,7 @@ Partial Public Class Form1
             End If
         End If
         ' An all-zero range draws nothing and leaves the box as cleared.
-        If (Not MaxVal = 0 Or Not (MinVal = 0)) Then
+        If MaxVal <> 0 Or MinVal <> 0 Then
             Call DrawData(Me.PictureBox2, BTX, 0, NoOfDataOfOneWave * SS, NoOfDataOfOneWave, Color.Blue, MaxVal, MinVal, SL, 0, LargeScalePitch, Color.LightGray)
         End If
 
@@ -606,7 +606,7 @@ Partial Public Class Form1
             End If
         End If
 
-        If (Not MinVal = 0 Or Not (MaxVal = 0)) Then
+        If MinVal <> 0 Or MaxVal <> 0 Then
             Call DrawData(Me.PictureBox3, XTB, 0, NoOfDataOfOneWave * SS, NoOfDataOfOneWave, Color.Red, MinVal, MaxVal, SL, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
@@ -639,7 +639,7 @@ Partial Public Class Form1
                 Call DrawDataCLEAR(PictureBox4, Pic4BackColor)
             End If
         End If
-        If (Not MaxVal = 0 Or Not (MinVal = 0)) Then
+        If MaxVal <> 0 Or MinVal <> 0 Then
 
             Call DrawData(Me.PictureBox4, XOP, 0, NoOfDataOfOneWave * SS, NoOfDataOfOneWave, cForeColor, MaxVal, MinVal, SL, 0, LargeScalePitch, Color.LightGray)
         End If
@@ -696,7 +696,7 @@ Partial Public Class Form1
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
         End If
-        If (Not MaxVal = 0 Or Not MinVal = 0) Then
+        If MaxVal <> 0 Or MinVal <> 0 Then
 
             Call DrawData(Me.PictureBox3, XIP, 0, NoOfDataOfOneWave * SS, _
             NoOfDataOfOneWave, cForeColor, MaxVal, MinVal, SL, 0, LargeScalePitch, Color.LightGray)

@@ -84,7 +84,7 @@ Partial Public Class Form1
         ' Needs Nmlt of at least 2. A smaller value makes this start index negative, and the array
         ' access throws.
         Ctr = NoOfDataOfOneWave * (Nmlt - 2)
-        For ctr2 = 0 To (CInt(NoOfDataOfOneWave * 2) - 1)
+        For ctr2 = 0 To CInt(NoOfDataOfOneWave * 2) - 1
             ' Tapers the last two waves of XII in place with a quarter cosine running from 1
             ' toward 0. XII itself is changed, so a later plot of XII shows the tapered data.
             XII(Ctr + ctr2) = XII(Ctr + ctr2) * Math.Cos(Math.PI / 2 * ctr2 / CInt(NoOfDataOfOneWave * 2))
@@ -225,9 +225,9 @@ Partial Public Class Form1
             ' XXX is read, loop order does not matter.
             For Ctr = CInt(NoOfDataOfOneWave * Nmlt) - 1 To 2 * StoreEnergyCalcStart Step -1
                 If Ctr > 4 * StoreEnergyCalcStart Then
-                    XII(Ctr) = XII(Ctr) + XXX(Ctr - (2 * StoreEnergyCalcStart)) * -1 * dd + XXX(Ctr - (4 * StoreEnergyCalcStart)) * -1 * -1 * D * dd
+                    XII(Ctr) = XII(Ctr) + XXX(Ctr - 2 * StoreEnergyCalcStart) * -1 * dd + XXX(Ctr - 4 * StoreEnergyCalcStart) * -1 * -1 * D * dd
                 Else
-                    XII(Ctr) = XII(Ctr) + XXX(Ctr - (2 * StoreEnergyCalcStart)) * -1 * dd
+                    XII(Ctr) = XII(Ctr) + XXX(Ctr - 2 * StoreEnergyCalcStart) * -1 * dd
                 End If
             Next Ctr
 
@@ -352,7 +352,7 @@ Partial Public Class Form1
 
         Array.Clear(XDI, 0, NoOfDataOfOneWave * Nmlt)
         Dim omg As Double
-        omg = (2 * nnx)
+        omg = 2 * nnx
         ' Zeroes 5*Ndf+1 entries starting at the last plotted sample, so the look-ahead below
         ' reads zeros. XDI must be at least that long.
         For Ctr = CInt(NoOfDataOfOneWave * Nmlt) - 1 To CInt(NoOfDataOfOneWave * Nmlt) - 1 + Ndf * 5
@@ -450,7 +450,7 @@ Partial Public Class Form1
         Nmlt = Val(TextBox15.Text)
         Array.Clear(XXI, 0, NoOfDataOfOneWave * Nmlt)
         Dim omg As Double
-        omg = (2 * nnx)
+        omg = 2 * nnx
         e = (Fr5 - FrA) / (Fr5 + FrA)
         d = (Dval - FrA) / (FrA + Dval)
         c = 2 * Dval / (FrA + Dval)
@@ -562,7 +562,7 @@ Partial Public Class Form1
         End If
 
         Dim omg As Double
-        omg = (2 * nnx)
+        omg = 2 * nnx
 
         Nmlt = Val(TextBox15.Text)
         Array.Clear(XDI, 0, NoOfDataOfOneWave * Nmlt)
@@ -656,7 +656,7 @@ Partial Public Class Form1
         dx2 = 2 * FrA / (FrA + Fr5)
 
         Dim omg As Double
-        omg = (2 * nnx)
+        omg = 2 * nnx
         ' Zeroes the tail past the plotted length for the look-ahead below. XCI must hold
         ' NoOfDataOfOneWave*Nmlt + 5*Ndf entries.
         For Ctr = CInt(NoOfDataOfOneWave * Nmlt) - 1 To CInt(NoOfDataOfOneWave * Nmlt) - 1 + Ndf * 5
