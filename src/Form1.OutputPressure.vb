@@ -575,8 +575,8 @@ Partial Public Class Form1
 
     Private Sub DispXToBacking()
         Dim SS As Integer
-        Dim MinVal As Double
         Dim MaxVal As Double
+        Dim MinVal As Double
         Dim SL As String
 
         SS = Val(TextBox15.Text)
@@ -584,16 +584,13 @@ Partial Public Class Form1
         If CheckBox5.Checked Then
             SL = ""
         End If
-        ' MinVal is passed where the other display routines pass MaxVal, and the same swap is used
-        ' in DrawData. Positions therefore match the other routines even though the names are
-        ' crossed.
-        Functions1.calcMaxMin(XTB, NoOfDataOfOneWave * SS, MinVal, MaxVal)
+        Functions1.calcMaxMin(XTB, NoOfDataOfOneWave * SS, MaxVal, MinVal)
         If CheckBox2.Checked Then
-            OLD_Max_TB = MinVal
-            OLD_Min_TB = MaxVal
+            OLD_Max_TB = MaxVal
+            OLD_Min_TB = MinVal
         Else
-            MinVal = OLD_Max_TB / Val(TextBox40.Text)
-            MaxVal = OLD_Min_TB / Val(TextBox40.Text)
+            MaxVal = OLD_Max_TB / Val(TextBox40.Text)
+            MinVal = OLD_Min_TB / Val(TextBox40.Text)
         End If
 
         If isDebug And Not isFocedGraphBackColor Then
@@ -606,8 +603,8 @@ Partial Public Class Form1
             End If
         End If
 
-        If MinVal <> 0 Or MaxVal <> 0 Then
-            Call DrawData(Me.PictureBox3, XTB, 0, NoOfDataOfOneWave * SS, NoOfDataOfOneWave, Color.Red, MinVal, MaxVal, SL, 0, LargeScalePitch, Color.LightGray)
+        If MaxVal <> 0 Or MinVal <> 0 Then
+            Call DrawData(Me.PictureBox3, XTB, 0, NoOfDataOfOneWave * SS, NoOfDataOfOneWave, Color.Red, MaxVal, MinVal, SL, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
     Private Sub DispOutputPress()
