@@ -5,13 +5,13 @@ Partial Public Class Form1
 
     Sub CalcOutputPress()
         Dim Z, TRA1, TRA2, TRA3 As Double
-        Dim BackPressure As Double
+        Dim ZBacking As Double
         Dim RTIP As Double
         Dim RTOP As Double
         Dim RTOUT As Double
-        Dim InPress As Double
+        Dim ZFront As Double
         Dim OutPress As Double
-        Dim MaxCoeffOfIP As Double
+        Dim ZXtal As Double
         Dim PCK As Double
         Dim PCKN As Double
         Dim R1, DIP, EX, TUT As Double
@@ -31,17 +31,17 @@ Partial Public Class Form1
         Dim SS As Integer
 
         '-----------------------------------
-        BackPressure = Val(TextBox19.Text)
-        MaxCoeffOfIP = Val(TextBox2.Text)
+        ZBacking = Val(TextBox19.Text)
+        ZXtal = Val(TextBox2.Text)
         OutPress = Val(TextBox68.Text)
 
         ' RadioButton7 and RadioButton8 both read TextBox5.
         If RadioButton7.Checked Then
-            InPress = Val(TextBox5.Text)
+            ZFront = Val(TextBox5.Text)
         ElseIf RadioButton8.Checked Then
-            InPress = Val(TextBox5.Text)
+            ZFront = Val(TextBox5.Text)
         ElseIf RadioButton9.Checked Then
-            InPress = Val(TextBox11.Text)
+            ZFront = Val(TextBox11.Text)
         End If
         Dim TUTL As Integer
 
@@ -55,15 +55,15 @@ Partial Public Class Form1
         SS = Val(TextBox15.Text)
         ' Reflection coefficient between the crystal value (TextBox2) and the backing value
         ' (TextBox19).
-        RTIP = (BackPressure - MaxCoeffOfIP) / (BackPressure + MaxCoeffOfIP)
+        RTIP = (ZBacking - ZXtal) / (ZBacking + ZXtal)
 
-        ' If none of RadioButton7/8/9 is checked, InPress stays 0, which gives RTOP = -1 and TRA1
+        ' If none of RadioButton7/8/9 is checked, ZFront stays 0, which gives RTOP = -1 and TRA1
         ' = 0.
-        RTOP = (InPress - MaxCoeffOfIP) / (InPress + MaxCoeffOfIP)
-        RTOUT = (OutPress - MaxCoeffOfIP) / (OutPress + MaxCoeffOfIP)
-        TRA1 = 2 * InPress / (InPress + MaxCoeffOfIP)
-        TRA2 = 2 * BackPressure / (BackPressure + MaxCoeffOfIP)
-        TRA3 = 2 * OutPress / (OutPress + MaxCoeffOfIP)
+        RTOP = (ZFront - ZXtal) / (ZFront + ZXtal)
+        RTOUT = (OutPress - ZXtal) / (OutPress + ZXtal)
+        TRA1 = 2 * ZFront / (ZFront + ZXtal)
+        TRA2 = 2 * ZBacking / (ZBacking + ZXtal)
+        TRA3 = 2 * OutPress / (OutPress + ZXtal)
 
         ' Counts in samples.
         MaxPassTime = CInt(Val(TextBox67.Text) * NoOfDataOfOneWave)
@@ -93,7 +93,7 @@ Partial Public Class Form1
                     XXX(II) = DIP * TRA3
                 Next II
 
-                CalcMinMout(XXX, XOP, MaxCoeffOfIP, OutPress, InPress, MaxPassTime, SS, NoOfDataOfOneWave, nnx * 2)
+                CalcMinMout(XXX, XOP, ZXtal, OutPress, ZFront, MaxPassTime, SS, NoOfDataOfOneWave, nnx * 2)
             Else
                 For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                     DIP = 0
@@ -145,7 +145,7 @@ Partial Public Class Form1
 
                     Next NT
 
-                    CalcMinMout(XXX, XOP, MaxCoeffOfIP, OutPress, InPress, MaxPassTime, SS, NoOfDataOfOneWave, nnx * 2)
+                    CalcMinMout(XXX, XOP, ZXtal, OutPress, ZFront, MaxPassTime, SS, NoOfDataOfOneWave, nnx * 2)
 
                 Else
                     For NT = 0 To nnx * 2 - 1
