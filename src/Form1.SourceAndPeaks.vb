@@ -256,77 +256,77 @@ Partial Public Class Form1
 
     End Sub
     Public Sub CalcSource() 'Calculates Source (XX array)
-        Dim Temp As String
+        Dim sType As String
         Dim funTemp As Double
         Dim ADummy(32768) As Double
 
         Dim PulseWidth As Double
-        Dim DumVal As Double
+        Dim NoOfWaves As Double
         Dim SumVal As Double
         Dim i As Integer
-        Temp = "SPIKE"
+        sType = "SPIKE"
 
         funTemp = Val(TextBox71.Text)
         If RadioButton1.Checked Then
-            Temp = "SPIKE"
+            sType = "SPIKE"
         ElseIf RadioButton33.Checked Then
-            Temp = "TRIANGLE"
+            sType = "TRIANGLE"
 
         ElseIf RadioButton22.Checked Then
             If CheckBox48.Checked Then
-                Temp = "P2EXTBURSTPM"
+                sType = "P2EXTBURSTPM"
             Else
-                Temp = "BURSTPM"
+                sType = "BURSTPM"
             End If
         ElseIf RadioButton3.Checked Then
-            Temp = "SQUARE"
+            sType = "SQUARE"
         ElseIf RadioButton4.Checked Then
-            Temp = "STEP"
+            sType = "STEP"
         ElseIf RadioButton2.Checked Then
             If CheckBox48.Checked Then
-                Temp = "P2EXPCOS"
+                sType = "P2EXPCOS"
             Else
-                Temp = "COS"
+                sType = "COS"
             End If
         ElseIf RadioButton5.Checked Then
             If CheckBox48.Checked Then
-                Temp = "P2EXPBURST"
+                sType = "P2EXPBURST"
             Else
-                Temp = "BURST"
+                sType = "BURST"
             End If
 
         ElseIf RadioButton6.Checked Then
-            Temp = "EXT"
+            sType = "EXT"
         ElseIf RadioButton10.Checked Then
-            Temp = "EXPSIN"
+            sType = "EXPSIN"
         ElseIf RadioButton11.Checked Then
-            Temp = "GAUSIANSIN"
+            sType = "GAUSIANSIN"
         ElseIf RadioButton12.Checked Then
-            Temp = "CHIRPSIN"
+            sType = "CHIRPSIN"
 
         ElseIf RadioButton13.Checked Then
 
-            Temp = "CHIRPSQR"
+            sType = "CHIRPSQR"
         ElseIf RadioButton14.Checked Then
             If CheckBox48.Checked Then
-                Temp = "P2EXPSIN"
+                sType = "P2EXPSIN"
             Else
-                Temp = "SIN"
+                sType = "SIN"
             End If
         ElseIf RadioButton15.Checked Then
-            Temp = "WHITE"
+            sType = "WHITE"
         ElseIf RadioButton16.Checked Then
-            Temp = "PINK"
+            sType = "PINK"
         End If
-        sFuncType = Temp
+        sFuncType = sType
         PulseWidth = Val(TextBox17.Text)
-        DumVal = Val(TextBox15.Text)
+        NoOfWaves = Val(TextBox15.Text)
         Dim X0 As Double
         X0 = Val(TextBox16.Text)
 
         ' Positive values pass unchanged, zero stays 0, and a negative amplitude becomes NaN.
         X0 = Math.Exp(Math.Log(X0))
-        Array.Clear(XX, 0, NoOfDataOfOneWave * DumVal)
+        Array.Clear(XX, 0, NoOfDataOfOneWave * NoOfWaves)
 
         Dim TimeWidth As Double
         TimeWidth = Val(TextBox25.Text) * NoOfDataOfOneWave
@@ -341,26 +341,26 @@ Partial Public Class Form1
         ' Start offset in samples.
         delay_LO = Val(TextBox25.Text) * CInt(NoOfDataOfOneWave)
 
-        If Temp = "EXT" Then
+        If sType = "EXT" Then
             ' The external wave is advanced by delay_LO samples. The last delay_LO samples repeat
             ' the last copied value.
-            For i = 0 To CInt(NoOfDataOfOneWave * DumVal) - 1 - delay_LO
+            For i = 0 To CInt(NoOfDataOfOneWave * NoOfWaves) - 1 - delay_LO
                 XX(i) = XEXT(i + delay_LO)
             Next
-            For i = CInt(NoOfDataOfOneWave * DumVal) - delay_LO To CInt(NoOfDataOfOneWave * DumVal) - 1
-                XX(i) = XX(CInt(NoOfDataOfOneWave * DumVal) - 1 - delay_LO)
+            For i = CInt(NoOfDataOfOneWave * NoOfWaves) - delay_LO To CInt(NoOfDataOfOneWave * NoOfWaves) - 1
+                XX(i) = XX(CInt(NoOfDataOfOneWave * NoOfWaves) - 1 - delay_LO)
             Next
         Else
-            FuncGenerate(Temp, maxdata, TimeWidth, PulseWidth, X0, 0#, 0#, 0#, XX, NoOfDataOfOneWave * Val(TextBox84.Text), freq, Period, BuLength, funTemp, CheckBox38.Checked)
+            FuncGenerate(sType, maxdata, TimeWidth, PulseWidth, X0, 0#, 0#, 0#, XX, NoOfDataOfOneWave * Val(TextBox84.Text), freq, Period, BuLength, funTemp, CheckBox38.Checked)
         End If
         ' These extremes are taken before the hold, dead zone and integration below.
         Functions1.calcMaxMin(XX, 32768, Old_Max_XX, Old_Min_XX)
 
-        If CheckBox24.Checked And Temp <> "SPIKE" And Temp <> "BURSTPM" And Temp <> "WHITE" And Temp <> "PINK" Then
+        If CheckBox24.Checked And sType <> "SPIKE" And sType <> "BURSTPM" And sType <> "WHITE" And sType <> "PINK" Then
             Dim dd As Integer
             ' End of the pulse in samples.
             dd = TimeWidth + PulseWidth * NoOfDataOfOneWave
-            For i = dd To CInt(NoOfDataOfOneWave * DumVal) - 1
+            For i = dd To CInt(NoOfDataOfOneWave * NoOfWaves) - 1
                 XX(i) = XX(dd - 1)
             Next
         End If
@@ -368,7 +368,7 @@ Partial Public Class Form1
             If Not RadioButton1.Checked And Val(TextBox24.Text) <> 0 Then
 
                 Dim MaxSource As Double, MinSource As Double
-                Functions1.calcMaxMin(XX, NoOfDataOfOneWave * DumVal, MaxSource, MinSource)
+                Functions1.calcMaxMin(XX, NoOfDataOfOneWave * NoOfWaves, MaxSource, MinSource)
                 Dim Limit As Double
                 ' The ratio is capped at 0.99 so Limit stays below the peak and some signal
                 ' survives.
@@ -379,7 +379,7 @@ Partial Public Class Form1
                 ' Limit, so the waveform stays continuous.
                 Limit = Val(TextBox24.Text) * Math.Max(Math.Abs(MaxSource), Math.Abs(MinSource))
 
-                For i = 0 To CInt(NoOfDataOfOneWave * DumVal) - 1
+                For i = 0 To CInt(NoOfDataOfOneWave * NoOfWaves) - 1
                     If XX(i) < -Limit Then
                         XX(i) += Limit
                     ElseIf XX(i) > Limit Then
@@ -394,7 +394,7 @@ Partial Public Class Form1
         If CheckBox37.Checked Then
             SumVal = 0
             ' Running sum, which integrates the source.
-            For i = 0 To CInt(NoOfDataOfOneWave * DumVal) - 1
+            For i = 0 To CInt(NoOfDataOfOneWave * NoOfWaves) - 1
                 SumVal += XX(i)
                 XX(i) = SumVal
             Next i
@@ -406,13 +406,13 @@ Partial Public Class Form1
 
         Dim SMAX As Double
         Dim SMIN As Double
-        Dim DumVal As Integer
-        DumVal = Val(TextBox15.Text)
+        Dim NoOfWaves As Integer
+        NoOfWaves = Val(TextBox15.Text)
         Dim GraphLabel As String
 
         GraphLabel = "Source=" + sFuncType
         If CheckBox5.Checked Then GraphLabel = ""
-        Functions1.calcMaxMin(XX, NoOfDataOfOneWave * DumVal, SMAX, SMIN)
+        Functions1.calcMaxMin(XX, NoOfDataOfOneWave * NoOfWaves, SMAX, SMIN)
 
         ' Stores the source scale in the form fields.
         S_min = SMIN
@@ -426,7 +426,7 @@ Partial Public Class Form1
             End If
             If SMAX <> 0 Or SMIN <> 0 Then
 
-                DrawData(PictureBox6, XX, 0, NoOfDataOfOneWave * DumVal, NoOfDataOfOneWave, cForeColor, SMAX, SMIN, GraphLabel, 0, LargeScalePitch, Color.LightGray)
+                DrawData(PictureBox6, XX, 0, NoOfDataOfOneWave * NoOfWaves, NoOfDataOfOneWave, cForeColor, SMAX, SMIN, GraphLabel, 0, LargeScalePitch, Color.LightGray)
             End If
         Else
             If isDebug And Not isFocedGraphBackColor Then
@@ -436,7 +436,7 @@ Partial Public Class Form1
             End If
             If SMAX <> 0 Or SMIN <> 0 Then
 
-                DrawData(PictureBox1, XX, 0, NoOfDataOfOneWave * DumVal, NoOfDataOfOneWave, cForeColor, SMAX, SMIN, GraphLabel, 0, LargeScalePitch, Color.LightGray)
+                DrawData(PictureBox1, XX, 0, NoOfDataOfOneWave * NoOfWaves, NoOfDataOfOneWave, cForeColor, SMAX, SMIN, GraphLabel, 0, LargeScalePitch, Color.LightGray)
             End If
         End If
 
