@@ -519,15 +519,15 @@ Partial Public Class Form1
             ' XXX is cleared before it receives the velocity-spread result, which is then copied
             ' back over XOP.
             Array.Clear(XXX, 0, NoOfDataOfOneWave * SS)
-            Dim MOMA As String
+            Dim DistType As String
 
-            MOMA = "N"
+            DistType = "N"
 
             ' The mode string passed on is "N" unless CheckBox44 selects "POISON".
             If CheckBox44.Checked Then
-                MOMA = "POISON"
+                DistType = "POISON"
             End If
-            CalcVelocityDistribuiton(XOP, XXX, H2, vs, NoOfDataOfOneWave, SS, 5, MOMA)
+            CalcVelocityDistribuiton(XOP, XXX, H2, vs, NoOfDataOfOneWave, SS, 5, DistType)
 
             Array.Copy(XXX, 0, XOP, 0, CInt(NoOfDataOfOneWave * SS))
         End If

@@ -210,14 +210,14 @@ Partial Public Class Form1
 
             CalcMinMout(XII, XXY, FrA, Eval, Dval, ctr2, Nmlt, NoOfDataOfOneWave, Nwave)
 
-            Dim POISON As String
+            Dim DistType As String
 
-            POISON = "N"
+            DistType = "N"
             If CheckBox43.Checked Then
-                POISON = "POISON"
+                DistType = "POISON"
             End If
 
-            CalcVelocityDistribuiton(XXY, XXX, Val(TextBox25.Text) * NoOfDataOfOneWave, rho, NoOfDataOfOneWave, Nmlt, 5, POISON)
+            CalcVelocityDistribuiton(XXY, XXX, Val(TextBox25.Text) * NoOfDataOfOneWave, rho, NoOfDataOfOneWave, Nmlt, 5, DistType)
 
             ' Adds the stored-energy term delayed by 2*StoreEnergyCalcStart with inverted sign and
             ' factor dd. Beyond 4*StoreEnergyCalcStart it also adds a second copy with two sign
