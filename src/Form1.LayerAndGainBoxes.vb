@@ -156,7 +156,7 @@ Partial Public Class Form1
         If bStartUpFlg Then Exit Sub
         ' Until ExtFileLoaded is set, selecting this mode shows a warning and does not
         ' recalculate.
-        If RadioButton6.Checked And ExtFileLoaded = False Then
+        If RadioButton6.Checked And Not ExtFileLoaded Then
             MsgBox("Please Load Wave File at first", MsgBoxStyle.OkOnly, "Caution")
             Exit Sub
         End If
@@ -332,7 +332,7 @@ Partial Public Class Form1
         If bStartUpFlg Then Exit Sub
         ' Order matters. CheckBox12 takes priority over the spectrum view, and the peak type
         ' decides only when neither applies, with a leading "Z" selecting the Z plot.
-        If CheckBox12.Checked = True Then
+        If CheckBox12.Checked Then
             DrawPeek2() : Exit Sub
         End If
         If CheckBox4.Checked Then
@@ -439,7 +439,7 @@ Partial Public Class Form1
     Private Sub TextBox35_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox35.TextChanged
         If bStartUpFlg Then Exit Sub
         ' While CheckBox2 is checked, edits stay in the box but no recalculation runs.
-        If CheckBox2.Checked = True Then Exit Sub
+        If CheckBox2.Checked Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -499,7 +499,7 @@ Partial Public Class Form1
 
     Private Sub TextBox34_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox34.TextChanged
         If bStartUpFlg Then Exit Sub
-        If CheckBox2.Checked = True Then Exit Sub
+        If CheckBox2.Checked Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -560,7 +560,7 @@ Partial Public Class Form1
 
     Private Sub TextBox33_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox33.TextChanged
         If bStartUpFlg Then Exit Sub
-        If CheckBox2.Checked = True Then Exit Sub
+        If CheckBox2.Checked Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -620,7 +620,7 @@ Partial Public Class Form1
 
     Private Sub TextBox36_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox36.TextChanged
         If bStartUpFlg Then Exit Sub
-        If CheckBox2.Checked = True Then Exit Sub
+        If CheckBox2.Checked Then Exit Sub
         CalcAndDisp()
     End Sub
 

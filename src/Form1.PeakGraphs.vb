@@ -5,7 +5,7 @@ Partial Public Class Form1
     Private Sub DrawZPeek1()
         ' The peak arrays are filled only by the peak calculation, so drawing is skipped until
         ' then.
-        If bPeekCalced = False Then Exit Sub
+        If Not bPeekCalced Then Exit Sub
 
         Dim NXI(), PXI(), NYI() As Double
         ' ReDim gives each buffer iCurveDotNumber + 1 slots, but only the first iCurveDotNumber
@@ -86,7 +86,7 @@ Partial Public Class Form1
     ''' Same steps as DrawZPeek1, but it reads ListBox2 and draws into PictureBox12.
     ''' </summary>
     Private Sub DrawZPeek2()
-        If bPeekCalced = False Then Exit Sub
+        If Not bPeekCalced Then Exit Sub
 
         Dim NXI(), PXI(), NYI() As Double
         ReDim NXI(iCurveDotNumber), PXI(iCurveDotNumber), NYI(iCurveDotNumber)
@@ -158,7 +158,7 @@ Partial Public Class Form1
     ''' the peak type.
     ''' </summary>
     Private Sub DrawPeek1()
-        If bPeekCalced = False Then Exit Sub
+        If Not bPeekCalced Then Exit Sub
 
         Dim NXI(), PXI(), NYI() As Double
         ReDim NXI(iCurveDotNumber), PXI(iCurveDotNumber), NYI(iCurveDotNumber)
@@ -226,7 +226,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub DrawPeek2()
-        If bPeekCalced = False Then Exit Sub
+        If Not bPeekCalced Then Exit Sub
 
         Dim NXI(), PXI(), NYI() As Double
         ReDim NXI(iCurveDotNumber), PXI(iCurveDotNumber), NYI(iCurveDotNumber)
@@ -329,7 +329,7 @@ Partial Public Class Form1
     Private Sub RadioButton15_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton15.CheckedChanged
         ' While bStartUpFlg is set, controls can be filled without each change starting a full
         ' recalculation.
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             ' CheckedChanged also fires on the button losing its check, so only the newly checked
             ' one recalculates. This gives one recalculation per switch.
             If RadioButton15.Checked Then
@@ -339,7 +339,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton16_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton16.CheckedChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             If RadioButton16.Checked Then
                 CalcAndDisp()
             End If
@@ -357,7 +357,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox38_TextChanged(sender As Object, e As EventArgs) Handles TextBox38.TextChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             CalcAndDisp()
         End If
     End Sub
@@ -371,7 +371,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox39_TextChanged(sender As Object, e As EventArgs) Handles TextBox39.TextChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             CalcAndDisp()
         End If
     End Sub
@@ -417,7 +417,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox40_MouseWheel(sender As Object, e As MouseEventArgs) Handles TextBox40.MouseWheel
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             Dim DD As Double
 
             DD = Val(TextBox40.Text)
@@ -463,10 +463,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox40_TextChanged(sender As Object, e As EventArgs) Handles TextBox40.TextChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             ' While CheckBox2 is checked, edits here do not recalculate. Every other tuning box
             ' recalculates on each change.
-            If CheckBox2.Checked = False Then
+            If Not CheckBox2.Checked Then
                 CalcAndDisp()
             End If
         End If
@@ -497,7 +497,7 @@ Partial Public Class Form1
             TextBox41.Enabled = False
         End If
 
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             CalcAndDisp()
         End If
     End Sub
@@ -507,7 +507,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox41_MouseWheel(sender As Object, e As MouseEventArgs) Handles TextBox41.MouseWheel
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             Dim DD As Double
 
             DD = Val(TextBox41.Text)
@@ -530,7 +530,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox41_TextChanged(sender As Object, e As EventArgs) Handles TextBox41.TextChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             CalcAndDisp()
         End If
     End Sub
@@ -565,7 +565,7 @@ Partial Public Class Form1
     ''' Ignored during startup, like the other recalculating handlers.
     ''' </summary>
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             ZvsPeek()
         End If
     End Sub
