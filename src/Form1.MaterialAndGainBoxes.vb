@@ -328,16 +328,16 @@ Partial Public Class Form1
             f0 = f0 + e.Delta / (120 * 10)
             f0 = (CLng(10 * f0) \ 1) * 0.1
         ElseIf System.Math.Abs(f0) <= 70 Then
-            f0 = f0 + e.Delta / (120)
+            f0 = f0 + e.Delta / 120
             f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 700 Then
             ' 120 / (120 / 10) makes one notch worth 10, and the value then snaps down to a
             ' multiple of 10.
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ (10)) * (10)
+            f0 = (CLng(f0) \ 10) * 10
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ (100)) * (100)
+            f0 = (CLng(f0) \ 100) * 100
         End If
         ' "0.0e0" keeps two significant digits, so 0.0051 is shown as "5.1e-3". The next wheel
         ' step starts from that rounded text.
@@ -398,14 +398,14 @@ Partial Public Class Form1
             f0 = f0 + e.Delta / (120 * 10)
             f0 = (CLng(10 * f0) \ 1) * 0.1
         ElseIf System.Math.Abs(f0) <= 70 Then
-            f0 = f0 + e.Delta / (120)
+            f0 = f0 + e.Delta / 120
             f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 700 Then
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ (10)) * (10)
+            f0 = (CLng(f0) \ 10) * 10
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ (100)) * (100)
+            f0 = (CLng(f0) \ 100) * 100
         End If
         TextBox23.Text = Format(f0, "0.0e0")
         If Val(TextBox23.Text) < 10 ^ -13 Then TextBox23.Text = "1e-13"
@@ -451,14 +451,14 @@ Partial Public Class Form1
         Dim f0 As Double
         f0 = Val(TextBox15.Text)
         If System.Math.Abs(f0) <= 30 Then
-            f0 = f0 + e.Delta / (120)
-            f0 = (CLng(f0) \ (1)) * (1)
+            f0 = f0 + e.Delta / 120
+            f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 300 Then
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ (10)) * (10)
+            f0 = (CLng(f0) \ 10) * 10
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ (100)) * (100)
+            f0 = (CLng(f0) \ 100) * 100
         End If
         ' "0" writes the value without decimals, so the text always parses as an integer.
         TextBox15.Text = Format(f0, "0")
@@ -506,14 +506,14 @@ Partial Public Class Form1
             f0 = f0 + e.Delta / (120 * 10)
             f0 = (CLng(10 * f0) \ 1) * 0.1
         ElseIf System.Math.Abs(f0) <= 70 Then
-            f0 = f0 + e.Delta / (120)
+            f0 = f0 + e.Delta / 120
             f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 700 Then
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ (10)) * (10)
+            f0 = (CLng(f0) \ 10) * 10
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ (100)) * (100)
+            f0 = (CLng(f0) \ 100) * 100
         End If
         TextBox21.Text = Format(f0, "0.0e0")
         If Val(TextBox21.Text) < 10 ^ -13 Then TextBox21.Text = "1e-13"
@@ -663,14 +663,14 @@ Partial Public Class Form1
         If System.Math.Abs(f0) <= 3 Then
             f0 = f0 + e.Delta / (120 * 10)
         ElseIf System.Math.Abs(f0) <= 30 Then
-            f0 = f0 + e.Delta / (120)
+            f0 = f0 + e.Delta / 120
             f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 300 Then
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ (10)) * (10)
+            f0 = (CLng(f0) \ 10) * 10
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ (100)) * (100)
+            f0 = (CLng(f0) \ 100) * 100
         End If
         ' One decimal matches the 0.1 step of the lowest band.
         TextBox25.Text = Format(f0, "0.0")

@@ -385,7 +385,7 @@ Partial Public Class Form1
         ' Only exponents strictly between 2 and 16 are taken. For example, 10 gives 1024 points
         ' per wave. An empty reply or Cancel gives Val 0, which leaves the value unchanged.
         If Val(Mojiretsu) > 2.0 And Val(Mojiretsu) < 16.0 Then
-            NoOfDataOfOneWave = 2.0 ^ (Val(Mojiretsu))
+            NoOfDataOfOneWave = 2.0 ^ Val(Mojiretsu)
         End If
 
     End Sub
