@@ -357,14 +357,13 @@ Partial Public Class Form1
 
 
     Private Sub TextBox23_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox23.KeyUp
-        ' 38, 33, 40 and 34 are the key codes of Up, PageUp, Down and PageDown.
-        If e.KeyCode = 38 Then                      '上2倍
+        If e.KeyCode = Keys.Up Then                 '上2倍
             TextBox23.Text = Str(2 * Val(TextBox23.Text))
-        ElseIf e.KeyCode = 33 Then                  'Pgup10倍
+        ElseIf e.KeyCode = Keys.PageUp Then         'Pgup10倍
             TextBox23.Text = Str(10 * Val(TextBox23.Text))
-        ElseIf e.KeyCode = 40 Then                  '下２分の１
+        ElseIf e.KeyCode = Keys.Down Then           '下２分の１
             TextBox23.Text = Str(Val(TextBox23.Text) / 2)
-        ElseIf e.KeyCode = 34 Then                  'PgDn10分の１
+        ElseIf e.KeyCode = Keys.PageDown Then       'PgDn10分の１
             TextBox23.Text = Str(Val(TextBox23.Text) / 10)
         End If
         ' This box is limited to 1e-13 to 1e13, a narrower range than TextBox22's 1e-16 to 1e16.

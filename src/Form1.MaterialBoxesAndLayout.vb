@@ -92,9 +92,8 @@ Partial Public Class Form1
     Sub FormSizePosAdjust(ByVal TopPos As Single)
         Dim Height1, Height0 As Single
 
-        ' A WindowState of 0 is Normal, so a minimized or maximized window keeps its current chart
-        ' layout.
-        If (Me.WindowState <> 0) Then
+        ' A minimized or maximized window keeps its current chart layout.
+        If (Me.WindowState <> FormWindowState.Normal) Then
             Exit Sub
         End If
         ' Every branch splits the client area below Button2 into equal rows. Height0 is the first
