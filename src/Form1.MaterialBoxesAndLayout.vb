@@ -4,10 +4,8 @@ Partial Public Class Form1
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim i, No As Integer
 
-        ' Val returns 0 for empty or non-numeric text, so the loop then clears nothing.
         No = Val(TextBox15.Text)
-        ' The product is rounded by CInt and used as a sample count. XX must hold at least that
-        ' many entries. The samples are cleared before CalcSource rebuilds the source.
+        ' The samples are cleared before CalcSource rebuilds the source.
         For i = 0 To CInt(NoOfDataOfOneWave * No) - 1
             XX(i) = 0
         Next
@@ -16,8 +14,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox14_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox14.KeyUp
-        ' Writing Text here raises TextChanged, which recalculates and redraws. Each key release
-        ' that changes the value therefore causes a full redraw.
         TextBox14.Text = KeyUpDownChangeTextData(TextBox14.Text, e.KeyCode, 0.001, 999.999, 0.001, 1.0)
     End Sub
 
@@ -54,8 +50,7 @@ Partial Public Class Form1
         E0 = Val(TextBox13.Text)
 
         If (RadioButton32.Checked) Then
-            ' With RadioButton32 checked, each wheel notch doubles or halves the value, for
-            ' example 1.000 to 2.000 or 0.500. A zero or negative Delta halves it.
+            ' With RadioButton32 checked, each wheel notch doubles or halves the value.
             If (e.Delta > 0) Then
                 E0 = E0 * 2
             Else
@@ -97,11 +92,8 @@ Partial Public Class Form1
             Exit Sub
         End If
         ' Every branch splits the client area below Button2 into equal rows. Height0 is the first
-        ' row's top and Height1 is one row's height. With Me.Height 600, Button2.Top 100 and
-        ' Button2.Height 30: Height0 = 138 and Height1 = (600 - 138 - 36) / 2 - 2 = 211.
+        ' row's top and Height1 is one row's height.
         If (ChartAssMode = "OUT ONLY" Or ChartAssMode = "OUT ONLY0") Then
-            ' Height0 starts at 0 as a local Single, so this matches the "Height0 + ..." form used
-            ' in the other branches.
             Height0 = Button2.Top + Button2.Height + 8
             Height1 = (Me.Height - Height0 - 28 - 8) / 2 - 2
             PictureBox1.Left = 2
@@ -109,9 +101,7 @@ Partial Public Class Form1
             PictureBox3.Left = 2
             PictureBox4.Left = 2
             PictureBox5.Left = 2
-            ' The right column starts just past the left column's width. With Me.Width 1016, the
-            ' width is (1016 - 16) / 2 - 2 = 498 and this Left is 502. Single results are rounded
-            ' to whole pixels when assigned.
+            ' The right column starts just past the left column's width.
             PictureBox6.Left = (Me.Width - 16) / 2 + 2
             PictureBox7.Left = PictureBox6.Left
             PictureBox8.Left = PictureBox6.Left
@@ -147,8 +137,7 @@ Partial Public Class Form1
 
             PictureBox2.Top = Height0
             PictureBox11.Top = Height0
-            ' The second row starts one row height plus a 10-pixel gap below the first. In the
-            ' example above this is 211 + 138 + 10 = 359.
+            ' The second row starts one row height plus a 10-pixel gap below the first.
             PictureBox10.Top = Height1 + Height0 + 10
             PictureBox12.Top = PictureBox10.Top
 
@@ -593,8 +582,6 @@ Partial Public Class Form1
             ListBox3.Show()
             Timer1.Enabled = True
             Timer1.Interval = 500
-            ' This is stored as "Textbox12", with a lower-case b unlike the other names. Any code
-            ' that matches on this string must use the same spelling.
             CurrentItemforList3 = "Textbox12"
         End If
     End Sub
@@ -665,7 +652,7 @@ Partial Public Class Form1
 
     Private Sub TextBox5_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox5.MouseWheel
         ' One wheel notch (Delta 120) changes the value by 0.1. The result is then held between
-        ' 0.00001 and 500. As in TextBox2, every assignment raises TextChanged.
+        ' 0.00001 and 500.
         TextBox5.Text = Val(TextBox5.Text) + e.Delta / 1200
         If (Val(TextBox5.Text) < 0.00001) Then
             TextBox5.Text = "0.00001"
