@@ -37,11 +37,9 @@ Partial Public Class Form1
     'テキストボックスでの計算
 
     Private Sub TextBox8_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox8.MouseWheel
-        ' One wheel notch has a Delta of 120, so each notch moves the value by 0.1. For example,
-        ' 2.5 becomes 2.6 on one notch up.
+        ' One wheel notch has a Delta of 120, so each notch moves the value by 0.1.
         TextBox8.Text = Val(TextBox8.Text) + e.Delta / 1200
-        ' The wheel keeps the value between 0.00001 and 200. Zero, negative and non-numeric text
-        ' all land on the floor.
+        ' The wheel keeps the value between 0.00001 and 200.
         If Val(TextBox8.Text) < 10 ^ -5 Then TextBox8.Text = "0.00001"
         If Val(TextBox8.Text) > 200 Then TextBox8.Text = "200"
     End Sub
@@ -108,8 +106,6 @@ Partial Public Class Form1
         If bStartUpFlg Then Exit Sub
         ' The lower limit is 3 in debug builds and 6 otherwise. The upper limit is always 30.
         If isDebug Then
-            ' Writing the clamped value re-enters this handler. The nested call runs the
-            ' calculation for the clamped value before this call goes on.
             If Val(TextBox15.Text) < 3 Then TextBox15.Text = "3"
         Else
             If Val(TextBox15.Text) < 6 Then TextBox15.Text = "6"
@@ -295,7 +291,6 @@ Partial Public Class Form1
         ' Zero, negative or non-numeric text falls below the floor and becomes 1e-16. Doubling
         ' from there still works, whereas zero would never grow.
         If Val(TextBox22.Text) < 10 ^ -16 Then TextBox22.Text = "1e-16"
-        ' The leading space matches the text Str produces for positive numbers. Val ignores it.
         If Val(TextBox22.Text) > 10 ^ 16 Then TextBox22.Text = " 1e16"
     End Sub
 
@@ -315,8 +310,6 @@ Partial Public Class Form1
             f0 = f0 + e.Delta / (120 * 100000)
         ElseIf System.Math.Abs(f0) <= 0.007 Then
             f0 = f0 + e.Delta / (120 * 10000)
-            ' For example, 0.005 plus one notch gives 0.0051. CLng(51) is 51, so the result is
-            ' 0.0051. CLng rounds half to even before the integer division.
             f0 = (CLng(10000 * f0) \ 1) * 0.0001
         ElseIf System.Math.Abs(f0) <= 0.07 Then
             f0 = f0 + e.Delta / (120 * 1000)
@@ -331,16 +324,12 @@ Partial Public Class Form1
             f0 = f0 + e.Delta / 120
             f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 700 Then
-            ' 120 / (120 / 10) makes one notch worth 10, and the value then snaps down to a
-            ' multiple of 10.
             f0 = f0 + e.Delta / (120 / 10)
             f0 = (CLng(f0) \ 10) * 10
         Else
             f0 = f0 + e.Delta / (120 / 100)
             f0 = (CLng(f0) \ 100) * 100
         End If
-        ' "0.0e0" keeps two significant digits, so 0.0051 is shown as "5.1e-3". The next wheel
-        ' step starts from that rounded text.
         TextBox22.Text = Format(f0, "0.0e0")
         If Val(TextBox22.Text) < 10 ^ -16 Then TextBox22.Text = "1e-16"
         If Val(TextBox22.Text) > 10 ^ 16 Then TextBox22.Text = " 1e16"
@@ -459,7 +448,6 @@ Partial Public Class Form1
             f0 = f0 + e.Delta / (120 / 100)
             f0 = (CLng(f0) \ 100) * 100
         End If
-        ' "0" writes the value without decimals, so the text always parses as an integer.
         TextBox15.Text = Format(f0, "0")
     End Sub
 
@@ -474,8 +462,6 @@ Partial Public Class Form1
         ElseIf e.KeyCode = Keys.PageDown Then                  'PgDn10分の１
             TextBox21.Text = Str(Val(TextBox21.Text) / 10)
         End If
-        ' Zero or negative results, for example from repeated halving of a non-numeric box, become
-        ' 1e-13.
         If Val(TextBox21.Text) < 10 ^ -13 Then TextBox21.Text = "1e-13"
         If Val(TextBox21.Text) > 10 ^ +13 Then TextBox21.Text = " 1e13"
     End Sub
@@ -677,9 +663,8 @@ Partial Public Class Form1
 
     Private Sub TextBox25_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox25.TextChanged
         If bStartUpFlg Then Exit Sub
-        ' The value is limited to 0 to 50 and then to 90% of TextBox15. For example, TextBox15 =
-        ' 10 caps this box at 9. Because TextBox15 never exceeds 30, the 90% cap of at most 27
-        ' applies before 50 is reached.
+        ' The value is limited to 0 to 50 and then to 90% of TextBox15. Because TextBox15 never
+        ' exceeds 30, the 90% cap of at most 27 applies before 50 is reached.
         If Val(TextBox25.Text) < 0 Then TextBox25.Text = "0.0"
         If Val(TextBox25.Text) > 50 Then TextBox25.Text = "50"
         ' This box is not re-clamped when TextBox15 later drops. The cap applies only when this
@@ -712,7 +697,6 @@ Partial Public Class Form1
 
 
     Private Sub DataSave(ByVal Index As String)
-        ' The one-argument form passes an empty string as the second argument.
         DataSave(Index, "")
     End Sub
 
