@@ -103,9 +103,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox26_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox26.KeyUp
-        ' Str$ puts a space before non-negative numbers, which Val ignores. The new text raises
-        ' TextChanged, where the 5 to 16 clamp and the recalculation happen. Example: "12" with
-        ' PageUp gives " 22", which is then clamped to 16.
+        ' The 5 to 16 clamp and the recalculation happen in TextChanged.
         If e.KeyCode = Keys.Up Then TextBox26.Text = Str$(1 + Val(TextBox26.Text))
         If e.KeyCode = Keys.PageUp Then TextBox26.Text = Str$(10 + Val(TextBox26.Text))
         If e.KeyCode = Keys.Down Then TextBox26.Text = Str$(-1 + Val(TextBox26.Text))
@@ -183,9 +181,6 @@ Partial Public Class Form1
         ' value, and TextChanged pulls it back into 1 to 4.
         If Abs(d) <= 30 Then
             d = d + e.Delta / 120
-            ' The \ operator converts d to Long first, which rounds to the nearest integer with
-            ' ties to even rather than truncating. A half-notch delta of 60 takes 3 to 3.5, which
-            ' becomes 4, while 2.5 becomes 2.
             d = d \ 1 * 1
         End If
         TextBox27.Text = Format(d, "0")
@@ -193,8 +188,6 @@ Partial Public Class Form1
 
     Private Sub TextBox27_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox27.TextChanged
         If bStartUpFlg Then Exit Sub
-        ' Assigning the clamped text re-enters this handler, so an out-of-range entry recalculates
-        ' twice.
         If Val(TextBox27.Text) < 1 Then TextBox27.Text = "1"
         If Val(TextBox27.Text) > 4 Then TextBox27.Text = "4"
         Me.Refresh()
@@ -294,7 +287,7 @@ Partial Public Class Form1
         If CheckBox4.Checked Then
             bStartUpFlg = True
             ' Sets TextBox25 to a quarter of TextBox15, with the flag raised so handlers guarded
-            ' by it skip recalculation. Example: "100" becomes " 25".
+            ' by it skip recalculation.
             TextBox25.Text = Str$(Val(TextBox15.Text) / 4)
             bStartUpFlg = False
         End If
@@ -375,7 +368,7 @@ Partial Public Class Form1
     Private Sub TextBox35_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox35.KeyUp
 
         ' Steps are multiplicative: Up doubles, PageUp multiplies by 10, Down halves and PageDown
-        ' divides by 10. Example: 4e-6 with Down gives 2e-6.
+        ' divides by 10.
         If e.KeyCode = Keys.Up Then
             TextBox35.Text = Str$(2 * Val(TextBox35.Text))
         ElseIf e.KeyCode = Keys.PageUp Then
@@ -396,9 +389,7 @@ Partial Public Class Form1
         Dim d As Double
         d = Val(TextBox35.Text)
         ' The step grows with the magnitude. One 120 notch adds 1e-5 up to 7e-4, 1e-4 up to 7e-3,
-        ' and so on, up to 100 above 700. Each band then snaps d to its step grid with \, which
-        ' rounds to nearest. Example: 0.5 plus one notch is 0.51, 100 * 0.51 is 51, giving 0.51
-        ' and the text "5.1e-1".
+        ' and so on, up to 100 above 700. Each band then snaps d to its step grid.
         If Abs(d) <= 7.0E-04 Then
             ' The finest band adds its step without snapping, so only the two-digit format below
             ' rounds it.
@@ -426,12 +417,9 @@ Partial Public Class Form1
             d = d + e.Delta / 1.2
             d = (d \ 100) * 100
         End If
-        ' The "0.0e0" format keeps two significant digits, so anything finer in d is dropped from
-        ' the text. Val reads this exponent form back on the next notch.
         TextBox35.Text = Format(d, "0.0e0")
         ' Clamping after formatting keeps the value within 1e-13 to 1e13, so the wheel cannot
-        ' reach zero or go negative. A clamp sets Text a second time, so TextChanged can run twice
-        ' for one notch.
+        ' reach zero or go negative.
         If Val(TextBox35.Text) < 1.0E-13 Then TextBox35.Text = "1e-13"
         If Val(TextBox35.Text) > 1.0E+13 Then TextBox35.Text = " 1e13"
     End Sub
