@@ -8,8 +8,6 @@ Partial Public Class Form1
         If Not bPeekCalced Then Exit Sub
 
         Dim NXI(), PXI(), NYI() As Double
-        ' ReDim gives each buffer iCurveDotNumber + 1 slots, but only the first iCurveDotNumber
-        ' are copied, so the last slot stays 0.
         ReDim NXI(iCurveDotNumber), PXI(iCurveDotNumber), NYI(iCurveDotNumber)
 
         Dim charTitle As String = "LINEARZ"
@@ -74,8 +72,7 @@ Partial Public Class Form1
                 NXI(I) = -1.0 * NYI(I)
             Next
             ' When inverted, the flipped curve's bound becomes -pY and is compared with nX, and
-            ' the larger one is used, with 0.0 in the second slot. For example, nX = 0.8 and pY =
-            ' -1.2 give 1.2.
+            ' the larger one is used, with 0.0 in the second slot.
             DrawPeek(PictureBox11, PXI, NXI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, Math.Max(nX, -1.0 * pY), 0.0, TitleName)
         Else
             DrawPeek(PictureBox11, PXI, NYI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, nX, pY, TitleName)
@@ -347,8 +344,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox38_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox38.KeyUp
-        ' Setting Text here fires TextChanged, so each arrow step also recalculates once startup
-        ' is over.
         TextBox38.Text = KeyUpDownChangeTextData(TextBox38.Text, e.KeyCode, 0.001, 99.999, 0.001, 1)
     End Sub
 
@@ -382,8 +377,7 @@ Partial Public Class Form1
         ' The default shown is the current point count as a power of two, rounded to a whole
         ' exponent.
         Mojiretsu = InputBox("Please input resolution for one wave N", "Resolution", Format(Math.Log(NoOfDataOfOneWave) / Math.Log(2.0), "0"))
-        ' Only exponents strictly between 2 and 16 are taken. For example, 10 gives 1024 points
-        ' per wave. An empty reply or Cancel gives Val 0, which leaves the value unchanged.
+        ' Only exponents strictly between 2 and 16 are taken.
         If Val(Mojiretsu) > 2.0 And Val(Mojiretsu) < 16.0 Then
             NoOfDataOfOneWave = 2.0 ^ Val(Mojiretsu)
         End If
@@ -412,7 +406,6 @@ Partial Public Class Form1
         ' After a step, the key handler clamps to the same range of 1e-13 to 1e13 as the wheel
         ' handler; a typed value is left as it is.
         If Val(TextBox40.Text) < 0.0000000000001 Then TextBox40.Text = "1e-13"
-        ' The leading space matches the form Str gives positive numbers.
         If Val(TextBox40.Text) > 10000000000000.0 Then TextBox40.Text = " 1e13"
     End Sub
 
@@ -423,14 +416,11 @@ Partial Public Class Form1
             DD = Val(TextBox40.Text)
 
             ' The wheel step grows by ten for each decade of the current value, so one notch
-            ' changes roughly the second significant digit. With Delta 120, 0.05 becomes 0.051, 5
-            ' becomes 5.1 and 500 becomes 510.
+            ' changes roughly the second significant digit.
             If Math.Abs(DD) <= 0.0007 Then
                 DD += e.Delta / 12000000.0
             ElseIf Math.Abs(DD) <= 0.007 Then
                 DD += e.Delta / 1200000
-                ' CLng rounds to the nearest whole number, and multiplying back snaps the value to
-                ' the step grid of this decade.
                 DD = (CLng(10000 * DD) \ 1) * 0.0001
             ElseIf Math.Abs(DD) <= 0.07 Then
                 DD += e.Delta / 120000
@@ -452,8 +442,6 @@ Partial Public Class Form1
                 DD = (CLng(DD) \ 100) * 100
             End If
 
-            ' "0.0e0" keeps only two significant digits, so 0.0513 is stored as "5.1e-2". The next
-            ' wheel step starts from that rounded value.
             TextBox40.Text = Format(DD, "0.0e0")
             ' Zero and negative results are forced up to 1e-13, so this box never holds a
             ' non-positive value after a wheel step.
@@ -464,8 +452,7 @@ Partial Public Class Form1
 
     Private Sub TextBox40_TextChanged(sender As Object, e As EventArgs) Handles TextBox40.TextChanged
         If Not bStartUpFlg Then
-            ' While CheckBox2 is checked, edits here do not recalculate. Every other tuning box
-            ' recalculates on each change.
+            ' While CheckBox2 is checked, edits here do not recalculate.
             If Not CheckBox2.Checked Then
                 CalcAndDisp()
             End If
@@ -512,8 +499,7 @@ Partial Public Class Form1
 
             DD = Val(TextBox41.Text)
 
-            ' Below 0.3 each notch moves the value by 0.01, above that by 0.1. With Delta 120,
-            ' 0.25 becomes 0.26 and 0.5 becomes 0.6.
+            ' Below 0.3 each notch moves the value by 0.01, above that by 0.1.
             If Math.Abs(DD) <= 0.3 Then
                 DD += e.Delta / 12000.0
                 DD = (CLng(DD * 100) \ 1) / 100.0
