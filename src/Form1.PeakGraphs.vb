@@ -54,10 +54,10 @@ Partial Public Class Form1
                 Array.Copy(NPXX, NYI, iCurveDotNumber)
         End Select
 
-        Dim nX, pX, nY, pY As Double
+        Dim pMax, pMin, nMax, nMin As Double
         'スタート位置とストップ位置を求める
-        Functions1.calcMaxMin(PXI, iCurveDotNumber, nX, pX)
-        Functions1.calcMaxMin(NYI, iCurveDotNumber, nY, pY)
+        Functions1.calcMaxMin(PXI, iCurveDotNumber, pMax, pMin)
+        Functions1.calcMaxMin(NYI, iCurveDotNumber, nMax, nMin)
 
         If isDebug Then
             DrawDataCLEAR(PictureBox11, Color.White)
@@ -71,11 +71,11 @@ Partial Public Class Form1
                 ' original sign for the non-inverted path and later redraws.
                 NXI(I) = -1.0 * NYI(I)
             Next
-            ' When inverted, the flipped curve's bound becomes -pY and is compared with nX, and
+            ' When inverted, the flipped curve's bound becomes -nMin and is compared with pMax, and
             ' the larger one is used, with 0.0 in the second slot.
-            DrawPeek(PictureBox11, PXI, NXI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, Math.Max(nX, -1.0 * pY), 0.0, TitleName)
+            DrawPeek(PictureBox11, PXI, NXI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, Math.Max(pMax, -1.0 * nMin), 0.0, TitleName)
         Else
-            DrawPeek(PictureBox11, PXI, NYI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, nX, pY, TitleName)
+            DrawPeek(PictureBox11, PXI, NYI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, pMax, nMin, TitleName)
         End If
 
     End Sub
@@ -129,10 +129,10 @@ Partial Public Class Form1
                 Array.Copy(NPXX, NYI, iCurveDotNumber)
         End Select
 
-        Dim nX, pX, nY, pY As Double
+        Dim pMax, pMin, nMax, nMin As Double
         'スタート位置とストップ位置を求める
-        Functions1.calcMaxMin(PXI, iCurveDotNumber, nX, pX)
-        Functions1.calcMaxMin(NYI, iCurveDotNumber, nY, pY)
+        Functions1.calcMaxMin(PXI, iCurveDotNumber, pMax, pMin)
+        Functions1.calcMaxMin(NYI, iCurveDotNumber, nMax, nMin)
 
         If isDebug Then
             DrawDataCLEAR(PictureBox12, Color.White)
@@ -144,9 +144,9 @@ Partial Public Class Form1
             For I = 0 To iCurveDotNumber - 1
                 NXI(I) = -1.0 * NYI(I)
             Next
-            DrawPeek(PictureBox12, PXI, NXI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, Math.Max(nX, -1.0 * pY), 0.0, TitleName)
+            DrawPeek(PictureBox12, PXI, NXI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, Math.Max(pMax, -1.0 * nMin), 0.0, TitleName)
         Else
-            DrawPeek(PictureBox12, PXI, NYI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, nX, pY, TitleName)
+            DrawPeek(PictureBox12, PXI, NYI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, pMax, nMin, TitleName)
         End If
 
     End Sub
@@ -200,10 +200,10 @@ Partial Public Class Form1
                 Array.Copy(NPXX, NYI, iCurveDotNumber)
         End Select
 
-        Dim nX, pX, nY, pY As Double
+        Dim pMax, pMin, nMax, nMin As Double
         'スタート位置とストップ位置を求める
-        Functions1.calcMaxMin(PXI, iCurveDotNumber, nX, pX)
-        Functions1.calcMaxMin(NYI, iCurveDotNumber, nY, pY)
+        Functions1.calcMaxMin(PXI, iCurveDotNumber, pMax, pMin)
+        Functions1.calcMaxMin(NYI, iCurveDotNumber, nMax, nMin)
 
         If isDebug Then
             DrawDataCLEAR(PictureBox11, Color.White)
@@ -215,9 +215,9 @@ Partial Public Class Form1
             For I = 0 To iCurveDotNumber - 1
                 NXI(I) = -1.0 * NYI(I)
             Next
-            DrawPeek(PictureBox11, PXI, NXI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, Math.Max(nX, -1.0 * pY), 0.0, TitleName)
+            DrawPeek(PictureBox11, PXI, NXI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, Math.Max(pMax, -1.0 * nMin), 0.0, TitleName)
         Else
-            DrawPeek(PictureBox11, PXI, NYI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, nX, pY, TitleName)
+            DrawPeek(PictureBox11, PXI, NYI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, pMax, nMin, TitleName)
         End If
 
     End Sub
@@ -268,10 +268,10 @@ Partial Public Class Form1
                 Array.Copy(NPXX, NYI, iCurveDotNumber)
         End Select
 
-        Dim nX, pX, nY, pY As Double
+        Dim pMax, pMin, nMax, nMin As Double
         'スタート位置とストップ位置を求める
-        Functions1.calcMaxMin(PXI, iCurveDotNumber, nX, pX)
-        Functions1.calcMaxMin(NYI, iCurveDotNumber, nY, pY)
+        Functions1.calcMaxMin(PXI, iCurveDotNumber, pMax, pMin)
+        Functions1.calcMaxMin(NYI, iCurveDotNumber, nMax, nMin)
 
         If isDebug Then
             DrawDataCLEAR(PictureBox12, Color.White)
@@ -283,9 +283,9 @@ Partial Public Class Form1
             For I = 0 To iCurveDotNumber - 1
                 NXI(I) = -1.0 * NYI(I)
             Next
-            DrawPeek(PictureBox12, PXI, NXI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, Math.Max(nX, -1.0 * pY), 0.0, TitleName)
+            DrawPeek(PictureBox12, PXI, NXI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, Math.Max(pMax, -1.0 * nMin), 0.0, TitleName)
         Else
-            DrawPeek(PictureBox12, PXI, NYI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, nX, pY, TitleName)
+            DrawPeek(PictureBox12, PXI, NYI, iCurveDotNumber, iCurveOneLamda, Color.Blue, Color.Red, "LINE", charTitle, pMax, nMin, TitleName)
         End If
     End Sub
 
