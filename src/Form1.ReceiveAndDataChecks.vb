@@ -50,8 +50,6 @@ Partial Public Class Form1
                 DispFFT1() 'Receiveのピークを表示
             End If
             If CheckBox12.Checked Then
-                ' In a single-line If both colon-separated calls belong to Then, so DrawPeek2 runs
-                ' only for "T" and DrawZPeek2 only for "Z". Any other first letter draws no peaks.
                 If Mid(sPeekType, 1, 1) = "T" Then DrawPeek1() : DrawPeek2()
                 If Mid(sPeekType, 1, 1) = "Z" Then DrawZPeek1() : DrawZPeek2()
             Else
@@ -96,8 +94,7 @@ Partial Public Class Form1
         ' rejected too, so more than 64 samples (NoOfDataOfOneWave*c) are needed.
         If i < 6 Then Exit Sub
         ' The loop left i as the largest exponent from 6 to 16 with 2^i below the sample count, so
-        ' this doubles it to the next power of two. For example, NoOfDataOfOneWave*c = 1000 gives
-        ' i = 9 (512) and FFTN = 1024.
+        ' this doubles it to the next power of two.
         i = 2 ^ (i + 1)
         FFTN = i
         Dim max As Double, min As Double
@@ -149,15 +146,14 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Every failed check appends its code to "No Problem", so the result equals "No Problem" only
-    ''' when all checks pass. For example, a bad ZoCo gives "No Problem5:ZoCo,". Val returns 0 for
-    ''' empty or non-numeric text, so such fields fail every lower bound above zero.
+    ''' when all checks pass. For example, a bad ZoCo gives "No Problem5:ZoCo,".
     ''' </summary>
     Public Function CheckDataA() As String
         'データチェックをしてチェック子細を返す
         ' No problem なら NO Problemを返す
         Dim strMemo As String = "No Problem"
         ' Thickness times NoOfDataOfOneWave is the layer's sample count, and each layer must cover
-        ' at least 4 samples. With 100 samples per wave, the smallest accepted thickness is 0.04.
+        ' at least 4 samples.
         Dim minTh As Double = 4 / NoOfDataOfOneWave
 
         If isDebug Then
