@@ -27,11 +27,8 @@ Partial Public Class Form1
         Dim TTL, AMPL As Integer
         Dim Time As Double
 
-        ' Cycle count used by "ALL" and "AMP". Val gives 0 for non-numeric text, so those loops
-        ' then run zero times and only the headers are saved.
+        ' Cycle count used by "ALL" and "AMP".
         TTL = Val(TextBox15.Text)
-        ' From here on, any runtime error jumps to errHandler, which shows the error and restores
-        ' the cursor.
         On Error GoTo errHandler
         ' A name passed in skips the dialog, the extension check and the title update.
         If sFileName <> "" Then
@@ -102,8 +99,8 @@ Partial Public Class Form1
             Fdata = Fdata & "#" & vbCrLf
             Fdata = Fdata & "# Data Number/Cycle =" & Str(NoOfDataOfOneWave) & vbCrLf
             Fdata = Fdata & "# Number of Cycle=" & TextBox15.Text & vbCrLf
-            ' The total is samples per cycle × cycles. For example, 256 × 4 gives "1024". It
-            ' matches the number of value lines written below.
+            ' The total is samples per cycle × cycles. It matches the number of value lines
+            ' written below.
             Fdata = Fdata & Format(NoOfDataOfOneWave * Val(TextBox15.Text), "0") & vbCrLf
             ' Characters 5–6 of Index pick the array (XX, OP, DO, CO, AI). Character 7 picks the
             ' mode: "P" or nothing writes the samples as they are, and anything else writes a
@@ -115,8 +112,6 @@ Partial Public Class Form1
                 For i = 0 To CInt(NoOfDataOfOneWave) * Val(TextBox15.Text) - 1
                     ' Codes other than these five add no value lines.
                     If Mid(Index, 5, 2) = "XX" Then
-                        ' Format uses the current culture, so the decimal separator can be a comma
-                        ' on some systems. Str, used in the CSV outputs, always writes a point.
                         Fdata = Fdata & Format(XX(i), "0.000000") & vbCrLf
                     ElseIf Mid(Index, 5, 2) = "OP" Then
                         Fdata = Fdata & Format(XOP(i), "0.000000") & vbCrLf
@@ -129,8 +124,7 @@ Partial Public Class Form1
                     End If
                 Next i
             Else
-                ' The running sum starts at zero on each call. For example, samples 0.5, 0.25,
-                ' -0.75 are written as 0.500000, 0.750000, 0.000000.
+                ' The running sum starts at zero on each call.
                 Time = 0
                 For i = 0 To CInt(NoOfDataOfOneWave) * Val(TextBox15.Text) - 1
                     If Mid(Index, 5, 2) = "XX" Then
@@ -151,7 +145,6 @@ Partial Public Class Form1
             ' The control text is written between two identical markers. A text that contains the
             ' marker itself would end the block early.
             Fdata = "Contoso P to R Script File =," & FileName & vbCrLf
-            ' Now().ToString follows the current culture's date format.
             Fdata = Fdata & "Date:," & Now().ToString & vbCrLf
             Fdata = Fdata & "##-ControlText-##" & TextBox43.Text & "##-ControlText-##" & vbCrLf
         ElseIf Index = "STATUS" Then
@@ -239,8 +232,6 @@ Partial Public Class Form1
             If CheckBox17.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf
             Fdata = Fdata & "Ideal Backing for 2nd.X'tal=,"
             If CheckBox19.Checked Then Fdata = Fdata & "ON" & vbCrLf Else Fdata = Fdata & "OFF" & vbCrLf
-            ' Str writes -1 when nothing is selected, and a leading space before non-negative
-            ' numbers.
             Fdata = Fdata & "Chart#11 selected=," & Str(ListBox1.SelectedIndex) & vbCrLf
             Fdata = Fdata & "Chart#12 selected=," & Str(ListBox2.SelectedIndex) & vbCrLf
             Fdata = Fdata & "Material Ratio=," & TextBox44.Text & vbCrLf
@@ -401,8 +392,7 @@ Partial Public Class Form1
                 Fdata = Fdata & Str(i) & " , " & Str(XX(i)) & vbCrLf
             Next i
         ElseIf Index = "FFTS" Then
-            ' Only the lower half of the FFT is saved. For example, FFTN = 1024 gives a header of
-            ' "512" and rows 0–511.
+            ' Only the lower half of the FFT is saved.
             Fdata = "FFT Data total= ," & Str(FFTN / 2) & vbCrLf
             Fdata = Fdata & "No.  , FFT1x , FFT1y , FFT1sp , FFT2x , FFT2y , FFT2sp" & vbCrLf
             ' All six FFT arrays must hold at least FFTN / 2 entries.
