@@ -25,7 +25,7 @@ Partial Public Class Form1
         Dim i As Integer
         Dim Fdata, FileName, FText As String
         Dim TTL, AMPL As Integer
-        Dim Time As Double
+        Dim RunningSum As Double
 
         ' Cycle count used by "ALL" and "AMP".
         TTL = Val(TextBox15.Text)
@@ -125,20 +125,20 @@ Partial Public Class Form1
                 Next i
             Else
                 ' The running sum starts at zero on each call.
-                Time = 0
+                RunningSum = 0
                 For i = 0 To CInt(NoOfDataOfOneWave) * Val(TextBox15.Text) - 1
                     If Mid(Index, 5, 2) = "XX" Then
-                        Time = Time + XX(i)
+                        RunningSum = RunningSum + XX(i)
                     ElseIf Mid(Index, 5, 2) = "OP" Then
-                        Time = Time + XOP(i)
+                        RunningSum = RunningSum + XOP(i)
                     ElseIf Mid(Index, 5, 2) = "DO" Then
-                        Time = Time + XDO(i)
+                        RunningSum = RunningSum + XDO(i)
                     ElseIf Mid(Index, 5, 2) = "CO" Then
-                        Time = Time + XCO(i)
+                        RunningSum = RunningSum + XCO(i)
                     ElseIf Mid(Index, 5, 2) = "AI" Then
-                        Time = Time + XAI(i)
+                        RunningSum = RunningSum + XAI(i)
                     End If
-                    Fdata = Fdata & Format(Time, "0.000000") & vbCrLf
+                    Fdata = Fdata & Format(RunningSum, "0.000000") & vbCrLf
                 Next i
             End If
         ElseIf Index = "SCRIPT" Then
