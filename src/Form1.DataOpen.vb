@@ -260,7 +260,7 @@ Partial Public Class Form1
             ' The type tag is the first comma field, and only its first 10 characters are
             ' compared. On a mismatch nothing but the title changes.
             DataArray(0) = Mid(bb, 1, InStr(bb, ",") - 1)
-            If Mid(DataArray(0), 1, 10) <> Mid(CStr("Contoso P to R Script File"), 1, 10) Then
+            If Mid(DataArray(0), 1, 10) <> Mid("Contoso P to R Script File", 1, 10) Then
                 MessageBox.Show("ファイルのタイプが異なります。", "注意", MessageBoxButtons.OK)
             Else
                 ' The text between the "##-ControlText-##" marker and the next "##-Cont" is only
@@ -280,7 +280,7 @@ Partial Public Class Form1
             '------------------------------------------------------------------
             DataArray(0) = Mid(bb, 1, InStr(bb, ",") - 1)
             ' Same 10-character tag check as for scripts, against the data-file tag.
-            If Mid(DataArray(0), 1, 10) <> Mid(CStr("Contoso P to R Data File ="), 1, 10) Then
+            If Mid(DataArray(0), 1, 10) <> Mid("Contoso P to R Data File =", 1, 10) Then
                 MessageBox.Show("ファイルのタイプが異なります。", "注意", MessageBoxButtons.OK)
 
             Else
@@ -886,7 +886,7 @@ Partial Public Class Form1
             ' Wave from oscilloscope
             '------------------------------------------------------------------
             DataArray(0) = Mid(bb, 1, InStr(bb, vbCr) - 1)
-            If Mid(DataArray(0), 1, 10) <> Mid(CStr("Pulser Wave Data File ="), 1, 10) Then
+            If Mid(DataArray(0), 1, 10) <> Mid("Pulser Wave Data File =", 1, 10) Then
                 MessageBox.Show("ファイルのタイプが異なります。", "注意", MessageBoxButtons.OK)
             Else
                 ' Reads four header lines; each value is the text after the first comma, up to CR.
@@ -953,7 +953,7 @@ Partial Public Class Form1
             '------------------------------------------------------------------
             DataArray(0) = Mid(bb, 1, InStr(bb, ",") - 1)
             ' The first comma field must be "x-axis".
-            If Mid(DataArray(0), 1, 7) <> Mid(CStr("x-axis"), 1, 7) Then
+            If Mid(DataArray(0), 1, 7) <> Mid("x-axis", 1, 7) Then
                 MessageBox.Show("File type error", "Caution", MessageBoxButtons.OK)
             Else
                 For DataIndex = 0 To 1
