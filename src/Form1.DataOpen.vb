@@ -104,26 +104,22 @@ Partial Public Class Form1
             Dim InputMsg As String = InputBox("Input data number for one Lamda", "Lamda#", Str(NoOfDataOfOneWave))
             ' Cancel gives an empty answer and ends the load with no data changed.
             If InputMsg = "" Then GoTo lineEnd
-            ' The file must hold at least points-per-lambda times Width values: 100 per lambda
-            ' with Width 8 needs 800.
+            ' The file must hold at least points-per-lambda times Width values.
             If DataProp < Val(InputMsg) * Val(TextBox15.Text) Then
                 MsgBox("Total data is too enough" & Chr(13) & "change ""Width""!", MsgBoxStyle.OkOnly, "Caution")
                 GoTo lineEnd
             End If
             Dim iLamdaNo As Integer = Val(InputMsg)
             bb = Mid(bb, InStr(bb, vbCrLf) + 1)
-            ' Array.Clear needs both arrays to hold at least 32767 elements.
             Array.Clear(XCO, 0, 32767)
             Array.Clear(XXX, 0, 32767)
-            ' One value per line. Val skips the LF left at the front by the previous cut.
+            ' One value per line.
             For DataIndex = 0 To DataProp - 1
                 bb = Trim(bb)
                 XXX(DataIndex) = Val(Mid(bb, 1, InStr(bb, vbCrLf) - 1))
                 bb = Mid(bb, InStr(bb, vbCrLf) + 1)
             Next
-            ' Resamples to NoOfDataOfOneWave points per wave. The "/" gives a Double, and the
-            ' index rounds to even: with 50 file points per lambda and NoOfDataOfOneWave 100,
-            ' XCO(3) takes XXX(2), since 3 × 50 / 100 = 1.5. The loop runs through
+            ' Resamples to NoOfDataOfOneWave points per wave. The loop runs through
             ' NoOfDataOfOneWave × Width inclusive.
             For DataIndex = 0 To NoOfDataOfOneWave * Val(TextBox15.Text)
                 XCO(DataIndex) = XXX(DataIndex * iLamdaNo / CInt(NoOfDataOfOneWave))
@@ -237,7 +233,6 @@ Partial Public Class Form1
                 bb = LTrim(bb)
                 strAA = Mid(bb, 1, InStr(bb, vbTab) - 1)
                 ' Stores the previous row's value minus this one, with 0 before the first row.
-                ' Column values 2.0, 2.5, 2.1 give -2.0, -0.5, 0.4.
                 XCO(DataIndex - iDataStart) = DIFFENCE1 - Val(strAA)
                 DIFFENCE1 = Val(strAA)
                 bb = Mid(bb, InStr(bb, vbTab) + 1)
@@ -490,8 +485,7 @@ Partial Public Class Form1
 
                 If DataArray(83) = " " Then DataArray(83) = "5"
                 TextBox52.Text = DataArray(83)
-                ' Same as testing for "ON" alone. The note added to strMsg shows in the start-up
-                ' message.
+                ' The note added to strMsg shows in the start-up message.
                 If DataArray(84) <> " " And DataArray(84) = "ON" Then
                     Me.CheckBox22.Checked = True
                     Me.ToolStripMenuItem37.Checked = True
@@ -922,16 +916,14 @@ Partial Public Class Form1
                     XXX(DataIndex) = Val(aa)
                     bb = Mid(bb, InStr(bb, ",") + 1)          '移動
                 Next
-                ' Subtracts sample 0 so the wave starts at zero: 0.3, 0.5, 0.1 become 0, 0.2,
-                ' -0.2. XXX(0) is cleared only after the loop because the loop reads it.
+                ' Subtracts sample 0 so the wave starts at zero. XXX(0) is cleared only after the
+                ' loop because the loop reads it.
                 For DataIndex = 1 To iDataTotal - 1
                     XXX(DataIndex) -= XXX(0)
                 Next
                 XXX(0) = 0.0#
-                ' Resamples into XEXT over NoOfDataOfOneWave × Width points, rounding the index to
-                ' even. With NoOfDataOfOneWave 100 and 50 file points per wave, XEXT(7) takes
-                ' XXX(4), since 3.5 rounds to 4. Where that index reaches iDataTotal, past the
-                ' samples read, the last file sample is repeated.
+                ' Resamples into XEXT over NoOfDataOfOneWave × Width points. Where the file index
+                ' reaches iDataTotal, past the samples read, the last file sample is repeated.
                 For DataIndex = 0 To CInt(NoOfDataOfOneWave) * Val(TextBox15.Text) - 1
                     If CInt(DataIndex * iWaveResol / CInt(NoOfDataOfOneWave)) >= iDataTotal Then '#+20120703
                         XEXT(DataIndex) = XXX(iDataTotal - 1) '#+20120703
