@@ -216,7 +216,7 @@ Partial Public Class Form1
                 If Mid(bb, 1, 1) = vbLf Then bb = Mid(bb, 2)
             Next
             'Set reference
-            Dim DIFFENCE1 As Double = 0.0#
+            Dim PrevValue As Double = 0.0#
             For DataIndex = iDataStart To iDataStart + iDataNumber - 1
                 bb = LTrim(bb)
                 strAA = Mid(bb, 1, InStr(bb, vbTab) - 1)
@@ -233,8 +233,8 @@ Partial Public Class Form1
                 bb = LTrim(bb)
                 strAA = Mid(bb, 1, InStr(bb, vbTab) - 1)
                 ' Stores the previous row's value minus this one, with 0 before the first row.
-                XCO(DataIndex - iDataStart) = DIFFENCE1 - Val(strAA)
-                DIFFENCE1 = Val(strAA)
+                XCO(DataIndex - iDataStart) = PrevValue - Val(strAA)
+                PrevValue = Val(strAA)
                 bb = Mid(bb, InStr(bb, vbTab) + 1)
                 bb = LTrim(bb)
                 bb = Mid(bb, InStr(bb, vbCr) + 1)
@@ -982,12 +982,12 @@ Partial Public Class Form1
                     For DataIndex = 0 To CInt(NoOfDataOfOneWave) * Val(TextBox25.Text) - 1
                         XEXT(DataIndex) = XXX(0)
                     Next
-                    Dim Invoke_Stertpoint As Integer
+                    Dim iHoldStart As Integer
                     ' Counted in NoOfDataOfOneWave like the loop below: where the resampled waves
                     ' end, and from there on the last sample read, XXX(iResol × iWaveNumber − 1), is repeated.
-                    Invoke_Stertpoint = CInt(NoOfDataOfOneWave) * (iWaveNumber + Val(TextBox25.Text)) - 1
+                    iHoldStart = CInt(NoOfDataOfOneWave) * (iWaveNumber + Val(TextBox25.Text)) - 1
                     For DataIndex = CInt(NoOfDataOfOneWave) * Val(TextBox25.Text) To CInt(NoOfDataOfOneWave) * Val(TextBox15.Text) - 1
-                        If DataIndex >= Invoke_Stertpoint Then
+                        If DataIndex >= iHoldStart Then
                             XEXT(DataIndex) = XXX(iResol * iWaveNumber - 1)
                         Else
                             ' Counts from the end of the delay, so the first resampled point is
