@@ -82,8 +82,8 @@ Partial Public Class Form1
                 End If
             End If
 
-            ' In a single-line If, the Else binds to the inner If. A mismatched name leaves the
-            ' box alone, while any value other than exactly "ON", including "on", clears it.
+            ' A mismatched name leaves the box alone, while any value other than exactly "ON",
+            ' including "on", clears it.
             If (Trim(sLine) = "ATT") Then If Trim(sItemName) = "ON" Then CheckBox13.Checked = True Else CheckBox13.Checked = False
 
             If (Trim(sLine) = "Dfrt") Then
@@ -239,15 +239,13 @@ Partial Public Class Form1
             If ((Trim(sLine) = "Pink") And (Trim(sItemName) = "ON")) Then RadioButton16.Checked = True
             If ((Trim(sLine) = "Ext") And (Trim(sItemName) = "ON")) Then RadioButton6.Checked = True
 
-            ' These routines run to completion before the next record is parsed, so later records
-            ' see the state they leave behind.
             If ((Trim(sLine) = "IdealCondition") And (Trim(sItemName) = "ON")) Then IdealConndition()
             If ((Trim(sLine) = "bestZ") And (Trim(sItemName) = "ON")) Then bestZ()
             If ((Trim(sLine) = "ZvsPeek") And (Trim(sItemName) = "ON")) Then ZvsPeek()
             If ((Trim(sLine) = "ThvsPeek") And (Trim(sItemName) = "ON")) Then ThvsPeek()
 
             ' Only waits strictly between 0.1 and 9.9 seconds. Values of 0.1, 10 or text are
-            ' skipped without notice. Val reads a leading number, so "2s" waits 2 seconds.
+            ' skipped without notice.
             If ((Trim(sLine) = "Wait") And (Val(Trim(sItemName)) > 0.1) And (Val(Trim(sItemName)) < 9.9)) Then
                 Delay_s(Val(Trim(sItemName)))
             End If
