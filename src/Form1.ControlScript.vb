@@ -63,9 +63,9 @@ Partial Public Class Form1
             ' Matched by prefix. The ninth character is passed as the level, so "AutoGain3:ON,"
             ' calls AutoGain("3"), and a bare "AutoGain" passes an empty string. AutoGain is
             ' called for OFF as well as ON.
-            If (Mid((Trim(sLine)), 1, 8) = "AutoGain") Then
+            If (Mid(Trim(sLine), 1, 8) = "AutoGain") Then
                 If Trim(sItemName) = "ON" Then CheckBox2.Checked = True Else CheckBox2.Checked = False
-                AutoGain(Mid((Trim(sLine)), 9, 1)) 'Autoゲインのレベルの設定
+                AutoGain(Mid(Trim(sLine), 9, 1)) 'Autoゲインのレベルの設定
             End If
 
             If (Trim(sLine) = "FFTLink") Then
