@@ -111,7 +111,7 @@ Partial Public Class Form1
             CalcXtalInternal()
             CalcAmpInput()
             DispAmpInput()
-            Functions1.calcMaxMin(XAI, (NoOfDataOfOneWave * c), max, min)
+            Functions1.calcMaxMin(XAI, NoOfDataOfOneWave * c, max, min)
             FFT2x(n) = max
             FFT2y(n) = min
         Next n
