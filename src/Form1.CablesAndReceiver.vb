@@ -35,7 +35,7 @@ Partial Public Class Form1
             strVal2 = Mid(strVal0, 1, InStr(strVal0 & ":", ":") - 1)
             strVal0 = Mid(strVal0, InStr(strVal0 & ":", ":") + 1)
             '''check2
-            If (IsNumeric(strVal1) = True) And (IsNumeric(strVal2) = True) And (IsNumeric(strVal0) = True) Then
+            If IsNumeric(strVal1) And IsNumeric(strVal2) And IsNumeric(strVal0) Then
 
                 ' Both reflection coefficients must lie strictly between -1 and 1; the delay has
                 ' no range check here. For example, "4.7 : 0.2 : -0.5" passes and "4.7 : 1 : 0" is
@@ -56,7 +56,7 @@ Partial Public Class Form1
                     ' before the flag goes up, so their TextChanged handlers can still redraw
                     ' while CheckBox29 is checked.
                     bStartUpFlg = True
-                    If ToolStripMenuItem20.Checked = True Then
+                    If ToolStripMenuItem20.Checked Then
                         If MsgBox("UseRcv. Cable?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                             ToolStripMenuItem20.Checked = False
                         End If
@@ -67,7 +67,7 @@ Partial Public Class Form1
 
                     End If
                     ' CheckBox29 always ends equal to the menu item, whichever answer was given.
-                    If ToolStripMenuItem20.Checked = True Then
+                    If ToolStripMenuItem20.Checked Then
                         CheckBox29.Checked = True
                     Else
                         CheckBox29.Checked = False
@@ -89,8 +89,8 @@ Partial Public Class Form1
     Private Sub ReceveOnlyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReceveOnlyToolStripMenuItem.Click
         ' Ignored during startup. Either direction clears bRcvDataAvalable, so toggling always
         ' discards previously received data. No recalculation happens here.
-        If bStartUpFlg = False Then
-            If ReceveOnlyToolStripMenuItem.Checked = True Then
+        If Not bStartUpFlg Then
+            If ReceveOnlyToolStripMenuItem.Checked Then
                 ReceveOnlyToolStripMenuItem.Checked = False
                 bRcvDataAvalable = False
             Else
@@ -115,10 +115,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox46_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox46.TextChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             ' TextBox46, 47 and 48 belong to the set switched by CheckBox28; edits there redraw
             ' only while it is checked.
-            If CheckBox28.Checked() = True Then
+            If CheckBox28.Checked Then
                 CalcAndDisp()
             End If
         End If
@@ -133,10 +133,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox51_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox51.TextChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             ' TextBox51, 49 and 50 hold the cable delay, ra and rt, and redraw only while
             ' CheckBox29 is checked.
-            If CheckBox29.Checked() = True Then
+            If CheckBox29.Checked Then
                 CalcAndDisp()
             End If
         End If
@@ -153,8 +153,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox47_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox47.TextChanged
-        If bStartUpFlg = False Then
-            If CheckBox28.Checked() = True Then
+        If Not bStartUpFlg Then
+            If CheckBox28.Checked Then
                 CalcAndDisp()
             End If
         End If
@@ -173,8 +173,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox48_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox48.TextChanged
-        If bStartUpFlg = False Then
-            If CheckBox28.Checked() = True Then
+        If Not bStartUpFlg Then
+            If CheckBox28.Checked Then
                 CalcAndDisp()
             End If
         End If
@@ -193,8 +193,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox49_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox49.TextChanged
-        If bStartUpFlg = False Then
-            If CheckBox29.Checked() = True Then
+        If Not bStartUpFlg Then
+            If CheckBox29.Checked Then
                 CalcAndDisp()
             End If
         End If
@@ -213,8 +213,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox50_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox50.TextChanged
-        If bStartUpFlg = False Then
-            If CheckBox29.Checked() = True Then
+        If Not bStartUpFlg Then
+            If CheckBox29.Checked Then
                 CalcAndDisp()
             End If
         End If
@@ -250,7 +250,7 @@ Partial Public Class Form1
 
     Private Sub TextBox52_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox52.TextChanged
         ' TextBox52 has no enabling checkbox, so every change outside startup redraws.
-        If (bStartUpFlg = True) Then
+        If bStartUpFlg Then
             Exit Sub
         End If
 
@@ -259,7 +259,7 @@ Partial Public Class Form1
 
 
     Private Sub CheckBox22_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox22.CheckedChanged
-        If (bStartUpFlg = True) Then
+        If bStartUpFlg Then
             Exit Sub
         End If
         ' ToolStripMenuItem37 mirrors CheckBox22.
@@ -273,7 +273,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox23_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox23.CheckedChanged
-        If (bStartUpFlg = True) Then
+        If bStartUpFlg Then
             Exit Sub
         End If
 
@@ -281,7 +281,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox24_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox24.CheckedChanged
-        If (bStartUpFlg = True) Then
+        If bStartUpFlg Then
             Exit Sub
         End If
 
@@ -324,11 +324,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox53_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox53.TextChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
         ' The high limit in TextBox53 is used only while CheckBox25 is checked.
-        If CheckBox25.Checked() = False Then
+        If Not CheckBox25.Checked Then
             Exit Sub
         End If
 
@@ -341,13 +341,13 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox25_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox25.CheckedChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
 
         ' The menu item shows the filter as on while either limit is enabled. It is off only when
         ' both boxes are cleared.
-        If (CheckBox25.Checked() = True) Or (CheckBox26.Checked() = True) Then
+        If CheckBox25.Checked Or CheckBox26.Checked Then
             ToolStripMenuItem22.Checked = True
         Else
             ToolStripMenuItem22.Checked = False
@@ -389,11 +389,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox54_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox54.TextChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
         ' The low limit in TextBox54 is used only while CheckBox26 is checked.
-        If CheckBox26.Checked() = False Then
+        If Not CheckBox26.Checked Then
             Exit Sub
         End If
         CalcAndDisp()
@@ -434,10 +434,10 @@ Partial Public Class Form1
 
     Private Sub TextBox55_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox55.TextChanged
 
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
-        If CheckBox27.Checked() = False Then
+        If Not CheckBox27.Checked Then
             Exit Sub
         End If
 
@@ -446,12 +446,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton29_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton29.CheckedChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
         ' TextBox55 and RadioButton26 to 29 belong to the CheckBox27 set and redraw only while it
         ' is checked.
-        If CheckBox27.Checked() = False Then
+        If Not CheckBox27.Checked Then
             Exit Sub
         End If
 
@@ -459,10 +459,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton28_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton28.CheckedChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
-        If CheckBox27.Checked() = False Then
+        If Not CheckBox27.Checked Then
             Exit Sub
         End If
 
@@ -470,10 +470,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton27_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton27.CheckedChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
-        If CheckBox27.Checked() = False Then
+        If Not CheckBox27.Checked Then
             Exit Sub
         End If
 
@@ -481,10 +481,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton26_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton26.CheckedChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
-        If CheckBox27.Checked() = False Then
+        If Not CheckBox27.Checked Then
             Exit Sub
         End If
 
@@ -492,7 +492,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox27_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox27.CheckedChanged
-        If (bStartUpFlg = True) Then
+        If bStartUpFlg Then
             Exit Sub
         End If
 
@@ -500,11 +500,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox26_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox26.CheckedChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
 
-        If CheckBox25.Checked() = True Or CheckBox26.Checked() = True Then
+        If CheckBox25.Checked Or CheckBox26.Checked Then
             ToolStripMenuItem22.Checked = True
         Else
             ToolStripMenuItem22.Checked = False
@@ -519,7 +519,7 @@ Partial Public Class Form1
         Dim strVal1 As String
 
         ' Ignored while the form is still starting up.
-        If bStartUpFlg = True Then Exit Sub
+        If bStartUpFlg Then Exit Sub
 
         strSbuf = (TextBox54.Text & " : " & TextBox53.Text)
 
@@ -541,7 +541,7 @@ Partial Public Class Form1
             strVal1 = Mid(strVal0, 1, InStr(strVal0 & ":", ":") - 1)
             strVal0 = Mid(strVal0, InStr(strVal0 & ":", ":") + 1)
             'check 2
-            If (IsNumeric(strVal1) = True) And (IsNumeric(strVal0) = True) Then
+            If IsNumeric(strVal1) And IsNumeric(strVal0) Then
                 ' Each limit must lie in 0 to 9.99. Unlike the cable dialog, a rejected or
                 ' non-numeric entry leaves without any recalculation.
                 If (Val(strVal1) < 0) Or (Val(strVal0) < 0) Or (Val(strVal1) > 9.99) Or (Val(strVal0) > 9.99) Then
@@ -562,7 +562,7 @@ Partial Public Class Form1
                 ' their handlers. Those handlers would recompute ToolStripMenuItem22 from a
                 ' half-updated pair of boxes and redraw once per box.
                 bStartUpFlg = True
-                If (ToolStripMenuItem22.Checked = True) Then
+                If ToolStripMenuItem22.Checked Then
                     ' When the filter was already on, both boxes are forced on before the
                     ' question, so the new limits apply. Answering No turns the menu item and both
                     ' boxes off together.
@@ -603,12 +603,12 @@ Partial Public Class Form1
 
 
     Private Sub CheckBox28_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox28.CheckedChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
         ' CheckBox28 and ToolStripMenuItem19 mirror each other. The startup flag stops the pair
         ' from re-entering each other's handlers.
-        If CheckBox28.Checked() = True Then
+        If CheckBox28.Checked Then
             ToolStripMenuItem19.Checked = True
         Else
             ToolStripMenuItem19.Checked = False
@@ -619,12 +619,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox29_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox29.CheckedChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
         ' Keeps ToolStripMenuItem20 in step with CheckBox29. The menu handler sets this box under
         ' the startup flag, so this handler skips that path.
-        If CheckBox29.Checked() = True Then
+        If CheckBox29.Checked Then
             ToolStripMenuItem20.Checked = True
         Else
             ToolStripMenuItem20.Checked = False
@@ -635,7 +635,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox30_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox30.CheckedChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
         CalcAndDisp()
@@ -651,11 +651,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox56_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox56.TextChanged
-        If bStartUpFlg = True Then
+        If bStartUpFlg Then
             Exit Sub
         End If
         ' TextBox56 redraws only while CheckBox30 is checked.
-        If CheckBox30.Checked() = True Then
+        If CheckBox30.Checked Then
             CalcAndDisp()
         End If
     End Sub
@@ -753,10 +753,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox60_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox60.TextChanged
-        If bStartUpFlg = True Then Exit Sub
+        If bStartUpFlg Then Exit Sub
 
         ' TextBox60 to 63 redraw only while CheckBox31 is checked.
-        If CheckBox31.Checked = True Then
+        If CheckBox31.Checked Then
             CalcAndDisp()
         End If
     End Sub
@@ -783,9 +783,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox61_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox61.TextChanged
-        If bStartUpFlg = True Then Exit Sub
+        If bStartUpFlg Then Exit Sub
 
-        If CheckBox31.Checked = True Then
+        If CheckBox31.Checked Then
             CalcAndDisp()
         End If
 
@@ -813,19 +813,19 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox62_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox62.TextChanged
-        If bStartUpFlg = True Then Exit Sub
+        If bStartUpFlg Then Exit Sub
 
-        If CheckBox31.Checked = True Then
+        If CheckBox31.Checked Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub CheckBox31_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox31.CheckedChanged
-        If bStartUpFlg = True Then Exit Sub
+        If bStartUpFlg Then Exit Sub
 
         ' CheckBox31 also enables or disables TextBox60 to 63, so they cannot be edited while
         ' their values are unused.
-        If CheckBox31.Checked() = True Then
+        If CheckBox31.Checked Then
             TextBox60.Enabled = True
             TextBox61.Enabled = True
             TextBox62.Enabled = True
@@ -865,9 +865,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox63_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox63.TextChanged
-        If bStartUpFlg = True Then Exit Sub
+        If bStartUpFlg Then Exit Sub
 
-        If CheckBox31.Checked = True Then
+        If CheckBox31.Checked Then
             CalcAndDisp()
         End If
     End Sub
