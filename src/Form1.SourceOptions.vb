@@ -52,10 +52,10 @@ Partial Public Class Form1
 
         ' While bStartUpFlg is True, the handlers neither sync the menu nor recalculate. This lets
         ' code set many controls without a recalculation for each one.
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             ' Menu item 22 shows checked whenever either the low-pass or the high-pass filter box
             ' is checked.
-            If CheckBox25.Checked = True Or CheckBox26.Checked = True Then
+            If CheckBox25.Checked Or CheckBox26.Checked Then
                 ToolStripMenuItem22.Checked = True
             Else
                 ToolStripMenuItem22.Checked = False
@@ -67,7 +67,7 @@ Partial Public Class Form1
     ''' The two filter boxes are relabelled FFT or RC/CR according to CheckBox35.
     ''' </summary>
     Private Sub CheckBox35Changed()
-        If CheckBox35.Checked = True Then
+        If CheckBox35.Checked Then
             CheckBox25.Text = "FFT LP Fil."
             CheckBox26.Text = "FFT HP Fil."
         Else
@@ -77,8 +77,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox36_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox36.CheckedChanged
-        If bStartUpFlg = False Then
-            If CheckBox25.Checked = True Or CheckBox26.Checked = True Then
+        If Not bStartUpFlg Then
+            If CheckBox25.Checked Or CheckBox26.Checked Then
                 ToolStripMenuItem22.Checked = True
             Else
                 ToolStripMenuItem22.Checked = False
@@ -88,7 +88,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem32.Click
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             Dim DataBak, AddInstr As String
             Dim RepValue As MsgBoxResult
             DataBak = TextBox71.Text
@@ -98,7 +98,7 @@ Partial Public Class Form1
             If Len(AddInstr) = 0 Then
                 Exit Sub
             End If
-            If IsNumeric(AddInstr) = True Then
+            If IsNumeric(AddInstr) Then
                 ' Both limits are inclusive, so -0.5 and 0.5 are accepted.
                 If Val(AddInstr) < -0.5 Or Val(AddInstr) > 0.5 Then
                     MsgBox("value should be -0.5....+0.5 !", MsgBoxStyle.Exclamation, "caution")
@@ -114,7 +114,7 @@ Partial Public Class Form1
                     ' Whatever the current check state, the Yes/No answer decides the final one.
                     ' No unchecks a checked item, Yes checks an unchecked one, and any other case
                     ' leaves it as it is.
-                    If ToolStripMenuItem32.Checked = True Then
+                    If ToolStripMenuItem32.Checked Then
                         RepValue = MsgBox("Use asymmetric?", MsgBoxStyle.YesNo, "select")
                         If RepValue = MsgBoxResult.No Then
                             ToolStripMenuItem32.Checked = False
@@ -147,14 +147,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox71_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox71.TextChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub CheckBox37_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox37.CheckedChanged
-        If bStartUpFlg = False Then
-            If CheckBox37.Checked = True Then
+        If Not bStartUpFlg Then
+            If CheckBox37.Checked Then
                 ToolStripMenuItem33.Checked = True
             Else
                 ToolStripMenuItem33.Checked = False
@@ -167,7 +167,7 @@ Partial Public Class Form1
     ''' This click handler has no startup guard. The prompt appears whenever the item is clicked.
     ''' </summary>
     Private Sub ToolStripMenuItem33_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem33.Click
-        If ToolStripMenuItem33.Checked = True Then
+        If ToolStripMenuItem33.Checked Then
             If MsgBox("Integrate Sound Source?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                 ToolStripMenuItem33.Checked = False
                 ' Setting the check box raises its CheckedChanged handler, which syncs the menu
@@ -185,7 +185,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem34.Click
-        If ToolStripMenuItem34.Checked = True Then
+        If ToolStripMenuItem34.Checked Then
             If MsgBox("Add Under/Over shoot?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                 ToolStripMenuItem34.Checked = False
                 CheckBox38.Checked = False
@@ -199,8 +199,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox38_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox38.CheckedChanged
-        If bStartUpFlg = False Then
-            If CheckBox38.Checked = True Then
+        If Not bStartUpFlg Then
+            If CheckBox38.Checked Then
                 ToolStripMenuItem34.Checked = True
             Else
                 ToolStripMenuItem34.Checked = False
@@ -210,7 +210,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem35_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem35.Click
-        If ToolStripMenuItem35.Checked = True Then
+        If ToolStripMenuItem35.Checked Then
             If MsgBox("Use Absorb Kick Back ?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                 ToolStripMenuItem35.Checked = False
                 CheckBox39.Checked = False
@@ -261,19 +261,19 @@ Partial Public Class Form1
     Private Sub TextBox74_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox74.TextChanged
         ' Recalculation runs only when the drive-duty feature is enabled, so editing an inactive
         ' parameter costs nothing.
-        If bStartUpFlg = False AndAlso CheckBox40.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox40.Checked Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub CheckBox40_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox40.CheckedChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub ToolStripMenuItem36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem36.Click
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             Dim DataBak, AddInstr, TimeCnst As String
             Dim RepValue As MsgBoxResult
             DataBak = TextBox74.Text & "," & TextBox81.Text
@@ -294,7 +294,7 @@ Partial Public Class Form1
                 AddInstr = Mid(AddInstr, 1, InStr(AddInstr, ",") - 1)
 
 
-                If IsNumeric(AddInstr) = False Or IsNumeric(TimeCnst) = False Then
+                If Not IsNumeric(AddInstr) Or Not IsNumeric(TimeCnst) Then
                     MsgBox("not good values", MsgBoxStyle.Critical)
                     Exit Sub
                 Else
@@ -313,7 +313,7 @@ Partial Public Class Form1
                     ' CheckBox40 is already checked.
                     TextBox74.Text = Trim(AddInstr)
                     TextBox81.Text = Trim(TimeCnst)
-                    If ToolStripMenuItem36.Checked = True Then
+                    If ToolStripMenuItem36.Checked Then
                         RepValue = MsgBox("Use Drive Duty setting?", MsgBoxStyle.YesNo, "select")
                         If RepValue = MsgBoxResult.No Then
                             ToolStripMenuItem36.Checked = False
@@ -335,8 +335,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem37.Click
-        If bStartUpFlg = False Then
-            If ToolStripMenuItem37.Checked = True Then
+        If Not bStartUpFlg Then
+            If ToolStripMenuItem37.Checked Then
                 If MsgBox("Use Source Wave from Object?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                     ToolStripMenuItem37.Checked = False
                     CheckBox22.Checked = False
@@ -352,7 +352,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem38.Click
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             ' The confirmation comes first. Any answer other than Yes clears both the menu item
             ' and CheckBox41 and stops there.
             If MsgBox("This function need longer time to caliculate" & vbCr & "This function similar Velocity Distribution in X'tal" & vbCr & " Continue?", MsgBoxStyle.YesNo, "caution") <> MsgBoxResult.Yes Then
@@ -360,7 +360,7 @@ Partial Public Class Form1
                 CheckBox41.Checked = False
                 Exit Sub
             End If
-            If ToolStripMenuItem38.Checked = True Then
+            If ToolStripMenuItem38.Checked Then
                 If MsgBox("Use Velocity Distribution in X'tal?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                     ToolStripMenuItem38.Checked = False
                     CheckBox41.Checked = False
@@ -386,13 +386,13 @@ Partial Public Class Form1
 
     Private Sub TextBox75_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox75.TextChanged
         ' Recalculates only while CheckBox41 is checked.
-        If bStartUpFlg = False AndAlso CheckBox41.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox41.Checked Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub ToolStripMenuItem39_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem39.Click
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             Dim TextStr As String
 
 
@@ -406,7 +406,7 @@ Partial Public Class Form1
             ' The default offered is the reciprocal of TextBox56, so "0.05" shows as Q = 20. Str
             ' puts a leading space before positive numbers.
             TextStr = InputBox("Quality factor?" & vbCr & "1.1...100", "", Str(1 / Val(TextBox56.Text)))
-            If IsNumeric(TextStr) = True Then
+            If IsNumeric(TextStr) Then
                 If 1 / Val(TextStr) < 0.01 Then
                     Exit Sub
                 End If
@@ -414,7 +414,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
                 TextBox56.Text = Format(1 / Val(TextStr), "0.000")
-                If ToolStripMenuItem39.Checked = True Then
+                If ToolStripMenuItem39.Checked Then
                     If MsgBox("Use Quality Factor of X'tal?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                         ToolStripMenuItem39.Checked = False
                         CheckBox30.Checked = False
@@ -431,19 +431,19 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox41_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox41.CheckedChanged
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub ToolStripMenuItem40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem40.Click
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             If MsgBox("This function need longer time to caliculate" & vbCr & "This function similar as Quality Factor" & vbCr & " Continue?", MsgBoxStyle.YesNo, "caution") <> MsgBoxResult.Yes Then
                 ToolStripMenuItem40.Checked = False
                 CheckBox42.Checked = False
                 Exit Sub
             End If
-            If ToolStripMenuItem40.Checked = True Then
+            If ToolStripMenuItem40.Checked Then
                 If MsgBox("Use Velocity Distribution in X'tal?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                     ToolStripMenuItem40.Checked = False
                     CheckBox42.Checked = False
@@ -471,13 +471,13 @@ Partial Public Class Form1
 
     Private Sub TextBox76_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox76.TextChanged
         ' Recalculates only while CheckBox42 is checked.
-        If bStartUpFlg = False AndAlso CheckBox42.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox42.Checked Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub TextBox77_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If bStartUpFlg = False AndAlso CheckBox42.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox42.Checked Then
             CalcAndDisp()
         End If
     End Sub
@@ -515,14 +515,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox78_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox78.TextChanged
-        If bStartUpFlg = False AndAlso CheckBox42.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox42.Checked Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub CheckBox42_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox42.CheckedChanged
-        If bStartUpFlg = False Then
-            If CheckBox42.Checked = True Then
+        If Not bStartUpFlg Then
+            If CheckBox42.Checked Then
                 ToolStripMenuItem40.Checked = True
             Else
                 ToolStripMenuItem40.Checked = False
@@ -531,7 +531,7 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub CheckBox43_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox43.CheckedChanged
-        If bStartUpFlg = False AndAlso CheckBox42.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox42.Checked Then
             CalcAndDisp()
         End If
     End Sub
@@ -542,8 +542,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox45_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox45.CheckedChanged
-        If bStartUpFlg = False Then
-            If CheckBox45.Checked = True Then
+        If Not bStartUpFlg Then
+            If CheckBox45.Checked Then
                 ToolStripMenuItem26.Checked = True
             Else
                 ToolStripMenuItem26.Checked = False
@@ -581,7 +581,7 @@ Partial Public Class Form1
 
     Private Sub TextBox77_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox77.TextChanged
         ' Recalculates only while CheckBox45 is checked.
-        If bStartUpFlg = False AndAlso CheckBox45.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox45.Checked Then
             CalcAndDisp()
         End If
     End Sub
@@ -595,7 +595,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox79_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox79.TextChanged
-        If bStartUpFlg = False AndAlso CheckBox45.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox45.Checked Then
             CalcAndDisp()
         End If
     End Sub
@@ -619,7 +619,7 @@ Partial Public Class Form1
 
     Private Sub TextBox80_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox80.TextChanged
         ' Recalculates only while under/overshoot (CheckBox38) is enabled.
-        If bStartUpFlg = False AndAlso CheckBox38.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox38.Checked Then
             CalcAndDisp()
         End If
     End Sub
@@ -658,20 +658,20 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox81_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox81.TextChanged
-        If bStartUpFlg = False AndAlso CheckBox40.Checked = True Then
+        If Not bStartUpFlg AndAlso CheckBox40.Checked Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub ToolStripMenuItem41_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem41.Click
-        If bStartUpFlg = False Then
+        If Not bStartUpFlg Then
             Dim DataBak, AddInstr As String
             Dim RepValue As MsgBoxResult
             DataBak = TextBox59.Text
             AddInstr = InputBox("When source and sink impedance is different, set source Zo*Co" & vbCr & "0.01...99", "", DataBak)
             ' Cancel and an empty answer both return an empty string, which fails IsNumeric, so
             ' cancelling also shows the error box.
-            If IsNumeric(AddInstr) = False Then
+            If Not IsNumeric(AddInstr) Then
                 MsgBox("not good value", MsgBoxStyle.Critical)
                 Exit Sub
             Else
@@ -683,7 +683,7 @@ Partial Public Class Form1
                 ' Storing the value before the Yes/No prompt keeps it even when the user answers
                 ' No.
                 TextBox59.Text = Trim(AddInstr)
-                If ToolStripMenuItem41.Checked = True Then
+                If ToolStripMenuItem41.Checked Then
                     RepValue = MsgBox("Use different value for Source Zo*Co?", MsgBoxStyle.YesNo, "select")
                     If RepValue = MsgBoxResult.No Then
                         ToolStripMenuItem41.Checked = False
@@ -702,8 +702,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox46_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox46.CheckedChanged
-        If bStartUpFlg = False Then
-            If CheckBox46.Checked = True Then
+        If Not bStartUpFlg Then
+            If CheckBox46.Checked Then
                 ToolStripMenuItem41.Checked = True
             Else
                 ToolStripMenuItem41.Checked = False
