@@ -222,19 +222,18 @@ Partial Public Class Form1
 
     Private Sub TextBox52_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox52.KeyUp
 
-        ' Key codes 38 and 40 are Up and Down, stepping by 1. Codes 33 and 34 are PageUp and
-        ' PageDown, stepping by 10. No range limit is applied to this box.
-        If e.KeyCode = 38 Then
+        ' No range limit is applied to this box.
+        If e.KeyCode = Keys.Up Then
             TextBox52.Text = Str(1 + Val(TextBox52.Text))
         End If
-        If e.KeyCode = 33 Then
+        If e.KeyCode = Keys.PageUp Then
             TextBox52.Text = Str(10 + Val(TextBox52.Text))
         End If
 
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             TextBox52.Text = Str(-1 + Val(TextBox52.Text))
         End If
-        If e.KeyCode = 34 Then
+        If e.KeyCode = Keys.PageDown Then
             TextBox52.Text = Str(-10 + Val(TextBox52.Text))
         End If
     End Sub
@@ -289,21 +288,21 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox53_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox53.KeyUp
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             TextBox53.Text = Str(Val(TextBox53.Text) + 0.01)
         End If
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             TextBox53.Text = Str(Val(TextBox53.Text) - 0.01)
         End If
-        If e.KeyCode = 33 Then
+        If e.KeyCode = Keys.PageUp Then
             TextBox53.Text = Str(Val(TextBox53.Text) + 0.1)
         End If
-        If e.KeyCode = 34 Then
+        If e.KeyCode = Keys.PageDown Then
             TextBox53.Text = Str(Val(TextBox53.Text) - 0.1)
         End If
         ' Clamped after stepping, so the high limit stays within 0.01 to 99.99. Up from 99.95
         ' gives 99.99. A typed value is left as it is.
-        If e.KeyCode <> 38 And e.KeyCode <> 40 And e.KeyCode <> 33 And e.KeyCode <> 34 Then Exit Sub
+        If e.KeyCode <> Keys.Up And e.KeyCode <> Keys.Down And e.KeyCode <> Keys.PageUp And e.KeyCode <> Keys.PageDown Then Exit Sub
         If Val(TextBox53.Text) < 0.01 Then
             TextBox53.Text = "0.01"
         End If
@@ -357,16 +356,16 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox54_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox54.KeyUp
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             TextBox54.Text = Str(Val(TextBox54.Text) + 0.01)
         End If
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             TextBox54.Text = Str(Val(TextBox54.Text) - 0.01)
         End If
-        If e.KeyCode = 33 Then
+        If e.KeyCode = Keys.PageUp Then
             TextBox54.Text = Str(Val(TextBox54.Text) + 0.1)
         End If
-        If e.KeyCode = 34 Then
+        If e.KeyCode = Keys.PageDown Then
             TextBox54.Text = Str(Val(TextBox54.Text) - 0.1)
         End If
         ' The low limit may reach 0, unlike the high limit, whose floor is 0.01.
@@ -401,16 +400,16 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox55_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox55.KeyUp
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             TextBox55.Text = Str(Val(TextBox55.Text) + 0.01)
         End If
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             TextBox55.Text = Str(Val(TextBox55.Text) - 0.01)
         End If
-        If e.KeyCode = 33 Then
+        If e.KeyCode = Keys.PageUp Then
             TextBox55.Text = Str(Val(TextBox55.Text) + 0.1)
         End If
-        If e.KeyCode = 34 Then
+        If e.KeyCode = Keys.PageDown Then
             TextBox55.Text = Str(Val(TextBox55.Text) - 0.1)
         End If
         If Val(TextBox55.Text) < 0 Then
