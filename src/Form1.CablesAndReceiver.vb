@@ -13,7 +13,7 @@ Partial Public Class Form1
         Dim strVal2 As String
 
 
-        strSbuf = (TextBox51.Text & " : " & TextBox50.Text & " : " & TextBox49.Text)
+        strSbuf = TextBox51.Text & " : " & TextBox50.Text & " : " & TextBox49.Text
 
 
         strVal0 = InputBox("Please input Receiver Cable Data as" & vbLf _
@@ -262,7 +262,7 @@ Partial Public Class Form1
             Exit Sub
         End If
         ' ToolStripMenuItem37 mirrors CheckBox22.
-        If (CheckBox22.Checked) Then
+        If CheckBox22.Checked Then
             ToolStripMenuItem37.Checked = True
         Else
             ToolStripMenuItem37.Checked = False
@@ -520,7 +520,7 @@ Partial Public Class Form1
         ' Ignored while the form is still starting up.
         If bStartUpFlg Then Exit Sub
 
-        strSbuf = (TextBox54.Text & " : " & TextBox53.Text)
+        strSbuf = TextBox54.Text & " : " & TextBox53.Text
 
 
         strVal0 = InputBox("Please input Band Width of Amplifire/Cable" & vbLf _
@@ -548,15 +548,15 @@ Partial Public Class Form1
                     Exit Sub
                 End If
                 ' Low must be strictly below high, so "0.5 : 0.5" is refused.
-                If (Val(strVal1) >= Val(strVal0)) Then
+                If Val(strVal1) >= Val(strVal0) Then
                     MsgBox("Low < High limit!! !", MsgBoxStyle.Exclamation, "caution")
                     Exit Sub
                 End If
 
                 ' The first field is the low limit and goes to TextBox54. The second is the high
                 ' limit and goes to TextBox53.
-                TextBox54.Text() = Trim(strVal1)
-                TextBox53.Text() = Trim(strVal0)
+                TextBox54.Text = Trim(strVal1)
+                TextBox53.Text = Trim(strVal0)
                 ' Raised so that the CheckBox25 and CheckBox26 assignments below do not each run
                 ' their handlers. Those handlers would recompute ToolStripMenuItem22 from a
                 ' half-updated pair of boxes and redraw once per box.
@@ -667,7 +667,7 @@ Partial Public Class Form1
 
         ' 0.01 per wheel notch, clamped to 0 to 0.99. The result is shown with two decimals; 0.365
         ' appears as 0.37.
-        dValue += CDbl(e.Delta / 12000)
+        dValue += e.Delta / 12000
         If dValue < 0 Then
             dValue = 0
         End If
@@ -705,7 +705,7 @@ Partial Public Class Form1
 
         ' After the pulser file is opened, switches to RadioButton6 only when ExtFileLoaded is set
         ' and it is not already selected.
-        If (ExtFileLoaded And Not RadioButton6.Checked) Then
+        If ExtFileLoaded And Not RadioButton6.Checked Then
             RadioButton6.Checked = True
         End If
 
@@ -714,7 +714,7 @@ Partial Public Class Form1
     Private Sub AgilentAToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AgilentAToolStripMenuItem.Click
         DataOpen("PULSERA")
 
-        If (ExtFileLoaded And Not RadioButton6.Checked) Then
+        If ExtFileLoaded And Not RadioButton6.Checked Then
             RadioButton6.Checked = True
         End If
 
