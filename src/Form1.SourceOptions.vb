@@ -105,7 +105,7 @@ Partial Public Class Form1
                     Exit Sub
                 Else
                     ' Stored with two decimals, for example 0.257 becomes "0.26".
-                    TextBox71.Text = Format((Val(AddInstr)), "0.00")
+                    TextBox71.Text = Format(Val(AddInstr), "0.00")
                     ' The guard flag is raised only around the Yes/No prompt. The text assignment
                     ' just above has already fired TextChanged with the flag still down, so one
                     ' recalculation has happened. The call after the prompt recalculates again
