@@ -310,13 +310,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
-        Dim result As MsgBoxResult
 
         ' In debug mode, CheckBox18 records the answer to "Save the control script?" before the
         ' status is saved.
         If isDebug Then
-            result = MsgBox("コントロール・スクリプトを保存しますか？", MsgBoxStyle.YesNo, "確認")
-            If result = MsgBoxResult.Yes Then
+            If MsgBox("コントロール・スクリプトを保存しますか？", MsgBoxStyle.YesNo, "確認") = MsgBoxResult.Yes Then
                 CheckBox18.Checked = True
             Else
                 CheckBox18.Checked = False

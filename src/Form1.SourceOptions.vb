@@ -89,10 +89,8 @@ Partial Public Class Form1
 
     Private Sub ToolStripMenuItem32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem32.Click
         If Not bStartUpFlg Then
-            Dim DataBak, AddInstr As String
-            Dim RepValue As MsgBoxResult
-            DataBak = TextBox71.Text
-            AddInstr = InputBox("Please input Asymetric value of wave shape form Pulser" & vbLf & "value=-0.5...0.5", "Pulser Asymetric", DataBak)
+            Dim AddInstr As String
+            AddInstr = InputBox("Please input Asymetric value of wave shape form Pulser" & vbLf & "value=-0.5...0.5", "Pulser Asymetric", TextBox71.Text)
             ' An empty answer, including Cancel, leaves the value unchanged. Non-numeric text is
             ' ignored without a message.
             If Len(AddInstr) = 0 Then
@@ -115,13 +113,11 @@ Partial Public Class Form1
                     ' No unchecks a checked item, Yes checks an unchecked one, and any other case
                     ' leaves it as it is.
                     If ToolStripMenuItem32.Checked Then
-                        RepValue = MsgBox("Use asymmetric?", MsgBoxStyle.YesNo, "select")
-                        If RepValue = MsgBoxResult.No Then
+                        If MsgBox("Use asymmetric?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                             ToolStripMenuItem32.Checked = False
                         End If
                     Else
-                        RepValue = MsgBox("Use  asymmetric?", MsgBoxStyle.YesNo, "select")
-                        If RepValue = MsgBoxResult.Yes Then
+                        If MsgBox("Use  asymmetric?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.Yes Then
                             ToolStripMenuItem32.Checked = True
                         End If
 
@@ -274,10 +270,8 @@ Partial Public Class Form1
 
     Private Sub ToolStripMenuItem36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem36.Click
         If Not bStartUpFlg Then
-            Dim DataBak, AddInstr, TimeCnst As String
-            Dim RepValue As MsgBoxResult
-            DataBak = TextBox74.Text & "," & TextBox81.Text
-            AddInstr = InputBox("Input Duty of Drive Period and Time constant of off state" & vbCr & "[Drive Duty],[Time Constant]" & vbCr & "0.01...0.49 and 0.1...99", "", DataBak)
+            Dim AddInstr, TimeCnst As String
+            AddInstr = InputBox("Input Duty of Drive Period and Time constant of off state" & vbCr & "[Drive Duty],[Time Constant]" & vbCr & "0.01...0.49 and 0.1...99", "", TextBox74.Text & "," & TextBox81.Text)
             If AddInstr <> "" Then
                 If InStr(AddInstr, ",") = 0 Then
                     MsgBox("not good values", MsgBoxStyle.Critical)
@@ -314,16 +308,14 @@ Partial Public Class Form1
                     TextBox74.Text = Trim(AddInstr)
                     TextBox81.Text = Trim(TimeCnst)
                     If ToolStripMenuItem36.Checked Then
-                        RepValue = MsgBox("Use Drive Duty setting?", MsgBoxStyle.YesNo, "select")
-                        If RepValue = MsgBoxResult.No Then
+                        If MsgBox("Use Drive Duty setting?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                             ToolStripMenuItem36.Checked = False
                             ' Setting CheckBox40 raises its CheckedChanged handler, which performs
                             ' the recalculation when not in the startup state.
                             CheckBox40.Checked = False
                         End If
                     Else
-                        RepValue = MsgBox("Use Drive Duty setting ?", MsgBoxStyle.YesNo, "select")
-                        If RepValue = MsgBoxResult.Yes Then
+                        If MsgBox("Use Drive Duty setting ?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.Yes Then
                             ToolStripMenuItem36.Checked = True
                             CheckBox40.Checked = True
                         End If
@@ -665,10 +657,8 @@ Partial Public Class Form1
 
     Private Sub ToolStripMenuItem41_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem41.Click
         If Not bStartUpFlg Then
-            Dim DataBak, AddInstr As String
-            Dim RepValue As MsgBoxResult
-            DataBak = TextBox59.Text
-            AddInstr = InputBox("When source and sink impedance is different, set source Zo*Co" & vbCr & "0.01...99", "", DataBak)
+            Dim AddInstr As String
+            AddInstr = InputBox("When source and sink impedance is different, set source Zo*Co" & vbCr & "0.01...99", "", TextBox59.Text)
             ' Cancel and an empty answer both return an empty string, which fails IsNumeric, so
             ' cancelling also shows the error box.
             If Not IsNumeric(AddInstr) Then
@@ -684,14 +674,12 @@ Partial Public Class Form1
                 ' No.
                 TextBox59.Text = Trim(AddInstr)
                 If ToolStripMenuItem41.Checked Then
-                    RepValue = MsgBox("Use different value for Source Zo*Co?", MsgBoxStyle.YesNo, "select")
-                    If RepValue = MsgBoxResult.No Then
+                    If MsgBox("Use different value for Source Zo*Co?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                         ToolStripMenuItem41.Checked = False
                         CheckBox46.Checked = False
                     End If
                 Else
-                    RepValue = MsgBox("Use different value for Source Zo*Co?", MsgBoxStyle.YesNo, "select")
-                    If RepValue = MsgBoxResult.Yes Then
+                    If MsgBox("Use different value for Source Zo*Co?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.Yes Then
                         ToolStripMenuItem41.Checked = True
                         CheckBox46.Checked = True
                     End If
