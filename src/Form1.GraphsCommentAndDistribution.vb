@@ -56,15 +56,13 @@ Partial Public Class Form1
             ' This is set again on every step so the flag stays True for the whole sweep.
             bStartUpFlg = True
             If CheckBox10.Checked Then
-                ' The span from zo2/10 to zo2*10 is always two decades, so dz is
-                ' 2/iCurveDotNumber. With 100 dots, dz is 0.02 and j=1 gives about 1.57e6 for
-                ' zo2=1.5e7. The loop stops at iCurveDotNumber-1, so neither end of the span is
-                ' reached.
+                ' The span from zo2/10 to zo2*10 is always two decades. The loop stops at
+                ' iCurveDotNumber-1, so neither end of the span is reached.
                 dz = (Math.Log(zo2 * 10, 10) - Math.Log(zo2 / 10, 10)) / iCurveDotNumber
                 z = (dz * j) + Math.Log(zo2 / 10, 10)
                 z = Math.Pow(10, z)
                 ' z is local, so it reaches the Calc steps below only through this text. The
-                ' 0.0e00 format keeps two significant digits, so 1.57e6 is written as 1.6e06.
+                ' 0.0e00 format keeps two significant digits.
                 TextBox5.Text = Format(z, "0.0e00")
                 TextBox5.Refresh()
                 Label19.Text = "Z=" & TextBox5.Text
@@ -220,9 +218,8 @@ Partial Public Class Form1
         CalcIntPress()
         CalcOutputPress()
         dpMax = 0.0#
-        ' This nested sweep runs the receive chain (iCurveDotNumber-1)^2 times; with 100 dots that
-        ' is 9801 runs. Both Z values cover one decade below to one decade above their start
-        ' value.
+        ' This nested sweep runs the receive chain (iCurveDotNumber-1)^2 times. Both Z values
+        ' cover one decade below to one decade above their start value.
         For j As Integer = 1 To iCurveDotNumber - 1
             For i As Integer = 1 To iCurveDotNumber - 1
                 bStartUpFlg = True
@@ -651,8 +648,6 @@ Partial Public Class Form1
         If e.KeyCode = Keys.PageDown Then
             TextBox44.Text = Str(Val(TextBox44.Text) - 0.1)
         End If
-        ' Str puts a leading space before positive numbers. The clamp text " 0.99" has the same
-        ' form.
         If Val(TextBox44.Text) < 0.01 Then TextBox44.Text = "0.01"
         If Val(TextBox44.Text) > 0.99 Then TextBox44.Text = " 0.99"
     End Sub
@@ -717,11 +712,10 @@ Partial Public Class Form1
         Dim s As String
         Dim x As Double, max1 As Double, min1 As Double
         Dim dp As Double
-        ' In debug mode VolumeRatio follows TextBox44, so TextBox44 = 0.3 gives 0.7.
+        ' In debug mode VolumeRatio follows TextBox44.
         If isDebug Then VolumeRatio = 1.0# - Val(TextBox44.Text)
         Dim iCount As Integer
-        ' iCount is the points per wave times the count in TextBox38. For example, 256 and 2 give
-        ' 512.
+        ' iCount is the points per wave times the count in TextBox38.
         iCount = CInt(NoOfDataOfOneWave * Val(TextBox38.Text))
         If isDebug Then
             If Not CheckBox14.Checked Then
@@ -739,7 +733,7 @@ Partial Public Class Form1
         Array.Clear(DSTRBTN, 0, 32767)
         If RadioButton20.Checked Then
             For x1 As Integer = 0 To iCount - 1
-                ' This maps the point index onto 0..128 trials. With iCount 256, x1=100 gives 50.
+                ' This maps the point index onto 0..128 trials.
                 x = Math.Round(128 * x1 / iCount)
                 dp = Functions1.BinominalDistribution(128, x, VolumeRatio)
                 ' Negative values are set to zero before the max/min check.
