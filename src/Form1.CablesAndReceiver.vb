@@ -38,9 +38,8 @@ Partial Public Class Form1
             If IsNumeric(strVal1) And IsNumeric(strVal2) And IsNumeric(strVal0) Then
 
                 ' Both reflection coefficients must lie strictly between -1 and 1; the delay has
-                ' no range check here. For example, "4.7 : 0.2 : -0.5" passes and "4.7 : 1 : 0" is
-                ' refused. On refusal, or on non-numeric input, no box changes but the form still
-                ' recalculates below.
+                ' no range check here. On refusal, or on non-numeric input, no box changes but the
+                ' form still recalculates below.
                 If (Math.Abs(Val(strVal2)) >= 1) Or (Math.Abs(Val(strVal0)) >= 1) Then
 
                     MsgBox("-1 < [Refrect values] <1  !", MsgBoxStyle.Exclamation, "caution")
@@ -300,8 +299,8 @@ Partial Public Class Form1
         If e.KeyCode = Keys.PageDown Then
             TextBox53.Text = Str(Val(TextBox53.Text) - 0.1)
         End If
-        ' Clamped after stepping, so the high limit stays within 0.01 to 99.99. Up from 99.95
-        ' gives 99.99. A typed value is left as it is.
+        ' Clamped after stepping, so the high limit stays within 0.01 to 99.99. A typed value is
+        ' left as it is.
         If e.KeyCode <> Keys.Up And e.KeyCode <> Keys.Down And e.KeyCode <> Keys.PageUp And e.KeyCode <> Keys.PageDown Then Exit Sub
         If Val(TextBox53.Text) < 0.01 Then
             TextBox53.Text = "0.01"
@@ -312,7 +311,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox53_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox53.MouseWheel
-        ' Delta / 12000 gives 0.01 per wheel notch. For example, 0.50 plus one notch gives 0.51.
+        ' Delta / 12000 gives 0.01 per wheel notch.
         TextBox53.Text = Val(TextBox53.Text) + e.Delta / 12000
         If Val(TextBox53.Text) < 0.01 Then
             TextBox53.Text = "0.01"
@@ -547,7 +546,7 @@ Partial Public Class Form1
                     MsgBox("value should be 0.00....9.99 !", MsgBoxStyle.Exclamation, "caution")
                     Exit Sub
                 End If
-                ' Low must be strictly below high, so "0.5 : 0.5" is refused.
+                ' Low must be strictly below high.
                 If Val(strVal1) >= Val(strVal0) Then
                     MsgBox("Low < High limit!! !", MsgBoxStyle.Exclamation, "caution")
                     Exit Sub
@@ -665,8 +664,7 @@ Partial Public Class Form1
         dValue = Val(TextBox57.Text)
 
 
-        ' 0.01 per wheel notch, clamped to 0 to 0.99. The result is shown with two decimals; 0.365
-        ' appears as 0.37.
+        ' 0.01 per wheel notch, clamped to 0 to 0.99. The result is shown with two decimals.
         dValue += e.Delta / 12000
         If dValue < 0 Then
             dValue = 0
@@ -691,7 +689,6 @@ Partial Public Class Form1
 
     Private Sub ToolStripMenuItem25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem25.Click
         My.Forms.Form4.mode = "Window"
-        ' My.Forms returns the same Form4 instance on every click until it is closed and disposed.
         My.Forms.Form4.Show()
 
     End Sub
@@ -721,7 +718,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckDataKToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckDataKToolStripMenuItem.Click
-        ' Shows the text returned by CheckDataA.
         MsgBox(CheckDataA, MsgBoxStyle.Information, "Check Data Result")
     End Sub
 
