@@ -36,9 +36,8 @@ Partial Public Class Form1
         If ListBox5.SelectedItem <> Nothing And Mid(ListBox5.SelectedItem, 1, 1) <> "-" Then
             TextStr = ListBox5.SelectedItem
             If Mid(TextStr, 1, 1) <> "-" Then
-                ' Appends the item up to and including its first comma, then a line break, so
-                ' "12.5,abc" adds "12.5,". An item with no comma makes InStr 0, and only the line
-                ' break is added.
+                ' Appends the item up to and including its first comma, then a line break. An item
+                ' with no comma makes InStr 0, and only the line break is added.
                 TextBox43.Text = TextBox43.Text & Mid(TextStr, 1, InStr(TextStr, ",")) & vbNewLine
             End If
         End If
@@ -102,7 +101,7 @@ Partial Public Class Form1
                     MsgBox("value should be -0.5....+0.5 !", MsgBoxStyle.Exclamation, "caution")
                     Exit Sub
                 Else
-                    ' Stored with two decimals, for example 0.257 becomes "0.26".
+                    ' Stored with two decimals.
                     TextBox71.Text = Format(Val(AddInstr), "0.00")
                     ' The guard flag is raised only around the Yes/No prompt. The text assignment
                     ' just above has already fired TextChanged with the flag still down, so one
@@ -235,8 +234,7 @@ Partial Public Class Form1
             tagT_no = tagT_no - 0.1
         End If
         ' This runs on every key release, not only the arrow and page keys, so typed text is
-        ' clamped and reformatted after each keystroke. Text that Val reads as 0 becomes "0.01",
-        ' and PageUp from 0.45 gives 0.55, stored as 0.49.
+        ' clamped and reformatted after each keystroke. Text that Val reads as 0 becomes "0.01".
         If tagT_no < 0.01 Then tagT_no = 0.01
         If tagT_no > 0.49 Then tagT_no = 0.49
         TextBox74.Text = Format(tagT_no, "0.00")
@@ -279,12 +277,9 @@ Partial Public Class Form1
                 End If
 
 
-                ' The input is split at the first comma, so "0.25,3.5" gives duty "0.25" and time
-                ' constant "3.5". Any further comma stays in the time-constant part and makes it
-                ' fail IsNumeric.
+                ' The input is split at the first comma. Any further comma stays in the
+                ' time-constant part and makes it fail IsNumeric.
                 TimeCnst = Mid(AddInstr, InStr(AddInstr, ",") + 1)
-                ' InStr is 1-based, so taking InStr - 1 characters keeps everything before the
-                ' comma.
                 AddInstr = Mid(AddInstr, 1, InStr(AddInstr, ",") - 1)
 
 
@@ -395,8 +390,7 @@ Partial Public Class Form1
                 CheckBox30.Checked = False
                 Exit Sub
             End If
-            ' The default offered is the reciprocal of TextBox56, so "0.05" shows as Q = 20. Str
-            ' puts a leading space before positive numbers.
+            ' The default offered is the reciprocal of TextBox56, so "0.05" shows as Q = 20.
             TextStr = InputBox("Quality factor?" & vbCr & "1.1...100", "", Str(1 / Val(TextBox56.Text)))
             If IsNumeric(TextStr) Then
                 If 1 / Val(TextStr) < 0.01 Then
@@ -499,7 +493,7 @@ Partial Public Class Form1
     Private Sub TextBox78_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox78.MouseWheel
         Dim tagT_no As Double
         tagT_no = Val(TextBox78.Text)
-        ' Delta / 1200 gives 0.1 per notch (120 / 1200), matching the arrow-key step here.
+        ' Delta / 1200 gives 0.1 per notch, matching the arrow-key step here.
         tagT_no = tagT_no + e.Delta / 1200
         If tagT_no < 0.1 Then tagT_no = 0.1
         If tagT_no > 99.9 Then tagT_no = 99.9
@@ -551,8 +545,8 @@ Partial Public Class Form1
     Private Sub TextBox77_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox77.MouseDoubleClick
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' Places the list to the left of the text box with a 2-pixel gap, adding
-            ' GroupBox5.Left to the box's own Left. For example, 100 + 50 - 120 - 2 gives 28.
-            ' Vertically the list sits 10 pixels below the bottom edge of the text box.
+            ' GroupBox5.Left to the box's own Left. Vertically the list sits 10 pixels below the
+            ' bottom edge of the text box.
             ListBox3.Left = GroupBox5.Left + TextBox77.Left - ListBox3.Width - 2
             ListBox3.Top = TextBox77.Top + TextBox77.Height + 10
             TimerOflistbox3 = 20

@@ -136,8 +136,7 @@ Partial Public Class Form1
         Dim sData1 As String, sData2 As String
         If Not bStartUpFlg Then
             sElectrode = TextBox68.Text & ":" & TextBox67.Text
-            ' The suggested minimum λ is 4 / NoOfDataOfOneWave; with 100 points per wave it shows
-            ' 0.040.
+            ' The suggested minimum λ is 4 / NoOfDataOfOneWave.
             strData = InputBox("Please input Adhensive or Electrode material Z and thickness as" & vbLf & " Z : λ" & _
                  vbLf & "λmin=" & Format(4.0# / NoOfDataOfOneWave, "0.000"), "setting", sElectrode)
 
