@@ -38,7 +38,6 @@ Module Functions1
             HypergeometricDistribution = 0.0
 
         Else
-            ' Example: N = 10, K = 4, m = 3 and j = 1 give 4 * 15 / 120 = 0.5.
             HypergeometricDistribution = Combination(K, j) * Combination(N - K, m - j) / Combination(N, m)
         End If
     End Function
@@ -65,7 +64,6 @@ Module Functions1
             NominalDistribution = -1
 
         Else
-            ' At x = U this is about 0.3989 / s.
             NominalDistribution = 1 / Math.Sqrt(2 * Math.PI) / s _
                          * Math.Exp(-1 * (x - U) ^ 2 / 2 / s / s)
         End If
@@ -82,7 +80,6 @@ Module Functions1
 
         Else
 
-            ' Example: N = 4, x = 2 and p = 0.5 give 6 * 0.25 * 0.25 = 0.375.
             BinominalDistribution = Combination(N, x) * p ^ x * (1 - p) ^ (N - x)
 
         End If
@@ -102,7 +99,6 @@ Module Functions1
 
         Else
 
-            ' Example: R = 2 and x = 3 give 8 * e^-2 / 6, about 0.180. A negative mean returns -1.
             PoisonDistribution = R ^ x * Math.Exp(-R) / Factproal(x)
 
         End If
@@ -121,8 +117,7 @@ Module Functions1
 
         Else
 
-            ' This is Stirling's approximation. Example: N = 5 gives about 118.0 against 120. For
-            ' N = 0 it gives 0, because the square root is 0.
+            ' This is Stirling's approximation.
             Factoriala = Math.Sqrt(2 * Math.PI * N) _
                         * (N / Math.E) ^ N
         End If
@@ -133,7 +128,6 @@ Module Functions1
 
         Factproal = 1
 
-        ' For N = 0 the loop does not run and the result is 1.
         For i = 1 To N
             Factproal = Factproal * i
         Next i
@@ -150,8 +144,7 @@ Module Functions1
         Else
 
             ' The product N(N-1)...(N-r+1) is built before dividing by r!, so the intermediate
-            ' reaches N!/(N-r)!. Example: C(5,2) = 20 / 2 = 10. N is ByVal, so decrementing it
-            ' leaves the caller's value unchanged.
+            ' reaches N!/(N-r)!.
             Combination = 1
 
             For i = 0 To r - 1
@@ -174,8 +167,6 @@ Module Functions1
 
         Else
 
-            ' The Double arguments select the Double overload of Factorial. Example: P(5,2) = 120
-            ' / 6 = 20.
             Permutation = Factorial(N) / Factorial(N - r)
 
         End If
@@ -183,7 +174,6 @@ Module Functions1
 
     Public Function Factorial(ByVal aNumber As Double) As Double
 
-        ' Fractional input is truncated downward, so 4.7 gives 4! = 24.
         aNumber = Math.Floor(aNumber)
 
         If (aNumber < 0) Then
@@ -256,8 +246,6 @@ Module Functions1
     Public Sub calcMaxMin(ByRef x() As Double, ByVal N As Integer, ByRef max As Double, ByRef min As Double)
         Dim i As Integer
 
-        ' x(0) is read unconditionally, so x must not be empty. With N = 1 both max and min are
-        ' x(0).
         max = x(0) : min = x(0)
         For i = 1 To N - 1
             If (x(i) > max) Then max = x(i)
@@ -291,8 +279,7 @@ Module Functions1
         g = New Graph(pic, 0, N - 1, min, max)
         Dim I As Integer
 
-        ' Ticks fall every M/4 samples. Example: M = 64 and N = 256 give a tick every 16 samples,
-        ' 16 ticks in all.
+        ' Ticks fall every M/4 samples.
         M = M / 4
 
         g.Axis(0, N - 1, min, max, Drawing.Color.DarkGray, 1, "T")
@@ -377,23 +364,21 @@ Module Functions1
         Dim B1(16), B2(16) As Double
 
 
-        ' The overshoot region is 5% of a period, for example 5 samples when M = 100.
+        ' The overshoot region is 5% of a period.
         NoiseWidth = Int(M * 0.05)
         SquareNoiseDownWidth = Int(M * 0.05)
 
 
-        ' Rise and fall times are fractions of one period. Example: tr = 0.1 and M = 100 give a
-        ' 10-sample ramp.
+        ' Rise and fall times are fractions of one period.
         Dim up As Integer = Int(tr * M)
         Dim down As Integer = Int(tf * M)
         ndelays = Delay
         Dim lamda As Double = NumberOfLamda
 
-        ' Because lamda equals NumberOfLamda, this is NumberOfLamda squared, for example 3 gives
-        ' 9. Only the EXP loop uses it.
+        ' Because lamda equals NumberOfLamda, this is NumberOfLamda squared. Only the EXP loop
+        ' uses it.
         Dim lamda_1 As Integer = lamda * NumberOfLamda
-        ' This is the number of samples written for the periodic cases. Example: NumberOfLamda = 3
-        ' and M = 100 give 300 samples, from x(Delay) to x(Delay + 299).
+        ' This is the number of samples written for the periodic cases.
         Dim lamda_n As Integer = lamda * M
 
         ' This clears Delay + 1 entries, so the first waveform sample also starts from zero. Most
@@ -423,7 +408,6 @@ Module Functions1
                     B1(n1 - 1) = B1(n1) * 0.25
                 Next n1
                 work = 0.0#
-                ' Randomize seeds from the system timer, so each call gives a different sequence.
                 Randomize()
                 For n0 = 0 To lamda_n - 1
                     b0 = 2 * Rnd() - 1
@@ -439,7 +423,6 @@ Module Functions1
 
                 Randomize()
                 For n0 = 0 To lamda_n - 1
-                    ' Each sample is uniform in the range -0.5 to 0.5.
                     x(n0 + ndelays) += Rnd() - 0.5
                 Next n0
 
@@ -527,8 +510,7 @@ Module Functions1
                             If n0 <= NoiseWidth Then
                                 x(n0 + ndelays) = x(n0 + ndelays) - 1 - 0.35
                             Else
-                                ' The level decays by exp(-A) per period after the rise. Example:
-                                ' A = 2 leaves 0.135 after M samples.
+                                ' The level decays by exp(-A) per period after the rise.
                                 x(n0 + ndelays) = x(n0 + ndelays) - Math.Exp(-A * (n0 - up) / M)
                             End If
                         Else
@@ -554,9 +536,8 @@ Module Functions1
 
             Case "SQUARE"
 
-                ' The pulse is low for Duty * M samples, for example 50 when Duty = 0.5 and M =
-                ' 100. The loop runs on for down + NoiseWidth samples to cover the fall and the
-                ' undershoot.
+                ' The pulse is low for Duty * M samples. The loop runs on for down + NoiseWidth
+                ' samples to cover the fall and the undershoot.
                 For n0 = 0 To Int(Duty * M) - 1 + down + NoiseWidth
                     If bUOShoot = True Then
                         If (up = 0) Then
@@ -673,8 +654,7 @@ Module Functions1
 
                 For n0 = 0 To lamda_n - 1
                     ' The frequency scale factor is exp(A/100 * (n0 - 3/4 * lamda_n)), which
-                    ' equals 1, a period of exactly M, at three quarters of the span. Example:
-                    ' lamda_n = 400 gives a period of M at n0 = 300.
+                    ' equals 1, a period of exactly M, at three quarters of the span.
                     x(n0 + ndelays) = x(n0 + ndelays) _
                                 - 0.5 * Math.Sin(2 * Math.PI * ((n0 + B) / M * Math.Exp(A / 100 * (n0 - lamda_n * 3 / 4))))
                 Next n0
@@ -702,8 +682,7 @@ Module Functions1
         End Select
 
         ' Only the lamda_n samples after the delay are scaled, so STEP, SPIKE and SQUARE samples
-        ' beyond that span keep their unscaled values. Example with Asymm = 0.2: +0.5 becomes 0.6
-        ' and -1 becomes -0.8.
+        ' beyond that span keep their unscaled values.
         For n0 = 0 To lamda_n - 1
             If (x(n0 + ndelays) > 0) Then
                 x(n0 + ndelays) *= (1 + Asymm)
@@ -723,13 +702,10 @@ Module Functions1
 
         If (s = "RECT") Then
             For i = -DW To DW
-                ' Each weight is 0.5 / DW, so DW must be at least 1. Example: DW = 5 gives 11 taps
-                ' of 0.1.
+                ' Each weight is 0.5 / DW, so DW must be at least 1.
                 Filter(i + DW) = 0.5 / (DW)
             Next i
         ElseIf (s = "SAVGO") Then
-            ' Example: DW = 2 gives FilterNorm of 35, with raw weights 17 at i = 0, 12 at
-            ' i = ±1 and -3 at i = ±2.
             FilterNorm = (4 * DW ^ 2 - 1) * (2.0 * DW + 3) / 3
             For i = -DW To DW
                 Filter(i + DW) = (3.0 * DW * (DW + 1.0) - 1 - 5 * i ^ 2) / FilterNorm
