@@ -3,7 +3,7 @@ Module Functions1
 
         Dim pi As Double '円周率
 
-        pi = 3.141592653589793
+        pi = Math.PI
 
         VelocityDistribution = 0.0#
 
@@ -227,7 +227,7 @@ Module Functions1
 
     Public Function MaxwellDistribution(ByVal v As Double, ByVal m As Double, ByVal T As Double) As Double
 
-        Const pi As Double = 3.141592653589793 '円周率
+        Const pi As Double = Math.PI '円周率
         Const k As Double = 1.3806503999999998E-23 'ボルツマン+定数
 
         MaxwellDistribution = _
@@ -237,7 +237,7 @@ Module Functions1
 
     Public Function GaussDistribution(ByVal x As Double, ByVal m As Double, ByVal t2 As Double) As Double
 
-        Const pi As Double = 3.141592653589793 '円周率
+        Const pi As Double = Math.PI '円周率
 
         GaussDistribution = 1 / Math.Sqrt(2 * pi * t2) * Math.Exp(-(x - m) ^ 2 / 2 / t2)
 
