@@ -609,7 +609,7 @@ Module Functions1
             Case "P2EXPBURST"
 
                 For n0 = 0 To lamda_n - 1
-                    If ((n0) Mod M < M / 2) Then
+                    If (n0 Mod M < M / 2) Then
                         x(n0 + ndelays) = x(n0 + ndelays) _
                             - 0.635 * Math.Exp(-A * (CLng(n0) / CLng(M)))
                     End If
@@ -703,7 +703,7 @@ Module Functions1
         If (s = "RECT") Then
             For i = -DW To DW
                 ' Each weight is 0.5 / DW, so DW must be at least 1.
-                Filter(i + DW) = 0.5 / (DW)
+                Filter(i + DW) = 0.5 / DW
             Next i
         ElseIf (s = "SAVGO") Then
             FilterNorm = (4 * DW ^ 2 - 1) * (2.0 * DW + 3) / 3
