@@ -15,11 +15,9 @@ Public Class Graph
         ' cannot work.
         If xmax = xmin Or ymax = ymin Then Exit Sub
         g = pic.CreateGraphics
-        ' Pixels per world unit with a margin of dx on each side. For example, width 420, dx 10
-        ' and a range of 0 to 100 give kx = 4.
+        ' Pixels per world unit with a margin of dx on each side.
         kx = (pic.Width - 2 * dx) / (xmax - xmin)
-        ' Three dy margins are taken from the height. For example, height 330, dy 10 and a range
-        ' of -1 to 1 give ky = 150.
+        ' Three dy margins are taken from the height.
         ky = (pic.Height - 3 * dy) / (ymax - ymin)
         ' Scaling is applied before translation, so world (xmin, ymin) lands at pixel (dx, Height
         ' - 2*dy) and ymax lands at dy. This leaves a top margin of dy and a bottom margin of
@@ -54,8 +52,6 @@ Public Class Graph
              ByVal y1 As Double, ByVal y2 As Double, _
              ByVal cl As Color, ByVal wl As Integer, ByVal index As String)
         MyPen.Width = wl                                   '  線幅の設定
-        ' The first letter is made upper case so "t", "l" and "r" match; "+" passes unchanged. Any
-        ' other value draws nothing.
         index = StrConv(index, vbProperCase)               '  頭文字を大きく
         Select Case index                                  '  座標軸描画
             Case "T"                                       '     上辺での枠
@@ -180,8 +176,7 @@ Public Class Graph
         MyBrush.Color = cl
         Dim X1 As Single = kx * x
         Dim Y1 As Single = -ky * y
-        ' Text width is estimated at 0.8*fsize per character. For example, fsize 10 and "abc" give
-        ' 24.
+        ' Text width is estimated at 0.8*fsize per character.
         Dim w As Single = fsize * Len(s) * 0.8
         '
         g.ScaleTransform(1, -1)
@@ -254,10 +249,8 @@ Public Class Graph3
         Ly1 = y1 - 2      '軸の外に描くのを避ける
         Ly2 = y2 + 2      '軸の外に描くのを避ける
         g = f             ' グラフィック
-        ' Pixels per unit. For example, pixels 50 to 450 over 0 to 100 give kx = 4 and zx = 50.
         kx = (x2 - x1) / (xn2 - xn1)      ' Ｘ軸縮小倍率
-        ' The negative factor puts large values at the top. For example, pixels 20 to 220 over 0
-        ' to 10 give ky = -20 and zy = 220, so 0 maps to 220 and 10 maps to 20.
+        ' The negative factor puts large values at the top.
         ky = -(y2 - y1) / (yn2 - yn1)     ' Ｙ軸縮小倍率
         zx = x1 + (-xn1 * kx)             ' Ｘ軸のオフセット
         zy = y2 + (-yn1 * ky)             ' Ｙ軸のオフセット
@@ -428,8 +421,7 @@ Public Class Graph3
         Dim MyFont As New Font("System", fsize, FontStyle.Regular)
         MyBrush.Color = cl
         PCnv(x, y, 0, 0)
-        ' A full fsize per character is allowed for width. For example, fsize 10 and "abc" give
-        ' 30.
+        ' A full fsize per character is allowed for width.
         W = fsize * Len(s)
         Select Case Align
             Case "CL"
