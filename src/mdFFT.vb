@@ -9,12 +9,10 @@ Module mdFFT
         ' slope step (1, 2, 3 or 4 times).
         offset = -delay * (-HPf * 3.1415 / CDbl(M) + (1 / LPf) / CDbl(M))
         delta = 2 * Math.PI / N
-        ' This converts frequency to a bin index, assuming M is the sampling rate. For example,
-        ' HPf=100, N=1024, M=48000 gives 2.13, which is stored as iL=2.
+        ' This converts frequency to a bin index, assuming M is the sampling rate.
         iL = HPf * CDbl(N) / CDbl(M)
         iH = LPf * CDbl(N) / CDbl(M)
 
-        ' If s matches no case, x2 and y2 are left unchanged.
         Select Case s
             '矩形窓
             Case "RECTANG"
