@@ -81,7 +81,7 @@ Module Module0
             DMetfix = s
         End If
         If IsNumeric(DMetfix) Then
-            temp = Str(DValue * Val((DMetfix)))
+            temp = Str(DValue * Val(DMetfix))
         Else
             temp = s
         End If
