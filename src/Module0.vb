@@ -11,77 +11,77 @@ Module Module0
     Public Function ConvertMetricPrefix(ByVal s As String) As String
         'メートル法接頭語"d""c""m""μ""u""n""p""f"、"a""z","y","da","h","k","M","G","T","P","E","Z","Y"を掛けた通常表示に変換
         Dim temp As String
-        Dim DValue As Double
-        Dim DMetfix As String
+        Dim PrefixFactor As Double
+        Dim NumberPart As String
         If InStr(s, "da") > 0 Then
-            DValue = 10
-            DMetfix = Val(Mid(s, 1, InStr(s, "da") - 1))
+            PrefixFactor = 10
+            NumberPart = Val(Mid(s, 1, InStr(s, "da") - 1))
         ElseIf InStr(s, "d") > 0 Then
-            DValue = 0.1
-            DMetfix = Val(Mid(s, 1, InStr(s, "d") - 1))
+            PrefixFactor = 0.1
+            NumberPart = Val(Mid(s, 1, InStr(s, "d") - 1))
         ElseIf InStr(s, "c") > 0 Then
-            DValue = 0.01
-            DMetfix = Val(Mid(s, 1, InStr(s, "c") - 1))
+            PrefixFactor = 0.01
+            NumberPart = Val(Mid(s, 1, InStr(s, "c") - 1))
         ElseIf InStr(s, "m") > 0 Then
-            DValue = 0.001
-            DMetfix = Val(Mid(s, 1, InStr(s, "m") - 1))
+            PrefixFactor = 0.001
+            NumberPart = Val(Mid(s, 1, InStr(s, "m") - 1))
         ElseIf InStr(s, "μ") > 0 Then
-            DValue = 0.000001
-            DMetfix = Val(Mid(s, 1, InStr(s, "μ") - 1))
+            PrefixFactor = 0.000001
+            NumberPart = Val(Mid(s, 1, InStr(s, "μ") - 1))
         ElseIf InStr(s, "u") > 0 Then
-            DValue = 0.000001
-            DMetfix = Val(Mid(s, 1, InStr(s, "u") - 1))
+            PrefixFactor = 0.000001
+            NumberPart = Val(Mid(s, 1, InStr(s, "u") - 1))
         ElseIf InStr(s, "n") > 0 Then
-            DValue = 0.000000001
-            DMetfix = Val(Mid(s, 1, InStr(s, "n") - 1))
+            PrefixFactor = 0.000000001
+            NumberPart = Val(Mid(s, 1, InStr(s, "n") - 1))
         ElseIf InStr(s, "p") > 0 Then
-            DValue = 0.000000000001
-            DMetfix = Val(Mid(s, 1, InStr(s, "p") - 1))
+            PrefixFactor = 0.000000000001
+            NumberPart = Val(Mid(s, 1, InStr(s, "p") - 1))
         ElseIf InStr(s, "f") > 0 Then
-            DValue = 0.000000000000001
-            DMetfix = Val(Mid(s, 1, InStr(s, "f") - 1))
+            PrefixFactor = 0.000000000000001
+            NumberPart = Val(Mid(s, 1, InStr(s, "f") - 1))
         ElseIf InStr(s, "a") > 0 Then
-            DValue = 0.000000000000000001
-            DMetfix = Val(Mid(s, 1, InStr(s, "a") - 1))
+            PrefixFactor = 0.000000000000000001
+            NumberPart = Val(Mid(s, 1, InStr(s, "a") - 1))
         ElseIf InStr(s, "z") > 0 Then
-            DValue = 1.0E-21
-            DMetfix = Val(Mid(s, 1, InStr(s, "z") - 1))
+            PrefixFactor = 1.0E-21
+            NumberPart = Val(Mid(s, 1, InStr(s, "z") - 1))
         ElseIf InStr(s, "y") > 0 Then
-            DValue = 1.0E-24
-            DMetfix = Val(Mid(s, 1, InStr(s, "y") - 1))
+            PrefixFactor = 1.0E-24
+            NumberPart = Val(Mid(s, 1, InStr(s, "y") - 1))
         ElseIf InStr(s, "h") > 0 Then
-            DValue = 100
-            DMetfix = Val(Mid(s, 1, InStr(s, "h") - 1))
+            PrefixFactor = 100
+            NumberPart = Val(Mid(s, 1, InStr(s, "h") - 1))
         ElseIf InStr(s, "k") > 0 Then
-            DValue = 1000
-            DMetfix = Val(Mid(s, 1, InStr(s, "k") - 1))
+            PrefixFactor = 1000
+            NumberPart = Val(Mid(s, 1, InStr(s, "k") - 1))
         ElseIf InStr(s, "M") > 0 Then
-            DValue = 1000000
-            DMetfix = Val(Mid(s, 1, InStr(s, "M") - 1))
+            PrefixFactor = 1000000
+            NumberPart = Val(Mid(s, 1, InStr(s, "M") - 1))
         ElseIf InStr(s, "G") > 0 Then
-            DValue = 1000000000
-            DMetfix = Val(Mid(s, 1, InStr(s, "G") - 1))
+            PrefixFactor = 1000000000
+            NumberPart = Val(Mid(s, 1, InStr(s, "G") - 1))
         ElseIf InStr(s, "T") > 0 Then
-            DValue = 1.0E+12
-            DMetfix = Val(Mid(s, 1, InStr(s, "T") - 1))
+            PrefixFactor = 1.0E+12
+            NumberPart = Val(Mid(s, 1, InStr(s, "T") - 1))
         ElseIf InStr(s, "P") > 0 Then
-            DValue = 1.0E+15
-            DMetfix = Val(Mid(s, 1, InStr(s, "P") - 1))
+            PrefixFactor = 1.0E+15
+            NumberPart = Val(Mid(s, 1, InStr(s, "P") - 1))
         ElseIf InStr(s, "E") > 0 Then
-            DValue = 1.0E+18
-            DMetfix = Val(Mid(s, 1, InStr(s, "E") - 1))
+            PrefixFactor = 1.0E+18
+            NumberPart = Val(Mid(s, 1, InStr(s, "E") - 1))
         ElseIf InStr(s, "Z") > 0 Then
-            DValue = 1.0E+21
-            DMetfix = Val(Mid(s, 1, InStr(s, "Z") - 1))
+            PrefixFactor = 1.0E+21
+            NumberPart = Val(Mid(s, 1, InStr(s, "Z") - 1))
         ElseIf InStr(s, "Y") > 0 Then
-            DValue = 1.0E+24
-            DMetfix = Val(Mid(s, 1, InStr(s, "Y") - 1))
+            PrefixFactor = 1.0E+24
+            NumberPart = Val(Mid(s, 1, InStr(s, "Y") - 1))
         Else
-            DValue = 1
-            DMetfix = s
+            PrefixFactor = 1
+            NumberPart = s
         End If
-        If IsNumeric(DMetfix) Then
-            temp = Str(DValue * Val(DMetfix))
+        If IsNumeric(NumberPart) Then
+            temp = Str(PrefixFactor * Val(NumberPart))
         Else
             temp = s
         End If
