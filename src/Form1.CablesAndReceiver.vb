@@ -35,7 +35,7 @@ Partial Public Class Form1
             strVal2 = Mid(strVal0, 1, InStr(strVal0 & ":", ":") - 1)
             strVal0 = Mid(strVal0, InStr(strVal0 & ":", ":") + 1)
             '''check2
-            If IsNumeric(strVal1) And IsNumeric(strVal2) And IsNumeric(strVal0) Then
+            If (IsNumeric(strVal1) = True) And (IsNumeric(strVal2) = True) And (IsNumeric(strVal0) = True) Then
 
                 ' Both reflection coefficients must lie strictly between -1 and 1; the delay has
                 ' no range check here. On refusal, or on non-numeric input, no box changes but the
@@ -55,7 +55,7 @@ Partial Public Class Form1
                     ' before the flag goes up, so their TextChanged handlers can still redraw
                     ' while CheckBox29 is checked.
                     bStartUpFlg = True
-                    If ToolStripMenuItem20.Checked Then
+                    If ToolStripMenuItem20.Checked = True Then
                         If MsgBox("UseRcv. Cable?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                             ToolStripMenuItem20.Checked = False
                         End If
@@ -66,7 +66,7 @@ Partial Public Class Form1
 
                     End If
                     ' CheckBox29 always ends equal to the menu item, whichever answer was given.
-                    If ToolStripMenuItem20.Checked Then
+                    If ToolStripMenuItem20.Checked = True Then
                         CheckBox29.Checked = True
                     Else
                         CheckBox29.Checked = False
@@ -88,8 +88,8 @@ Partial Public Class Form1
     Private Sub ReceveOnlyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReceveOnlyToolStripMenuItem.Click
         ' Ignored during startup. Either direction clears bRcvDataAvalable, so toggling always
         ' discards previously received data. No recalculation happens here.
-        If Not bStartUpFlg Then
-            If ReceveOnlyToolStripMenuItem.Checked Then
+        If bStartUpFlg = False Then
+            If ReceveOnlyToolStripMenuItem.Checked = True Then
                 ReceveOnlyToolStripMenuItem.Checked = False
                 bRcvDataAvalable = False
             Else
@@ -114,10 +114,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox46_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox46.TextChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             ' TextBox46, 47 and 48 belong to the set switched by CheckBox28; edits there redraw
             ' only while it is checked.
-            If CheckBox28.Checked Then
+            If CheckBox28.Checked() = True Then
                 CalcAndDisp()
             End If
         End If
@@ -132,10 +132,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox51_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox51.TextChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             ' TextBox51, 49 and 50 hold the cable delay, ra and rt, and redraw only while
             ' CheckBox29 is checked.
-            If CheckBox29.Checked Then
+            If CheckBox29.Checked() = True Then
                 CalcAndDisp()
             End If
         End If
@@ -152,8 +152,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox47_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox47.TextChanged
-        If Not bStartUpFlg Then
-            If CheckBox28.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox28.Checked() = True Then
                 CalcAndDisp()
             End If
         End If
@@ -172,8 +172,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox48_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox48.TextChanged
-        If Not bStartUpFlg Then
-            If CheckBox28.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox28.Checked() = True Then
                 CalcAndDisp()
             End If
         End If
@@ -192,8 +192,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox49_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox49.TextChanged
-        If Not bStartUpFlg Then
-            If CheckBox29.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox29.Checked() = True Then
                 CalcAndDisp()
             End If
         End If
@@ -212,8 +212,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox50_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox50.TextChanged
-        If Not bStartUpFlg Then
-            If CheckBox29.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox29.Checked() = True Then
                 CalcAndDisp()
             End If
         End If
@@ -248,7 +248,7 @@ Partial Public Class Form1
 
     Private Sub TextBox52_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox52.TextChanged
         ' TextBox52 has no enabling checkbox, so every change outside startup redraws.
-        If bStartUpFlg Then
+        If (bStartUpFlg = True) Then
             Exit Sub
         End If
 
@@ -257,7 +257,7 @@ Partial Public Class Form1
 
 
     Private Sub CheckBox22_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox22.CheckedChanged
-        If bStartUpFlg Then
+        If (bStartUpFlg = True) Then
             Exit Sub
         End If
         ' ToolStripMenuItem37 mirrors CheckBox22.
@@ -271,7 +271,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox23_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox23.CheckedChanged
-        If bStartUpFlg Then
+        If (bStartUpFlg = True) Then
             Exit Sub
         End If
 
@@ -279,7 +279,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox24_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox24.CheckedChanged
-        If bStartUpFlg Then
+        If (bStartUpFlg = True) Then
             Exit Sub
         End If
 
@@ -322,11 +322,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox53_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox53.TextChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
         ' The high limit in TextBox53 is used only while CheckBox25 is checked.
-        If Not CheckBox25.Checked Then
+        If CheckBox25.Checked() = False Then
             Exit Sub
         End If
 
@@ -339,13 +339,13 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox25_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox25.CheckedChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
 
         ' The menu item shows the filter as on while either limit is enabled. It is off only when
         ' both boxes are cleared.
-        If CheckBox25.Checked Or CheckBox26.Checked Then
+        If (CheckBox25.Checked() = True) Or (CheckBox26.Checked() = True) Then
             ToolStripMenuItem22.Checked = True
         Else
             ToolStripMenuItem22.Checked = False
@@ -387,11 +387,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox54_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox54.TextChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
         ' The low limit in TextBox54 is used only while CheckBox26 is checked.
-        If Not CheckBox26.Checked Then
+        If CheckBox26.Checked() = False Then
             Exit Sub
         End If
         CalcAndDisp()
@@ -432,10 +432,10 @@ Partial Public Class Form1
 
     Private Sub TextBox55_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox55.TextChanged
 
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
-        If Not CheckBox27.Checked Then
+        If CheckBox27.Checked() = False Then
             Exit Sub
         End If
 
@@ -444,12 +444,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton29_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton29.CheckedChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
         ' TextBox55 and RadioButton26 to 29 belong to the CheckBox27 set and redraw only while it
         ' is checked.
-        If Not CheckBox27.Checked Then
+        If CheckBox27.Checked() = False Then
             Exit Sub
         End If
 
@@ -457,10 +457,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton28_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton28.CheckedChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
-        If Not CheckBox27.Checked Then
+        If CheckBox27.Checked() = False Then
             Exit Sub
         End If
 
@@ -468,10 +468,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton27_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton27.CheckedChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
-        If Not CheckBox27.Checked Then
+        If CheckBox27.Checked() = False Then
             Exit Sub
         End If
 
@@ -479,10 +479,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton26_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton26.CheckedChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
-        If Not CheckBox27.Checked Then
+        If CheckBox27.Checked() = False Then
             Exit Sub
         End If
 
@@ -490,7 +490,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox27_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox27.CheckedChanged
-        If bStartUpFlg Then
+        If (bStartUpFlg = True) Then
             Exit Sub
         End If
 
@@ -498,11 +498,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox26_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox26.CheckedChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
 
-        If CheckBox25.Checked Or CheckBox26.Checked Then
+        If CheckBox25.Checked() = True Or CheckBox26.Checked() = True Then
             ToolStripMenuItem22.Checked = True
         Else
             ToolStripMenuItem22.Checked = False
@@ -517,7 +517,7 @@ Partial Public Class Form1
         Dim strVal1 As String
 
         ' Ignored while the form is still starting up.
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         strSbuf = TextBox54.Text & " : " & TextBox53.Text
 
@@ -539,7 +539,7 @@ Partial Public Class Form1
             strVal1 = Mid(strVal0, 1, InStr(strVal0 & ":", ":") - 1)
             strVal0 = Mid(strVal0, InStr(strVal0 & ":", ":") + 1)
             'check 2
-            If IsNumeric(strVal1) And IsNumeric(strVal0) Then
+            If (IsNumeric(strVal1) = True) And (IsNumeric(strVal0) = True) Then
                 ' Each limit must lie in 0 to 9.99. Unlike the cable dialog, a rejected or
                 ' non-numeric entry leaves without any recalculation.
                 If (Val(strVal1) < 0) Or (Val(strVal0) < 0) Or (Val(strVal1) > 9.99) Or (Val(strVal0) > 9.99) Then
@@ -560,7 +560,7 @@ Partial Public Class Form1
                 ' their handlers. Those handlers would recompute ToolStripMenuItem22 from a
                 ' half-updated pair of boxes and redraw once per box.
                 bStartUpFlg = True
-                If ToolStripMenuItem22.Checked Then
+                If (ToolStripMenuItem22.Checked = True) Then
                     ' When the filter was already on, both boxes are forced on before the
                     ' question, so the new limits apply. Answering No turns the menu item and both
                     ' boxes off together.
@@ -601,12 +601,12 @@ Partial Public Class Form1
 
 
     Private Sub CheckBox28_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox28.CheckedChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
         ' CheckBox28 and ToolStripMenuItem19 mirror each other. The startup flag stops the pair
         ' from re-entering each other's handlers.
-        If CheckBox28.Checked Then
+        If CheckBox28.Checked() = True Then
             ToolStripMenuItem19.Checked = True
         Else
             ToolStripMenuItem19.Checked = False
@@ -617,12 +617,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox29_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox29.CheckedChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
         ' Keeps ToolStripMenuItem20 in step with CheckBox29. The menu handler sets this box under
         ' the startup flag, so this handler skips that path.
-        If CheckBox29.Checked Then
+        If CheckBox29.Checked() = True Then
             ToolStripMenuItem20.Checked = True
         Else
             ToolStripMenuItem20.Checked = False
@@ -633,7 +633,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox30_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox30.CheckedChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
         CalcAndDisp()
@@ -649,11 +649,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox56_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox56.TextChanged
-        If bStartUpFlg Then
+        If bStartUpFlg = True Then
             Exit Sub
         End If
         ' TextBox56 redraws only while CheckBox30 is checked.
-        If CheckBox30.Checked Then
+        If CheckBox30.Checked() = True Then
             CalcAndDisp()
         End If
     End Sub
@@ -748,10 +748,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox60_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox60.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         ' TextBox60 to 63 redraw only while CheckBox31 is checked.
-        If CheckBox31.Checked Then
+        If CheckBox31.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
@@ -778,9 +778,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox61_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox61.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
-        If CheckBox31.Checked Then
+        If CheckBox31.Checked = True Then
             CalcAndDisp()
         End If
 
@@ -808,19 +808,19 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox62_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox62.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
-        If CheckBox31.Checked Then
+        If CheckBox31.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub CheckBox31_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox31.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         ' CheckBox31 also enables or disables TextBox60 to 63, so they cannot be edited while
         ' their values are unused.
-        If CheckBox31.Checked Then
+        If CheckBox31.Checked() = True Then
             TextBox60.Enabled = True
             TextBox61.Enabled = True
             TextBox62.Enabled = True
@@ -860,9 +860,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox63_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox63.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
-        If CheckBox31.Checked Then
+        If CheckBox31.Checked = True Then
             CalcAndDisp()
         End If
     End Sub

@@ -323,11 +323,11 @@ Partial Public Class Form1
         End If
         If isDebug And Not isFocedGraphBackColor Then
             ' With CheckBox14 checked, the old trace is kept and the new one is drawn over it.
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox6, Pic6BackColor)
             End If
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox6, Pic6BackColor)
             End If
         End If
@@ -419,11 +419,11 @@ Partial Public Class Form1
             Vmin = Old_Min_DO / Val(TextBox22.Text)
         End If
         If isDebug And Not isFocedGraphBackColor Then
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox5, Pic5BackColor)
             End If
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox5, Pic5BackColor)
             End If
         End If

@@ -96,7 +96,7 @@ Partial Public Class Form1
             cc = Mid(bb, 1, InStr(bb, vbCrLf) - 1)
             ' The first line after the "#" headers must be the sample count; otherwise the load
             ' ends with no data changed.
-            If Not IsNumeric(Mid(bb, 1, InStr(bb, vbCrLf) - 1)) Then
+            If IsNumeric(Mid(bb, 1, InStr(bb, vbCrLf) - 1)) = False Then
                 MsgBox("This file is not Wave Data!!", MsgBoxStyle.Critical, "File not meet!")
                 GoTo lineEnd
             End If
@@ -169,14 +169,14 @@ Partial Public Class Form1
             ' Swaps the last three characters for "csv", so "run.txt" becomes "run.csv"; the
             ' extension is taken to be three letters long.
             Capsion = Mid(Capsion, 1, Len(Capsion) - 3) & "csv"
-            If System.IO.File.Exists(Capsion) Then
+            If System.IO.File.Exists(Capsion) = True Then
                 ' Yes keeps the name and overwrites. No asks for another name: an empty answer
                 ' cancels, a name not yet in use leaves the loop, and an existing name asks again.
                 While MsgBox("Over write?", MsgBoxStyle.YesNo, "Caution") <> MsgBoxResult.Yes
                     aa = InputBox("Please change file path or name !", "Change", Capsion)
                     If aa = "" Then GoTo lineEnd
                     Capsion = aa
-                    If Not System.IO.File.Exists(Capsion) Then Exit While
+                    If System.IO.File.Exists(Capsion) = False Then Exit While
                 End While
                 My.Computer.FileSystem.WriteAllText(Capsion, bb, False)
             Else
@@ -903,7 +903,7 @@ Partial Public Class Form1
                 Dim iDataTotal As Integer = iWaveResol * Val(DataArray(2))
                 Dim iStart As Integer
                 ' A numeric fourth header value is taken as sample 0, and reading continues at 1.
-                If IsNumeric(DataArray(3)) Then
+                If IsNumeric(DataArray(3)) = True Then
                     iStart = 1
                     XXX(0) = Val(DataArray(3))
                 Else

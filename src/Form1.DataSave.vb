@@ -297,25 +297,25 @@ Partial Public Class Form1
             Fdata = Fdata & "XtalZ2=," & Str(TextBox63.Text) & vbCrLf
             ' Enabled states are written as "True"/"False". The line end follows on its own line.
             Fdata = Fdata & "Textbox4.enabled=,"
-            If TextBox4.Enabled Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
+            If TextBox4.Enabled = True Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
             Fdata = Fdata & vbCrLf
             Fdata = Fdata & "Textbox7.enabled=,"
-            If TextBox7.Enabled Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
+            If TextBox7.Enabled = True Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
             Fdata = Fdata & vbCrLf
             Fdata = Fdata & "Textbox28.enabled=,"
-            If TextBox28.Enabled Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
+            If TextBox28.Enabled = True Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
             Fdata = Fdata & vbCrLf
             Fdata = Fdata & "Textbox29.enabled=,"
-            If TextBox29.Enabled Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
+            If TextBox29.Enabled = True Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
             Fdata = Fdata & vbCrLf
             Fdata = Fdata & "Textbox30.enabled=,"
-            If TextBox30.Enabled Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
+            If TextBox30.Enabled = True Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
             Fdata = Fdata & vbCrLf
             Fdata = Fdata & "Textbox63.enabled=,"
-            If TextBox63.Enabled Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
+            If TextBox63.Enabled = True Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
             Fdata = Fdata & vbCrLf
             Fdata = Fdata & "Textbox18.enabled=,"
-            If TextBox18.Enabled Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
+            If TextBox18.Enabled = True Then Fdata = Fdata & "True" Else Fdata = Fdata & "False"
             Fdata = Fdata & vbCrLf
             Fdata = Fdata & "Electrode Z = ," & TextBox67.Text & vbCrLf
             ' λ in this label needs a non-ASCII encoding. The STATUS text is therefore written

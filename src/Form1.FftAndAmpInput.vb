@@ -266,7 +266,7 @@ Partial Public Class Form1
         End If
     End Sub
     Public Sub SetForColors()
-        If CheckBox14.Checked Then
+        If CheckBox14.Checked = True Then
             If isDebug Then
                 Select Case iADDnum
                     Case 1
@@ -502,7 +502,7 @@ Partial Public Class Form1
         End If
 LLL:
         '       フィルターによる平滑化
-        If Not CheckBox35.Checked And (CheckBox25.Checked Or CheckBox26.Checked) Then
+        If CheckBox35.Checked = False And (CheckBox25.Checked Or CheckBox26.Checked) Then
             If CheckBox25.Checked Then
                 Array.Copy(XAI, XFx2, CInt(NoOfDataOfOneWave * DataWaves))
                 Call CalcRCfilter(Val(TextBox53.Text), NoOfDataOfOneWave, CInt(NoOfDataOfOneWave * DataWaves), XFx2, XFy2)

@@ -16,24 +16,24 @@ Partial Public Class Form1
     'Windows フォーム デザイナーで必要です。
 
     Private Sub TextBox92_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox92.MouseWheel
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' The arguments 1 and 12 match the twelve panel numbers the presets assign.
         TextBox92.Text = ChangeText(TextBox92.Text, e.Delta, 1, 12, 1)
     End Sub
     Private Sub TextBox92_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox92.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
     End Sub
     Private Sub TextBox91_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox91.MouseWheel
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         TextBox91.Text = ChangeText(TextBox91.Text, e.Delta, 1, 12, 1)
     End Sub
     Private Sub TextBox91_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox91.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
     End Sub
 
 
     Private Sub Button25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button25.Click
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' The panel numbers are left as they are, and only the grid changes to 2 by 5.
         Call SetGraphArrange(2, 5)
         Call DisplayGraphs()
@@ -44,7 +44,7 @@ Partial Public Class Form1
     ''' gets 6, and Button27 swaps them.
     ''' </summary>
     Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button26.Click
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         TextBox85.Text = "1"
         TextBox86.Text = "2"
         TextBox87.Text = "3"
@@ -64,39 +64,39 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox94_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox94.MouseWheel
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         TextBox94.Text = ChangeText(TextBox94.Text, e.Delta, 1, 12, 1)
     End Sub
 
     Private Sub TextBox94_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox94.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
     End Sub
 
     Private Sub TextBox93_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox93.MouseWheel
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         TextBox93.Text = ChangeText(TextBox93.Text, e.Delta, 1, 12, 1)
     End Sub
 
     Private Sub TextBox93_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox93.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
     End Sub
 
     Private Sub TextBox96_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox96.MouseWheel
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         TextBox96.Text = ChangeText(TextBox96.Text, e.Delta, 1, 12, 1)
     End Sub
 
     Private Sub TextBox96_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox96.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
     End Sub
 
     Private Sub TextBox95_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox95.MouseWheel
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         TextBox95.Text = ChangeText(TextBox95.Text, e.Delta, 1, 12, 1)
     End Sub
 
     Private Sub TextBox95_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox95.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
     End Sub
 
     Private Sub TextBox97_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox97.MouseWheel
@@ -107,7 +107,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox97_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox97.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         Call SetBackColor(CInt(Val(TextBox97.Text)))
         Call DisplayGraphs()
     End Sub
@@ -121,7 +121,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button27.Click
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         TextBox85.Text = "1"
         TextBox86.Text = "2"
         TextBox87.Text = "3"
@@ -140,11 +140,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem46_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem46.Click
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' The recalculation does not run here. It runs in CheckBox48_CheckedChanged, which fires
         ' only if the checkbox value really changes. If the two were already out of step, the
         ' click recalculates nothing.
-        If ToolStripMenuItem46.Checked Then
+        If ToolStripMenuItem46.Checked = True Then
             ToolStripMenuItem46.Checked = False
             CheckBox48.Checked = False
         Else
@@ -156,8 +156,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox48_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox48.CheckedChanged
-        If bStartUpFlg Then Exit Sub
-        If CheckBox48.Checked Then
+        If bStartUpFlg = True Then Exit Sub
+        If CheckBox48.Checked = True Then
             ToolStripMenuItem46.Checked = True
         Else
             ToolStripMenuItem46.Checked = False

@@ -16,7 +16,7 @@ Partial Public Class Form1
         Dim r1 As Double, r2 As Double
 
         If CheckBox10.Checked And RadioButton9.Checked Then MsgBox("Please use Delay", , "caution") : Exit Sub
-        If Not CheckBox10.Checked And Not RadioButton7.Checked Then MsgBox("Please use Couplant", , "caution") : Exit Sub
+        If CheckBox10.Checked = False And RadioButton7.Checked = False Then MsgBox("Please use Couplant", , "caution") : Exit Sub
         Button7.BackColor = Color.Yellow
         Me.Cursor = Cursors.WaitCursor
         Dim r_Test2, zo2, offset1 As Double                          '2012.4
@@ -95,7 +95,7 @@ Partial Public Class Form1
             CalcPeeks(j)
 
             ' With CheckBox15 checked, every intermediate graph is redrawn at each sweep step.
-            If CheckBox15.Checked Then
+            If CheckBox15.Checked = True Then
                 DispDelayOutput()
                 DispCouplantOutput()
                 DispDelayInput()
@@ -198,7 +198,7 @@ Partial Public Class Form1
         z2a = Val(TextBox8.Text)
         offset1 = Val(TextBox11.Text)
         If CheckBox10.Checked And RadioButton9.Checked Then MsgBox("Please use Delay", , "caution") : Exit Sub
-        If Not CheckBox10.Checked And Not RadioButton7.Checked Then MsgBox("Please use Couplant", , "caution") : Exit Sub
+        If CheckBox10.Checked = False And RadioButton7.Checked = False Then MsgBox("Please use Couplant", , "caution") : Exit Sub
         Button7.BackColor = Color.Yellow
         Me.Cursor = Cursors.WaitCursor
         ' Only the couplant centre uses the offset here; the delay centre stays at TextBox5.
@@ -369,12 +369,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox16_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox16.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
     Private Sub CheckBox14_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox14.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' Checking this resets iADDnum to 1 without recalculating. Unchecking recalculates.
         If CheckBox14.Checked Then
             iADDnum = 1
@@ -433,7 +433,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox17_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox17.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -463,8 +463,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox19_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox19.CheckedChanged
-        If bStartUpFlg Then Exit Sub
-        If CheckBox19.Checked Then
+        If bStartUpFlg = True Then Exit Sub
+        If CheckBox19.Checked = True Then
             TextBox63.Enabled = False
         Else
             TextBox63.Enabled = True
@@ -499,7 +499,7 @@ Partial Public Class Form1
 
     Private Sub RefrectionInBackingBToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RefrectionInBackingBToolStripMenuItem.Click
         Dim sZb As String
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         If RefrectionInBackingBToolStripMenuItem.Checked Then
             Dim s As String
@@ -662,7 +662,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox44_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox44.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -696,12 +696,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox45_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox45.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
     Private Sub RadioButton22_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton22.CheckedChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             If RadioButton22.Checked Then
                 CalcAndDisp()
             End If
@@ -718,13 +718,13 @@ Partial Public Class Form1
         ' iCount is the points per wave times the count in TextBox38.
         iCount = CInt(NoOfDataOfOneWave * Val(TextBox38.Text))
         If isDebug Then
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox11, Color.White)
             End If
         Else
             ' While CheckBox14 is checked the picture is not cleared, so the new curve is drawn
             ' over the old ones.
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox11, Color.FromArgb(255, 250, 250))
             End If
         End If
@@ -768,39 +768,39 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDispDistribution()
     End Sub
 
     Private Sub RadioButton20_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton20.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
     Private Sub RadioButton17_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton17.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
 
     End Sub
 
     Private Sub RadioButton19_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton19.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
     Private Sub RadioButton21_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton21.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
     Private Sub RadioButton18_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton18.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
 
     End Sub
 
     Private Sub CheckBox21_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox21.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 

@@ -154,7 +154,7 @@ Partial Public Class Form1
         If bStartUpFlg Then Exit Sub
         ' Until ExtFileLoaded is set, selecting this mode shows a warning and does not
         ' recalculate.
-        If RadioButton6.Checked And Not ExtFileLoaded Then
+        If RadioButton6.Checked And ExtFileLoaded = False Then
             MsgBox("Please Load Wave File at first", MsgBoxStyle.OkOnly, "Caution")
             Exit Sub
         End If
@@ -325,7 +325,7 @@ Partial Public Class Form1
         If bStartUpFlg Then Exit Sub
         ' Order matters. CheckBox12 takes priority over the spectrum view, and the peak type
         ' decides only when neither applies, with a leading "Z" selecting the Z plot.
-        If CheckBox12.Checked Then
+        If CheckBox12.Checked = True Then
             DrawPeek2() : Exit Sub
         End If
         If CheckBox4.Checked Then
@@ -427,7 +427,7 @@ Partial Public Class Form1
     Private Sub TextBox35_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox35.TextChanged
         If bStartUpFlg Then Exit Sub
         ' While CheckBox2 is checked, edits stay in the box but no recalculation runs.
-        If CheckBox2.Checked Then Exit Sub
+        If CheckBox2.Checked = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -487,7 +487,7 @@ Partial Public Class Form1
 
     Private Sub TextBox34_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox34.TextChanged
         If bStartUpFlg Then Exit Sub
-        If CheckBox2.Checked Then Exit Sub
+        If CheckBox2.Checked = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -548,7 +548,7 @@ Partial Public Class Form1
 
     Private Sub TextBox33_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox33.TextChanged
         If bStartUpFlg Then Exit Sub
-        If CheckBox2.Checked Then Exit Sub
+        If CheckBox2.Checked = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -608,7 +608,7 @@ Partial Public Class Form1
 
     Private Sub TextBox36_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox36.TextChanged
         If bStartUpFlg Then Exit Sub
-        If CheckBox2.Checked Then Exit Sub
+        If CheckBox2.Checked = True Then Exit Sub
         CalcAndDisp()
     End Sub
 

@@ -390,7 +390,7 @@ Partial Public Class Form1
         If Not (RadioButton1.Checked Or RadioButton2.Checked Or RadioButton3.Checked Or RadioButton4.Checked _
             Or RadioButton5.Checked Or RadioButton10.Checked Or RadioButton11.Checked Or RadioButton12.Checked _
             Or RadioButton13.Checked Or RadioButton14.Checked Or RadioButton15.Checked Or RadioButton16.Checked _
-            Or RadioButton22.Checked Or RadioButton33.Checked) Then
+            Or RadioButton22.Checked Or RadioButton33.Checked) = False Then
             RadioButton1.Checked = True
         End If
         CheckBox2.Checked = True
@@ -401,7 +401,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' Clears bLoaded2Kdata and sets Old_Max_XX back to 1 before every recompute, so
         ' CalcAndDisp does not start from values left by an earlier run.
         bLoaded2Kdata = False : Old_Max_XX = 1
@@ -414,11 +414,11 @@ Partial Public Class Form1
         ' Indices below 5 are transmit-side waves and above 5 are receive-side waves. Index 5
         ' (Out.Couplant) is accepted when either bXmitDataCalclated or bRcvDataAvalable is set.
         If ListBox1.SelectedIndex > 5 Then
-            If Not bRcvDataCalclated Then Exit Sub
+            If bRcvDataCalclated = False Then Exit Sub
         ElseIf ListBox1.SelectedIndex < 5 Then
-            If Not bXmitDataCalclated Then Exit Sub
+            If bXmitDataCalclated = False Then Exit Sub
         Else
-            If Not (bXmitDataCalclated Or bRcvDataAvalable) Then Exit Sub
+            If (bXmitDataCalclated Or bRcvDataAvalable) = False Then Exit Sub
         End If
         idx = 7
         nRep = Val(TextBox15.Text)

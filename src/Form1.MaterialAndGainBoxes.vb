@@ -48,7 +48,7 @@ Partial Public Class Form1
 
         ' bStartUpFlg is True while the program writes several boxes at once, as AutoGain does.
         ' This keeps each write from starting its own recalculation.
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         CalcAndDisp()
     End Sub
@@ -81,7 +81,7 @@ Partial Public Class Form1
 
     Private Sub TextBox11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox11.TextChanged
 
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         CalcAndDisp()
     End Sub
@@ -103,7 +103,7 @@ Partial Public Class Form1
 
 
     Private Sub TextBox15_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox15.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' The lower limit is 3 in debug builds and 6 otherwise. The upper limit is always 30.
         If isDebug Then
             If Val(TextBox15.Text) < 3 Then TextBox15.Text = "3"
@@ -128,7 +128,7 @@ Partial Public Class Form1
 
 
     Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -145,7 +145,7 @@ Partial Public Class Form1
 
 
     Private Sub TextBox4_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -168,7 +168,7 @@ Partial Public Class Form1
 
 
     Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox7.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -183,7 +183,7 @@ Partial Public Class Form1
 
 
     Private Sub TextBox10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox10.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -214,7 +214,7 @@ Partial Public Class Form1
 
 
     Private Sub TextBox18_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox18.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         CalcAndDisp()
 
@@ -247,7 +247,7 @@ Partial Public Class Form1
 
 
     Private Sub TextBox119_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox19.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
 
     End Sub
@@ -265,13 +265,13 @@ Partial Public Class Form1
 
 
     Private Sub TextBox20_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox20.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
 
     Private Sub TextBox21_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -298,7 +298,7 @@ Partial Public Class Form1
     Private Sub TextBox22_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox22.MouseWheel
 
         ' During bulk writes the wheel is ignored entirely.
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         Dim f0 As Double
 
@@ -337,10 +337,10 @@ Partial Public Class Form1
 
 
     Private Sub TextBox22_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox22.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' While CheckBox2 is checked these gain boxes are disabled. Their text is written by the
         ' program, so a change here must not start another calculation.
-        If CheckBox2.Checked Then Exit Sub
+        If CheckBox2.Checked = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -364,7 +364,7 @@ Partial Public Class Form1
     Private Sub TextBox23_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox23.MouseWheel
 
 
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         Dim f0 As Double
 
@@ -402,8 +402,8 @@ Partial Public Class Form1
 
 
     Private Sub TextBox23_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox23.TextChanged
-        If bStartUpFlg Then Exit Sub
-        If CheckBox2.Checked Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
+        If CheckBox2.Checked = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -420,8 +420,8 @@ Partial Public Class Form1
 
         ' A change here recalculates only when one of the listed radio buttons is checked. With
         ' any other choice the value is kept but ignored until the next recalculation.
-        If (bStartUpFlg Or (Not RadioButton2.Checked And Not RadioButton5.Checked And Not RadioButton10.Checked And Not RadioButton11.Checked And
-                                    Not RadioButton12.Checked And Not RadioButton13.Checked And Not RadioButton14.Checked And Not RadioButton22.Checked)) Then Exit Sub
+        If (bStartUpFlg = True Or (RadioButton2.Checked = False And RadioButton5.Checked = False And RadioButton10.Checked = False And RadioButton11.Checked = False And
+                                    RadioButton12.Checked = False And RadioButton13.Checked = False And RadioButton14.Checked = False And RadioButton22.Checked = False)) Then Exit Sub
         CalcAndDisp()
 
     End Sub
@@ -435,7 +435,7 @@ Partial Public Class Form1
 
     Private Sub TextBox15_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox15.MouseWheel
         'Int型でないと、ちゃんと動かないので、Int型で扱う
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         Dim f0 As Double
         f0 = Val(TextBox15.Text)
         If System.Math.Abs(f0) <= 30 Then
@@ -469,7 +469,7 @@ Partial Public Class Form1
 
     Private Sub TextBox21_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox21.MouseWheel
 
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
         Dim f0 As Double
 
@@ -507,15 +507,15 @@ Partial Public Class Form1
 
 
     Private Sub TextBox21_TextChanged_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox21.TextChanged
-        If bStartUpFlg Then Exit Sub
-        If CheckBox2.Checked Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
+        If CheckBox2.Checked = True Then Exit Sub
         CalcAndDisp()
     End Sub
 
 
     '*********************電圧ゲインを自動でセットする********************
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' An empty argument means the user is asked whether to use relative or absolute gains when
         ' the box is unchecked.
         Call AutoGain("")
@@ -526,9 +526,9 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub AutoGain(ByVal sYesNo As String)
         Dim ret As Integer
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         '入力電圧固定モードに入った場合、電圧を計算してセットする
-        If CheckBox2.Checked Then
+        If CheckBox2.Checked = True Then
             TextBox22.Enabled = False
             TextBox21.Enabled = False
             TextBox23.Enabled = False
@@ -590,34 +590,34 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox24_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox24.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
     End Sub
     Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton4.CheckedChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' CheckedChanged fires for the button being cleared as well as the one being set. Acting
         ' only on the set one runs the calculation once per change.
-        If Not RadioButton4.Checked Then Exit Sub
+        If RadioButton4.Checked = False Then Exit Sub
         CalcAndDisp()
     End Sub
     Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
-        If bStartUpFlg Then Exit Sub
-        If Not RadioButton3.Checked Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
+        If RadioButton3.Checked = False Then Exit Sub
         CalcAndDisp()
     End Sub
     Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
-        If bStartUpFlg Then Exit Sub
-        If Not RadioButton2.Checked Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
+        If RadioButton2.Checked = False Then Exit Sub
         CalcAndDisp()
     End Sub
     Private Sub RadioButton5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton5.CheckedChanged
-        If bStartUpFlg Then Exit Sub
-        If Not RadioButton5.Checked Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
+        If RadioButton5.Checked = False Then Exit Sub
         CalcAndDisp()
     End Sub
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
-        If bStartUpFlg Then Exit Sub
-        If Not RadioButton1.Checked Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
+        If RadioButton1.Checked = False Then Exit Sub
         CalcAndDisp()
     End Sub
 
@@ -638,7 +638,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox25_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox25.MouseWheel
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         Dim f0 As Double
 
 
@@ -662,7 +662,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox25_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox25.TextChanged
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' The value is limited to 0 to 50 and then to 90% of TextBox15. Because TextBox15 never
         ' exceeds 30, the 90% cap of at most 27 applies before 50 is reached.
         If Val(TextBox25.Text) < 0 Then TextBox25.Text = "0.0"

@@ -49,7 +49,7 @@ Partial Public Class Form1
 
         E0 = Val(TextBox13.Text)
 
-        If (RadioButton32.Checked) Then
+        If (RadioButton32.Checked = True) Then
             ' With RadioButton32 checked, each wheel notch doubles or halves the value.
             If (e.Delta > 0) Then
                 E0 = E0 * 2
@@ -465,7 +465,7 @@ Partial Public Class Form1
 
         ' While CheckBox1 is checked, TextBox18 to TextBox20 cannot be edited. The recompute
         ' afterwards reflects the new state either way.
-        If (CheckBox1.Checked) Then
+        If (CheckBox1.Checked = True) Then
             TextBox18.Enabled = False
             TextBox19.Enabled = False
             TextBox20.Enabled = False
@@ -490,7 +490,7 @@ Partial Public Class Form1
 
         ' A change here is recomputed only when one of these radio buttons is selected. Otherwise
         ' the new value waits until some other control triggers CalcAndDisp.
-        If (RadioButton1.Checked Or RadioButton10.Checked Or RadioButton11.Checked Or RadioButton12.Checked Or RadioButton13.Checked) Then
+        If (RadioButton1.Checked = True Or RadioButton10.Checked = True Or RadioButton11.Checked = True Or RadioButton12.Checked = True Or RadioButton13.Checked = True) Then
 
             CalcAndDisp()
         End If

@@ -541,28 +541,28 @@ Partial Public Class Form1
         Dim SL As String
         SS = Val(TextBox15.Text)
         SL = "Backing to Xtal"
-        If CheckBox5.Checked Then
+        If (CheckBox5.Checked = True) Then
             SL = ""
         End If
         Functions1.calcMaxMin(BTX, NoOfDataOfOneWave * SS, MaxVal, MinVal)
 
         ' When CheckBox2 is checked, the range is auto-scaled and stored. When it is unchecked,
         ' the stored range is divided by the zoom field.
-        If CheckBox2.Checked Then
+        If (CheckBox2.Checked = True) Then
             OLD_Max_BT = MaxVal
             OLD_Min_BT = MinVal
         Else
             MaxVal = OLD_Max_BT / Val(TextBox21.Text)
             MinVal = OLD_Min_BT / Val(TextBox21.Text)
         End If
-        If isDebug And Not isFocedGraphBackColor Then
+        If (isDebug = True And (isFocedGraphBackColor = False)) Then
             ' If CheckBox14 is checked, clearing is skipped and the new trace is drawn over what
             ' the box already shows.
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox2, Pic2BackColor)
             End If
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox2, Pic2BackColor)
             End If
         End If
@@ -581,11 +581,11 @@ Partial Public Class Form1
 
         SS = Val(TextBox15.Text)
         SL = "X'tal to Backing"
-        If CheckBox5.Checked Then
+        If (CheckBox5.Checked = True) Then
             SL = ""
         End If
         Functions1.calcMaxMin(XTB, NoOfDataOfOneWave * SS, MaxVal, MinVal)
-        If CheckBox2.Checked Then
+        If (CheckBox2.Checked = True) Then
             OLD_Max_TB = MaxVal
             OLD_Min_TB = MinVal
         Else
@@ -593,12 +593,12 @@ Partial Public Class Form1
             MinVal = OLD_Min_TB / Val(TextBox40.Text)
         End If
 
-        If isDebug And Not isFocedGraphBackColor Then
-            If Not CheckBox14.Checked Then
+        If (isDebug = True And (isFocedGraphBackColor = False)) Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
         End If
@@ -614,12 +614,12 @@ Partial Public Class Form1
         Dim SL As String
         SS = Val(TextBox15.Text)
         SL = "X'tal Output Pressure"
-        If CheckBox5.Checked Then
+        If (CheckBox5.Checked = True) Then
             SL = ""
         End If
         Functions1.calcMaxMin(XOP, NoOfDataOfOneWave * SS, MaxVal, MinVal)
 
-        If CheckBox2.Checked Then
+        If (CheckBox2.Checked = True) Then
             Old_Max_OP = MaxVal
             Old_Min_OP = MinVal
         Else
@@ -627,12 +627,12 @@ Partial Public Class Form1
             MinVal = Old_Min_OP / Val(TextBox21.Text)
         End If
 
-        If isDebug And Not isFocedGraphBackColor Then
-            If Not CheckBox14.Checked Then
+        If (isDebug = True And (isFocedGraphBackColor = False)) Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox4, Pic4BackColor)
             End If
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox4, Pic4BackColor)
             End If
         End If
@@ -672,24 +672,24 @@ Partial Public Class Form1
 
         SS = Val(TextBox15.Text)
         SL = "X'tal Generated Pressure"
-        If CheckBox5.Checked Then
+        If (CheckBox5.Checked = True) Then
             SL = ""
         End If
         Functions1.calcMaxMin(XIP, NoOfDataOfOneWave * SS, MaxVal, MinVal)
 
-        If CheckBox2.Checked Then
+        If (CheckBox2.Checked = True) Then
             Old_Max_IP = MaxVal
             Old_Min_IP = MinVal
         Else
             MaxVal = Old_Max_IP / Val(TextBox40.Text)
             MinVal = Old_Min_IP / Val(TextBox40.Text)
         End If
-        If isDebug And Not isFocedGraphBackColor Then
-            If Not CheckBox14.Checked Then
+        If (isDebug = True And (isFocedGraphBackColor = False)) Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
         End If

@@ -5,7 +5,7 @@ Partial Public Class Form1
     Private Sub DrawZPeek1()
         ' The peak arrays are filled only by the peak calculation, so drawing is skipped until
         ' then.
-        If Not bPeekCalced Then Exit Sub
+        If bPeekCalced = False Then Exit Sub
 
         Dim NXI(), PXI(), NYI() As Double
         ReDim NXI(iCurveDotNumber), PXI(iCurveDotNumber), NYI(iCurveDotNumber)
@@ -83,7 +83,7 @@ Partial Public Class Form1
     ''' Same steps as DrawZPeek1, but it reads ListBox2 and draws into PictureBox12.
     ''' </summary>
     Private Sub DrawZPeek2()
-        If Not bPeekCalced Then Exit Sub
+        If bPeekCalced = False Then Exit Sub
 
         Dim NXI(), PXI(), NYI() As Double
         ReDim NXI(iCurveDotNumber), PXI(iCurveDotNumber), NYI(iCurveDotNumber)
@@ -155,7 +155,7 @@ Partial Public Class Form1
     ''' the peak type.
     ''' </summary>
     Private Sub DrawPeek1()
-        If Not bPeekCalced Then Exit Sub
+        If bPeekCalced = False Then Exit Sub
 
         Dim NXI(), PXI(), NYI() As Double
         ReDim NXI(iCurveDotNumber), PXI(iCurveDotNumber), NYI(iCurveDotNumber)
@@ -223,7 +223,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub DrawPeek2()
-        If Not bPeekCalced Then Exit Sub
+        If bPeekCalced = False Then Exit Sub
 
         Dim NXI(), PXI(), NYI() As Double
         ReDim NXI(iCurveDotNumber), PXI(iCurveDotNumber), NYI(iCurveDotNumber)
@@ -326,7 +326,7 @@ Partial Public Class Form1
     Private Sub RadioButton15_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton15.CheckedChanged
         ' While bStartUpFlg is set, controls can be filled without each change starting a full
         ' recalculation.
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             ' CheckedChanged also fires on the button losing its check, so only the newly checked
             ' one recalculates. This gives one recalculation per switch.
             If RadioButton15.Checked Then
@@ -336,7 +336,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub RadioButton16_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton16.CheckedChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             If RadioButton16.Checked Then
                 CalcAndDisp()
             End If
@@ -352,7 +352,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox38_TextChanged(sender As Object, e As EventArgs) Handles TextBox38.TextChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             CalcAndDisp()
         End If
     End Sub
@@ -366,7 +366,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox39_TextChanged(sender As Object, e As EventArgs) Handles TextBox39.TextChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             CalcAndDisp()
         End If
     End Sub
@@ -410,7 +410,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox40_MouseWheel(sender As Object, e As MouseEventArgs) Handles TextBox40.MouseWheel
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             Dim DD As Double
 
             DD = Val(TextBox40.Text)
@@ -451,9 +451,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox40_TextChanged(sender As Object, e As EventArgs) Handles TextBox40.TextChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             ' While CheckBox2 is checked, edits here do not recalculate.
-            If Not CheckBox2.Checked Then
+            If CheckBox2.Checked = False Then
                 CalcAndDisp()
             End If
         End If
@@ -484,7 +484,7 @@ Partial Public Class Form1
             TextBox41.Enabled = False
         End If
 
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             CalcAndDisp()
         End If
     End Sub
@@ -494,7 +494,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox41_MouseWheel(sender As Object, e As MouseEventArgs) Handles TextBox41.MouseWheel
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             Dim DD As Double
 
             DD = Val(TextBox41.Text)
@@ -516,7 +516,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox41_TextChanged(sender As Object, e As EventArgs) Handles TextBox41.TextChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             CalcAndDisp()
         End If
     End Sub
@@ -551,7 +551,7 @@ Partial Public Class Form1
     ''' Ignored during startup, like the other recalculating handlers.
     ''' </summary>
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             ZvsPeek()
         End If
     End Sub

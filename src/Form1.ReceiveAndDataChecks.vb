@@ -6,7 +6,7 @@ Partial Public Class Form1
     Sub RevCalcAndDispReceive() '====　後から遅延を与える 2012/9/9 ====
         ' Skipped while bStartUpFlg is raised, so setting controls in bulk does not trigger a
         ' reverse calculation.
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' The colour is saved so the reverse-calculated traces draw in red and later traces return
         ' to the previous colour.
         Dim oldFcolor As Color = cForeColor
@@ -22,10 +22,10 @@ Partial Public Class Form1
     End Sub
 
     Sub CalcAndDispReceive() '====　受信回路系の動作表示 =============
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         ' Nothing is simulated until the transmit side has been calculated or received data
         ' exists.
-        If Not bXmitDataCalclated And Not bRcvDataAvalable Then Exit Sub '送信、受信部が処理されていない時はそのままリターン
+        If bXmitDataCalclated = False And bRcvDataAvalable = False Then Exit Sub '送信、受信部が処理されていない時はそのままリターン
         Cursor = Cursors.WaitCursor
 
         ' Each stage reads the time series produced by the stage before it, so this order must be
@@ -42,8 +42,8 @@ Partial Public Class Form1
         DispXtalInternal()
         DispAmpInput()
 
-        If CheckBox4.Checked Then
-            If CheckBox21.Checked Then
+        If CheckBox4.Checked = True Then
+            If CheckBox21.Checked = True Then
                 CalcAndDispDistribution()
             Else
                 CalcFFT1() 'Receiveのピークを求める
@@ -77,7 +77,7 @@ Partial Public Class Form1
         '2013/01/31
         Dim rate As Double = Val(TextBox71.Text) '--Current Satulation
         Dim dlyPoint As Integer
-        If CheckBox6.Checked Then
+        If CheckBox6.Checked = True Then
             dlyPoint = NoOfDataOfOneWave * Val(TextBox28.Text)
         Else
             dlyPoint = NoOfDataOfOneWave * Val(TextBox3.Text)
@@ -125,13 +125,13 @@ Partial Public Class Form1
         strName = "LINEAR"
         mdFFT.calcMaxMin(FFT2sp, FFTN, max, min)
 
-        If isDebug Then
-            If Not CheckBox14.Checked Then
+        If isDebug = True Then
+            If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox11, Color.Honeydew)
             End If
             DrawFFT(PictureBox11, FFT2sp, FFTrange * FFTN / NoOfDataOfOneWave, FFTN / NoOfDataOfOneWave, cForeColor, "LINE", strName, max, min, strTitle)
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox11, Color.Honeydew)
             End If
             DrawFFT(PictureBox11, FFT2sp, FFTrange * FFTN / NoOfDataOfOneWave, FFTN / NoOfDataOfOneWave, cForeColor, "LINE", strName, max, min, strTitle)
@@ -140,7 +140,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click '===== 周波数計算と描画 =================
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         CalcFreqRespon()
     End Sub
 
@@ -156,7 +156,7 @@ Partial Public Class Form1
         ' at least 4 samples.
         Dim minTh As Double = 4 / NoOfDataOfOneWave
 
-        If isDebug Then
+        If isDebug = True Then
             If (Val(TextBox15.Text) < 4 Or Val(TextBox15.Text) > 30) Then strMemo = strMemo & "0:Dsp Range,"
         Else
             If (Val(TextBox15.Text) < 6 Or Val(TextBox15.Text) > 30) Then strMemo = strMemo & "0:Dsp Range,"
@@ -187,14 +187,14 @@ Partial Public Class Form1
         ElseIf (Val(TextBox3.Text) > 99.9) Then
             strMemo = strMemo & "15:XtalTh,"
         End If
-        If Not RadioButton9.Checked Then '２重反射が遅延時間ならパス21/06/27
+        If RadioButton9.Checked = False Then '２重反射が遅延時間ならパス21/06/27
             If (Val(TextBox4.Text) < minTh) Then
                 strMemo = strMemo & "16:DelayTh ; change resolution,"
             ElseIf (Val(TextBox4.Text) > 99.99) Then
                 strMemo = strMemo & "16:DelayTh,"
             End If
         End If
-        If RadioButton7.Checked Then
+        If RadioButton7.Checked = True Then
             If (Val(TextBox7.Text) < minTh) Then
                 strMemo = strMemo & "17:CouplantTh ; change resolution,"
             ElseIf (Val(TextBox7.Text) > 99.99) Then
@@ -206,14 +206,14 @@ Partial Public Class Form1
         ElseIf (Val(TextBox10.Text) > 99.9) Then
             strMemo = strMemo & "18:ObjextTh,"
         End If
-        If CheckBox6.Checked Then
+        If CheckBox6.Checked = True Then
             If (Val(TextBox28.Text) < minTh) Then
                 strMemo = strMemo & "19:Xtal2Th ; change resolution,"
             ElseIf (Val(TextBox28.Text) > 99.99) Then
                 strMemo = strMemo & "19:Xtal2Th,"
             End If
         End If
-        If CheckBox7.Checked And Not RadioButton9.Checked Then '２重反射が遅延時間ならパス21/06/27
+        If CheckBox7.Checked = True And RadioButton9.Checked = False Then '２重反射が遅延時間ならパス21/06/27
             If (Val(TextBox29.Text) < minTh) Then
                 strMemo = strMemo & "20:Delay2Th ; change resolution,"
             ElseIf (Val(TextBox29.Text) > 99.99) Then
@@ -221,14 +221,14 @@ Partial Public Class Form1
             End If
         End If
         '２重反射が遅延時間ならパス21/06/27
-        If CheckBox8.Checked And Not RadioButton8.Checked And Not RadioButton9.Checked Then '２重反射が遅延時間ならパス21/06/27
+        If CheckBox8.Checked = True And RadioButton8.Checked = False And RadioButton9.Checked = False Then '２重反射が遅延時間ならパス21/06/27
             If (Val(TextBox30.Text) < minTh) Then
                 strMemo = strMemo & "21:Couplant2Th ; change resolution,"
             ElseIf (Val(TextBox30.Text) > 99.99) Then
                 strMemo = strMemo & "21:Couplant2Th,"
             End If
         End If
-        If CheckBox13.Checked Then '--ATTを２つ共通にするならチェックしない 2012/02/20
+        If CheckBox13.Checked = True Then '--ATTを２つ共通にするならチェックしない 2012/02/20
             If (Val(TextBox38.Text) < 0.001 Or Val(TextBox38.Text) > 999.9) Then strMemo = strMemo & "22:ATT1,"
             If (Val(TextBox41.Text) < -1 Or Val(TextBox41.Text) > 1) Then strMemo = strMemo & "23:Ratio,"
             If (Val(TextBox39.Text) < 0.001 Or Val(TextBox39.Text) > 999.9) Then strMemo = strMemo & "24:ATT2,"
@@ -254,33 +254,33 @@ Partial Public Class Form1
         If (Val(TextBox62.Text) < 0.0001 Or Val(TextBox62.Text) > 200) Then strMemo = strMemo & "40:CouplantZ2,"
 
         ' Valid only strictly between -0.99 and 0; both ends are rejected.
-        If (Val(TextBox69.Text) >= 0 Or Val(TextBox69.Text) <= -0.99) And CheckBox34.Checked Then strMemo = strMemo & "41:Neg Current Satulation,"
+        If (Val(TextBox69.Text) >= 0 Or Val(TextBox69.Text) <= -0.99) And CheckBox34.Checked = True Then strMemo = strMemo & "41:Neg Current Satulation,"
         ' Valid only strictly between 0 and 0.99; both ends are rejected.
-        If (Val(TextBox70.Text) <= 0 Or Val(TextBox70.Text) >= 0.99) And CheckBox34.Checked Then strMemo = strMemo & "42:Pos Current Satulation,"
-        If (Val(TextBox83.Text) < 0 Or Val(TextBox83.Text) > 1) And CheckBox47.Checked Then strMemo = strMemo & "43:Pos Amp Satulation,"
-        If (Val(TextBox82.Text) < 0 Or Val(TextBox82.Text) > 1) And CheckBox47.Checked Then strMemo = strMemo & "44:Neg Amp Satulation,"
+        If (Val(TextBox70.Text) <= 0 Or Val(TextBox70.Text) >= 0.99) And CheckBox34.Checked = True Then strMemo = strMemo & "42:Pos Current Satulation,"
+        If (Val(TextBox83.Text) < 0 Or Val(TextBox83.Text) > 1) And CheckBox47.Checked = True Then strMemo = strMemo & "43:Pos Amp Satulation,"
+        If (Val(TextBox82.Text) < 0 Or Val(TextBox82.Text) > 1) And CheckBox47.Checked = True Then strMemo = strMemo & "44:Neg Amp Satulation,"
         If (Val(TextBox84.Text) < 0.05 Or Val(TextBox84.Text) > 9.99) Then strMemo = strMemo & "45:Base Period,"
         If (Val(TextBox80.Text) < 0.05 Or Val(TextBox80.Text) > 0.99) Then strMemo = strMemo & "46:UnderOverShoot,"
-        If (Val(TextBox79.Text) < 0.001 Or Val(TextBox79.Text) > 99.99) And CheckBox45.Checked Then strMemo = strMemo & "47:ElectrodeB Th,"
-        If (Val(TextBox77.Text) < 0.00001 Or Val(TextBox77.Text) > 200) And CheckBox45.Checked Then strMemo = strMemo & "48:ElectrodeB Z,"
-        If (Val(TextBox67.Text) < 0.001 Or Val(TextBox67.Text) > 99.99) And CheckBox45.Checked Then strMemo = strMemo & "49:ElectrodeF Th,"
-        If (Val(TextBox68.Text) < 0.00001 Or Val(TextBox68.Text) > 200) And CheckBox45.Checked Then strMemo = strMemo & "50:ElectrodeF Z,"
-        If (Val(TextBox76.Text) < 0.00001 Or Val(TextBox76.Text) > 200) And CheckBox43.Checked Then strMemo = strMemo & "51:BackingR Vel Dist,"
-        If (Val(TextBox78.Text) < 0.1 Or Val(TextBox78.Text) > 99.9) And CheckBox43.Checked Then strMemo = strMemo & "52:BackingR Th,"
-        If (Val(TextBox63.Text) < 0.00001 Or Val(TextBox63.Text) > 200) And CheckBox31.Checked Then strMemo = strMemo & "53:BackingR Z,"
-        If (Val(TextBox60.Text) < 0.00001 Or Val(TextBox60.Text) > 200) And CheckBox31.Checked Then strMemo = strMemo & "54:XtalR Z,"
-        If (Val(TextBox61.Text) < 0.00001 Or Val(TextBox61.Text) > 200) And CheckBox31.Checked Then strMemo = strMemo & "55:DelayR Z,"
-        If (Val(TextBox62.Text) < 0.00001 Or Val(TextBox62.Text) > 200) And CheckBox31.Checked Then strMemo = strMemo & "56:CouplantR Z,"
-        If (Val(TextBox64.Text) < 0.001 Or Val(TextBox64.Text) > 0.2) And CheckBox32.Checked Then strMemo = strMemo & "57:Backing Velo Dist,"
-        If (Val(TextBox75.Text) < 0.001 Or Val(TextBox75.Text) > 0.2) And CheckBox41.Checked Then strMemo = strMemo & "58:Xtal Velo Dist,"
-        If (Val(TextBox56.Text) < 0.01 Or Val(TextBox56.Text) > 0.99) And CheckBox30.Checked Then strMemo = strMemo & "59:Xtal Quality Dist,"
-        If (Val(TextBox71.Text) < 0.01 Or Val(TextBox71.Text) > 0.99) And CheckBox34.Checked Then strMemo = strMemo & "60:Current Satulation,"
-        If (Val(TextBox46.Text) < 0.01 Or Val(TextBox46.Text) > 99.99) And CheckBox28.Checked Then strMemo = strMemo & "61:Cable Length,"
-        If (Val(TextBox47.Text) < -99.99 Or Val(TextBox47.Text) > 99.99) And CheckBox28.Checked Then strMemo = strMemo & "62:Cable Ref at Plsr,"
-        If (Val(TextBox48.Text) < -99.99 Or Val(TextBox48.Text) > 99.99) And CheckBox28.Checked Then strMemo = strMemo & "63:Cable Ref at X,"
-        If (Val(TextBox49.Text) < -99.99 Or Val(TextBox49.Text) > 99.99) And CheckBox29.Checked Then strMemo = strMemo & "64:CableR Ref at X,"
-        If (Val(TextBox50.Text) < -99.99 Or Val(TextBox50.Text) > 99.99) And CheckBox29.Checked Then strMemo = strMemo & "64:CableR Ref at Plsr,"
-        If (Val(TextBox51.Text) < 0.01 Or Val(TextBox51.Text) > 99.99) And CheckBox29.Checked Then strMemo = strMemo & "65:Cable Length,"
+        If (Val(TextBox79.Text) < 0.001 Or Val(TextBox79.Text) > 99.99) And CheckBox45.Checked = True Then strMemo = strMemo & "47:ElectrodeB Th,"
+        If (Val(TextBox77.Text) < 0.00001 Or Val(TextBox77.Text) > 200) And CheckBox45.Checked = True Then strMemo = strMemo & "48:ElectrodeB Z,"
+        If (Val(TextBox67.Text) < 0.001 Or Val(TextBox67.Text) > 99.99) And CheckBox45.Checked = True Then strMemo = strMemo & "49:ElectrodeF Th,"
+        If (Val(TextBox68.Text) < 0.00001 Or Val(TextBox68.Text) > 200) And CheckBox45.Checked = True Then strMemo = strMemo & "50:ElectrodeF Z,"
+        If (Val(TextBox76.Text) < 0.00001 Or Val(TextBox76.Text) > 200) And CheckBox43.Checked = True Then strMemo = strMemo & "51:BackingR Vel Dist,"
+        If (Val(TextBox78.Text) < 0.1 Or Val(TextBox78.Text) > 99.9) And CheckBox43.Checked = True Then strMemo = strMemo & "52:BackingR Th,"
+        If (Val(TextBox63.Text) < 0.00001 Or Val(TextBox63.Text) > 200) And CheckBox31.Checked = True Then strMemo = strMemo & "53:BackingR Z,"
+        If (Val(TextBox60.Text) < 0.00001 Or Val(TextBox60.Text) > 200) And CheckBox31.Checked = True Then strMemo = strMemo & "54:XtalR Z,"
+        If (Val(TextBox61.Text) < 0.00001 Or Val(TextBox61.Text) > 200) And CheckBox31.Checked = True Then strMemo = strMemo & "55:DelayR Z,"
+        If (Val(TextBox62.Text) < 0.00001 Or Val(TextBox62.Text) > 200) And CheckBox31.Checked = True Then strMemo = strMemo & "56:CouplantR Z,"
+        If (Val(TextBox64.Text) < 0.001 Or Val(TextBox64.Text) > 0.2) And CheckBox32.Checked = True Then strMemo = strMemo & "57:Backing Velo Dist,"
+        If (Val(TextBox75.Text) < 0.001 Or Val(TextBox75.Text) > 0.2) And CheckBox41.Checked = True Then strMemo = strMemo & "58:Xtal Velo Dist,"
+        If (Val(TextBox56.Text) < 0.01 Or Val(TextBox56.Text) > 0.99) And CheckBox30.Checked = True Then strMemo = strMemo & "59:Xtal Quality Dist,"
+        If (Val(TextBox71.Text) < 0.01 Or Val(TextBox71.Text) > 0.99) And CheckBox34.Checked = True Then strMemo = strMemo & "60:Current Satulation,"
+        If (Val(TextBox46.Text) < 0.01 Or Val(TextBox46.Text) > 99.99) And CheckBox28.Checked = True Then strMemo = strMemo & "61:Cable Length,"
+        If (Val(TextBox47.Text) < -99.99 Or Val(TextBox47.Text) > 99.99) And CheckBox28.Checked = True Then strMemo = strMemo & "62:Cable Ref at Plsr,"
+        If (Val(TextBox48.Text) < -99.99 Or Val(TextBox48.Text) > 99.99) And CheckBox28.Checked = True Then strMemo = strMemo & "63:Cable Ref at X,"
+        If (Val(TextBox49.Text) < -99.99 Or Val(TextBox49.Text) > 99.99) And CheckBox29.Checked = True Then strMemo = strMemo & "64:CableR Ref at X,"
+        If (Val(TextBox50.Text) < -99.99 Or Val(TextBox50.Text) > 99.99) And CheckBox29.Checked = True Then strMemo = strMemo & "64:CableR Ref at Plsr,"
+        If (Val(TextBox51.Text) < 0.01 Or Val(TextBox51.Text) > 99.99) And CheckBox29.Checked = True Then strMemo = strMemo & "65:Cable Length,"
 
         CheckDataA = strMemo
     End Function
@@ -294,11 +294,11 @@ Partial Public Class Form1
         If NoOfDataOfOneWave * Val(TextBox3.Text) < 2 Then strMemo = "A)too thin Xtal,"
         ' Each later message starts with vbCr, so if the crystal passes, the result begins with a
         ' line break.
-        If Not RadioButton9.Checked And NoOfDataOfOneWave * Val(TextBox4.Text) < 2 Then strMemo = strMemo & vbCr & "B)too thin Delay,"
-        If Not RadioButton9.Checked And Not RadioButton8.Checked And NoOfDataOfOneWave * Val(TextBox7.Text) < 2 Then strMemo = strMemo & vbCr & "C)too thin Couplant,"
-        If CheckBox6.Checked And NoOfDataOfOneWave * Val(TextBox28.Text) < 2 Then strMemo = strMemo & vbCr & "D)too thin X'tal2,"
-        If Not RadioButton9.Checked And CheckBox7.Checked And NoOfDataOfOneWave * Val(TextBox29.Text) < 2 Then strMemo = strMemo & vbCr & "E)too thin Delay2,"
-        If Not RadioButton9.Checked And Not RadioButton8.Checked And CheckBox8.Checked And NoOfDataOfOneWave * Val(TextBox30.Text) < 2 Then strMemo = strMemo & vbCr & "F)too thin Couplant2,"
+        If RadioButton9.Checked = False And NoOfDataOfOneWave * Val(TextBox4.Text) < 2 Then strMemo = strMemo & vbCr & "B)too thin Delay,"
+        If RadioButton9.Checked = False And RadioButton8.Checked = False And NoOfDataOfOneWave * Val(TextBox7.Text) < 2 Then strMemo = strMemo & vbCr & "C)too thin Couplant,"
+        If CheckBox6.Checked = True And NoOfDataOfOneWave * Val(TextBox28.Text) < 2 Then strMemo = strMemo & vbCr & "D)too thin X'tal2,"
+        If RadioButton9.Checked = False And CheckBox7.Checked = True And NoOfDataOfOneWave * Val(TextBox29.Text) < 2 Then strMemo = strMemo & vbCr & "E)too thin Delay2,"
+        If RadioButton9.Checked = False And RadioButton8.Checked = False And CheckBox8.Checked = True And NoOfDataOfOneWave * Val(TextBox30.Text) < 2 Then strMemo = strMemo & vbCr & "F)too thin Couplant2,"
         If strMemo <> "" Then ChackDataCaution = strMemo & vbCr & "Please increse Resolution!"
     End Function
 
@@ -309,13 +309,13 @@ Partial Public Class Form1
             retBool = False
             ' Outside debug mode a failed check just returns False, and nothing is shown to the
             ' user from here.
-            If isDebug Then MsgBox("Data Invalid #= " & retString, MsgBoxStyle.OkOnly, "Caution")
+            If isDebug = True Then MsgBox("Data Invalid #= " & retString, MsgBoxStyle.OkOnly, "Caution")
         End If
         Return retBool
     End Function
 
     Private Sub ToolStripMenuItem19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem19.Click
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         Dim oldBuf As String = TextBox46.Text & " : " & TextBox47.Text & " : " & TextBox48.Text
         Dim sBuf As String = InputBox("Please input X'mit.Cable Data as" & vbLf & " delay: rs : rt" & vbLf & "rs= refrection at Source" & vbLf & "rt=refrection at Transducer" & vbLf & "50ohm1m==4.7nS", "X'mit Cable", oldBuf)
         ' Cancel or an empty entry leaves the cable data unchanged.
@@ -328,7 +328,7 @@ Partial Public Class Form1
         sBuf = Mid(sBuf, InStr(sBuf & ":", ":") + 1)
         ' If any part is non-numeric, the entry is dropped without a message and nothing is
         ' changed.
-        If IsNumeric(sValue1) And IsNumeric(sValue2) And IsNumeric(sBuf) Then
+        If IsNumeric(sValue1) = True And IsNumeric(sValue2) = True And IsNumeric(sBuf) = True Then
             ' Reflection coefficients must lie strictly between -1 and 1.
             If Math.Abs(Val(sValue2)) >= 1 Or Math.Abs(Val(sBuf)) >= 1 Then
                 MsgBox("-1 < [Refrect values] <1  !", MsgBoxStyle.Exclamation, "caution")
@@ -341,14 +341,14 @@ Partial Public Class Form1
             TextBox46.Text = Trim(sValue1)
             TextBox47.Text = Trim(sValue2)
             TextBox48.Text = Trim(sBuf)
-            If ToolStripMenuItem19.Checked Then
+            If ToolStripMenuItem19.Checked = True Then
                 If MsgBox("Use X'mit Cable?", MsgBoxStyle.YesNo, "select") = vbNo Then ToolStripMenuItem19.Checked = False
             Else
                 If MsgBox("Use X'mit Cable?", MsgBoxStyle.YesNo, "select") = vbYes Then ToolStripMenuItem19.Checked = True
             End If
             ' CheckBox28 mirrors the menu check; it also enables the cable range checks 61 to 63
             ' in CheckDataA.
-            If ToolStripMenuItem19.Checked Then
+            If ToolStripMenuItem19.Checked = True Then
                 CheckBox28.Checked = True
             Else
                 CheckBox28.Checked = False

@@ -89,7 +89,7 @@ Partial Public Class Form1
         Dim s1 As String
         Dim s2 As String
         If bStartUpFlg Then Exit Sub
-        If ToolStripMenuItem43.Checked Then
+        If ToolStripMenuItem43.Checked = True Then
             ToolStripMenuItem43.Checked = False
             CheckBox47.Checked = False
         Else
@@ -158,7 +158,7 @@ Partial Public Class Form1
             ' The flag is raised only while the check mark flips, so handlers that test it stay
             ' idle.
             bStartUpFlg = True
-            If ToolStripMenuItem44.Checked Then
+            If ToolStripMenuItem44.Checked = True Then
                 ToolStripMenuItem44.Checked = False
             Else
                 ToolStripMenuItem44.Checked = True

@@ -20,7 +20,7 @@ Partial Public Class Form1
 
         ' XXX is accumulated with += below, so it must start at zero.
         Array.Clear(XXX, 0, NoOfDataOfOneWave * ZO_Width)
-        If CheckBox28.Checked Then
+        If CheckBox28.Checked = True Then
             Dim ii As Integer
 
             Dim iDly As Integer
@@ -50,7 +50,7 @@ Partial Public Class Form1
         ' Per-sample lag coefficient from a time constant given in waves: exp(-1/(T*N)).
         Coef_ExpLag = Math.Exp(-1.0# / Val(TextBox13.Text) / NoOfDataOfOneWave)
 
-        If CheckBox46.Checked Then
+        If CheckBox46.Checked = True Then
             CoOneIntegParSec = Math.Exp(-1.0# / Val(TextBox59.Text) / NoOfDataOfOneWave)
         Else
             CoOneIntegParSec = Coef_ExpLag
@@ -69,10 +69,10 @@ Partial Public Class Form1
         Array.Clear(XCR, 0, 32768)
         Co_l = Int(Val(TextBox25.Text) * NoOfDataOfOneWave)
 
-        If CheckBox40.Checked Then
+        If CheckBox40.Checked = True Then
 
 
-            If RadioButton1.Checked Or RadioButton4.Checked Then
+            If RadioButton1.Checked = True Or RadioButton4.Checked = True Then
                 For i = 1 To CInt(NoOfDataOfOneWave * ZO_Width) - 1
                     If i < Zo_l + Co_l Then
                         ' First-order low-pass step. XCR(0) stays 0 from the clear above, so the
@@ -104,7 +104,7 @@ Partial Public Class Form1
             End If
         Else
 
-            If RadioButton3.Checked Then
+            If RadioButton3.Checked = True Then
 
                 For i = 1 To CInt(NoOfDataOfOneWave * ZO_Width) - 1
 
@@ -115,7 +115,7 @@ Partial Public Class Form1
                     End If
                 Next
 
-            ElseIf RadioButton5.Checked Then
+            ElseIf RadioButton5.Checked = True Then
 
                 For i = 1 To CInt(NoOfDataOfOneWave * ZO_Width) - 1
                     If (i - Co_l) Mod NoOfDataOfOneWave < NoOfDataOfOneWave / 2 Then
@@ -136,7 +136,7 @@ Partial Public Class Form1
         End If
 
 
-        If CheckBox33.Checked Then
+        If CheckBox33.Checked = True Then
 
             Dim upCnt As Integer = 0
             Dim IUP(5) As Integer
@@ -144,7 +144,7 @@ Partial Public Class Form1
             Dim Lam As Integer = Val(TextBox24.Text) * CInt(NoOfDataOfOneWave)
             ' Peak stretching applies only to the SPIKE source. For other sources, TextBox24 is
             ' used as the dead-zone ratio in CalcSource.
-            If RadioButton1.Checked And Val(TextBox24.Text) <> 0 Then
+            If RadioButton1.Checked = True And Val(TextBox24.Text) <> 0 Then
                 For i = 1 To CInt(NoOfDataOfOneWave * ZO_Width) - 2
                     If Math.Abs(XCR(i - 1)) < Math.Abs(XCR(i)) And Math.Abs(XCR(i)) > Math.Abs(XCR(i + 1)) Then
                         IUP(upCnt) = i
@@ -171,7 +171,7 @@ Partial Public Class Form1
                 Next i
             End If
         End If
-        If CheckBox34.Checked Then
+        If CheckBox34.Checked = True Then
             Dim deltaX, VOC, VOD As Double
             deltaX = CalcPeekSlope(XCR, 0, CInt(NoOfDataOfOneWave * ZO_Width) - 2)
             ' XXX keeps the unlimited waveform as the reference, because XCR is rebuilt in place
@@ -226,19 +226,19 @@ Partial Public Class Form1
         Dim LABEL As String
 
         LABEL = "after Ro*Co Integ."
-        If CheckBox5.Checked Then LABEL = ""
+        If CheckBox5.Checked = True Then LABEL = ""
 
-        If isDebug And Not isFocedGraphBackColor Then
-            If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
+        If isDebug = True And isFocedGraphBackColor = False Then
+            If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
         Else
-            If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
+            If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
         End If
 
 
         ' Scale is taken from the whole 32768 buffer unless the menu item limits it to the plotted
         ' span.
         Functions1.calcMaxMin(XCR, 32768, S_max, S_min) 'Zoマルチリターン、全体の最大値、最小値を取る -> SMAX, SMIN
-        If ToolStripMenuItem19.Checked Then
+        If ToolStripMenuItem19.Checked = True Then
             Functions1.calcMaxMin(XCR, NoOfDataOfOneWave * ZoWidth, S_max, S_min)
         End If
         ' An all-zero waveform is not drawn.
@@ -267,55 +267,55 @@ Partial Public Class Form1
         sType = "SPIKE"
 
         funTemp = Val(TextBox71.Text)
-        If RadioButton1.Checked Then
+        If RadioButton1.Checked = True Then
             sType = "SPIKE"
-        ElseIf RadioButton33.Checked Then
+        ElseIf RadioButton33.Checked = True Then
             sType = "TRIANGLE"
 
-        ElseIf RadioButton22.Checked Then
-            If CheckBox48.Checked Then
+        ElseIf RadioButton22.Checked = True Then
+            If CheckBox48.Checked = True Then
                 sType = "P2EXTBURSTPM"
             Else
                 sType = "BURSTPM"
             End If
-        ElseIf RadioButton3.Checked Then
+        ElseIf RadioButton3.Checked = True Then
             sType = "SQUARE"
-        ElseIf RadioButton4.Checked Then
+        ElseIf RadioButton4.Checked = True Then
             sType = "STEP"
-        ElseIf RadioButton2.Checked Then
-            If CheckBox48.Checked Then
+        ElseIf RadioButton2.Checked = True Then
+            If CheckBox48.Checked = True Then
                 sType = "P2EXPCOS"
             Else
                 sType = "COS"
             End If
-        ElseIf RadioButton5.Checked Then
-            If CheckBox48.Checked Then
+        ElseIf RadioButton5.Checked = True Then
+            If CheckBox48.Checked = True Then
                 sType = "P2EXPBURST"
             Else
                 sType = "BURST"
             End If
 
-        ElseIf RadioButton6.Checked Then
+        ElseIf RadioButton6.Checked = True Then
             sType = "EXT"
-        ElseIf RadioButton10.Checked Then
+        ElseIf RadioButton10.Checked = True Then
             sType = "EXPSIN"
-        ElseIf RadioButton11.Checked Then
+        ElseIf RadioButton11.Checked = True Then
             sType = "GAUSIANSIN"
-        ElseIf RadioButton12.Checked Then
+        ElseIf RadioButton12.Checked = True Then
             sType = "CHIRPSIN"
 
-        ElseIf RadioButton13.Checked Then
+        ElseIf RadioButton13.Checked = True Then
 
             sType = "CHIRPSQR"
-        ElseIf RadioButton14.Checked Then
-            If CheckBox48.Checked Then
+        ElseIf RadioButton14.Checked = True Then
+            If CheckBox48.Checked = True Then
                 sType = "P2EXPSIN"
             Else
                 sType = "SIN"
             End If
-        ElseIf RadioButton15.Checked Then
+        ElseIf RadioButton15.Checked = True Then
             sType = "WHITE"
-        ElseIf RadioButton16.Checked Then
+        ElseIf RadioButton16.Checked = True Then
             sType = "PINK"
         End If
         sFuncType = sType
@@ -364,8 +364,8 @@ Partial Public Class Form1
                 XX(i) = XX(dd - 1)
             Next
         End If
-        If CheckBox33.Checked Then
-            If Not RadioButton1.Checked And Val(TextBox24.Text) <> 0 Then
+        If CheckBox33.Checked = True Then
+            If RadioButton1.Checked = False And Val(TextBox24.Text) <> 0 Then
 
                 Dim MaxSource As Double, MinSource As Double
                 Functions1.calcMaxMin(XX, NoOfDataOfOneWave * NoOfWaves, MaxSource, MinSource)
@@ -391,7 +391,7 @@ Partial Public Class Form1
                 Next i
             End If
         End If
-        If CheckBox37.Checked Then
+        If CheckBox37.Checked = True Then
             SumVal = 0
             ' Running sum, which integrates the source.
             For i = 0 To CInt(NoOfDataOfOneWave * NoOfWaves) - 1
@@ -411,28 +411,28 @@ Partial Public Class Form1
         Dim GraphLabel As String
 
         GraphLabel = "Source=" + sFuncType
-        If CheckBox5.Checked Then GraphLabel = ""
+        If CheckBox5.Checked = True Then GraphLabel = ""
         Functions1.calcMaxMin(XX, NoOfDataOfOneWave * NoOfWaves, SMAX, SMIN)
 
         ' Stores the source scale in the form fields.
         S_min = SMIN
         S_max = SMAX
 
-        If ReceveOnlyToolStripMenuItem.Checked Then
-            If isDebug And Not isFocedGraphBackColor Then
-                If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
+        If ReceveOnlyToolStripMenuItem.Checked = True Then
+            If isDebug = True And isFocedGraphBackColor = False Then
+                If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
             Else
-                If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
+                If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
             End If
             If SMAX <> 0 Or SMIN <> 0 Then
 
                 DrawData(PictureBox6, XX, 0, NoOfDataOfOneWave * NoOfWaves, NoOfDataOfOneWave, cForeColor, SMAX, SMIN, GraphLabel, 0, LargeScalePitch, Color.LightGray)
             End If
         Else
-            If isDebug And Not isFocedGraphBackColor Then
-                If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox1, Pic1BackColor)
+            If isDebug = True And isFocedGraphBackColor = False Then
+                If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox1, Pic1BackColor)
             Else
-                If Not CheckBox14.Checked Then DrawDataCLEAR(PictureBox1, Pic1BackColor)
+                If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox1, Pic1BackColor)
             End If
             If SMAX <> 0 Or SMIN <> 0 Then
 
@@ -452,20 +452,20 @@ Partial Public Class Form1
 
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
         Call ThvsPeek()
     End Sub
 
     Private Sub ThvsPeek()
         ' Re-entry guard. It is set to True below and cleared only at the end of a completed
         ' sweep.
-        If bStartUpFlg Then Exit Sub
+        If bStartUpFlg = True Then Exit Sub
 
-        If CheckBox10.Checked And RadioButton9.Checked Then
+        If CheckBox10.Checked = True And RadioButton9.Checked = True Then
             MsgBox("Please use Delay", MsgBoxStyle.OkOnly, "caution")
             Exit Sub
         End If
-        If Not CheckBox10.Checked And Not RadioButton7.Checked Then
+        If CheckBox10.Checked = False And RadioButton7.Checked = False Then
             MsgBox("Please use Couplant", MsgBoxStyle.OkOnly, "caution")
             Exit Sub
         End If
@@ -475,7 +475,7 @@ Partial Public Class Form1
 
         Dim StartVal As String
         Dim EndVal As String
-        If CheckBox10.Checked Then
+        If CheckBox10.Checked = True Then
             TextBox4.BackColor = Color.Yellow
             StartVal = TextBox4.Text
             EndVal = TextBox29.Text
@@ -502,7 +502,7 @@ Partial Public Class Form1
         ' index 1.
         For i = 1 To iCurveDotNumber - 1
             bStartUpFlg = True
-            If CheckBox10.Checked Then
+            If CheckBox10.Checked = True Then
                 ' Thickness in wavelengths.
                 TextBox4.Text = Format(i / iCurveOneLamda, "0.00")
                 TextBox29.Text = TextBox4.Text
@@ -518,7 +518,7 @@ Partial Public Class Form1
                 TextBox30.Refresh()
             End If
 
-            If ReceveOnlyToolStripMenuItem.Checked Then
+            If ReceveOnlyToolStripMenuItem.Checked = True Then
                 ' Receive-only skips the transmission stages and feeds the source straight into
                 ' XCO.
                 For j = 0 To NoOfDataOfOneWave * iWidth - 1
@@ -537,7 +537,7 @@ Partial Public Class Form1
             CalcAmpInput()
 
             Call CalcPeeks(i)
-            If CheckBox15.Checked Then
+            If CheckBox15.Checked = True Then
                 DispDelayOutput()
                 DispCouplantOutput()
                 DispDelayInput()
@@ -552,8 +552,8 @@ Partial Public Class Form1
         Call DrawPeek2()
 
         ' Restores the values and colours the sweep overwrote.
-        If CheckBox10.Checked Then
-            If RadioButton9.Checked Then
+        If CheckBox10.Checked = True Then
+            If RadioButton9.Checked = True Then
                 TextBox4.BackColor = Me.DefaultBackColor
             Else
                 TextBox4.BackColor = Color.White
@@ -563,7 +563,7 @@ Partial Public Class Form1
             TextBox29.Text = EndVal
 
         Else
-            If RadioButton7.Checked Then
+            If RadioButton7.Checked = True Then
                 TextBox7.BackColor = Color.White
             Else
                 TextBox7.BackColor = Me.DefaultBackColor

@@ -51,10 +51,10 @@ Partial Public Class Form1
 
         ' While bStartUpFlg is True, the handlers neither sync the menu nor recalculate. This lets
         ' code set many controls without a recalculation for each one.
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             ' Menu item 22 shows checked whenever either the low-pass or the high-pass filter box
             ' is checked.
-            If CheckBox25.Checked Or CheckBox26.Checked Then
+            If CheckBox25.Checked = True Or CheckBox26.Checked = True Then
                 ToolStripMenuItem22.Checked = True
             Else
                 ToolStripMenuItem22.Checked = False
@@ -66,7 +66,7 @@ Partial Public Class Form1
     ''' The two filter boxes are relabelled FFT or RC/CR according to CheckBox35.
     ''' </summary>
     Private Sub CheckBox35Changed()
-        If CheckBox35.Checked Then
+        If CheckBox35.Checked = True Then
             CheckBox25.Text = "FFT LP Fil."
             CheckBox26.Text = "FFT HP Fil."
         Else
@@ -76,8 +76,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox36_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox36.CheckedChanged
-        If Not bStartUpFlg Then
-            If CheckBox25.Checked Or CheckBox26.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox25.Checked = True Or CheckBox26.Checked = True Then
                 ToolStripMenuItem22.Checked = True
             Else
                 ToolStripMenuItem22.Checked = False
@@ -87,7 +87,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem32.Click
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             Dim AddInstr As String
             AddInstr = InputBox("Please input Asymetric value of wave shape form Pulser" & vbLf & "value=-0.5...0.5", "Pulser Asymetric", TextBox71.Text)
             ' An empty answer, including Cancel, leaves the value unchanged. Non-numeric text is
@@ -95,7 +95,7 @@ Partial Public Class Form1
             If Len(AddInstr) = 0 Then
                 Exit Sub
             End If
-            If IsNumeric(AddInstr) Then
+            If IsNumeric(AddInstr) = True Then
                 ' Both limits are inclusive, so -0.5 and 0.5 are accepted.
                 If Val(AddInstr) < -0.5 Or Val(AddInstr) > 0.5 Then
                     MsgBox("value should be -0.5....+0.5 !", MsgBoxStyle.Exclamation, "caution")
@@ -111,7 +111,7 @@ Partial Public Class Form1
                     ' Whatever the current check state, the Yes/No answer decides the final one.
                     ' No unchecks a checked item, Yes checks an unchecked one, and any other case
                     ' leaves it as it is.
-                    If ToolStripMenuItem32.Checked Then
+                    If ToolStripMenuItem32.Checked = True Then
                         If MsgBox("Use asymmetric?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                             ToolStripMenuItem32.Checked = False
                         End If
@@ -142,14 +142,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox71_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox71.TextChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub CheckBox37_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox37.CheckedChanged
-        If Not bStartUpFlg Then
-            If CheckBox37.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox37.Checked = True Then
                 ToolStripMenuItem33.Checked = True
             Else
                 ToolStripMenuItem33.Checked = False
@@ -162,7 +162,7 @@ Partial Public Class Form1
     ''' This click handler has no startup guard. The prompt appears whenever the item is clicked.
     ''' </summary>
     Private Sub ToolStripMenuItem33_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem33.Click
-        If ToolStripMenuItem33.Checked Then
+        If ToolStripMenuItem33.Checked = True Then
             If MsgBox("Integrate Sound Source?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                 ToolStripMenuItem33.Checked = False
                 ' Setting the check box raises its CheckedChanged handler, which syncs the menu
@@ -180,7 +180,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem34.Click
-        If ToolStripMenuItem34.Checked Then
+        If ToolStripMenuItem34.Checked = True Then
             If MsgBox("Add Under/Over shoot?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                 ToolStripMenuItem34.Checked = False
                 CheckBox38.Checked = False
@@ -194,8 +194,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox38_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox38.CheckedChanged
-        If Not bStartUpFlg Then
-            If CheckBox38.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox38.Checked = True Then
                 ToolStripMenuItem34.Checked = True
             Else
                 ToolStripMenuItem34.Checked = False
@@ -205,7 +205,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem35_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem35.Click
-        If ToolStripMenuItem35.Checked Then
+        If ToolStripMenuItem35.Checked = True Then
             If MsgBox("Use Absorb Kick Back ?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                 ToolStripMenuItem35.Checked = False
                 CheckBox39.Checked = False
@@ -255,19 +255,19 @@ Partial Public Class Form1
     Private Sub TextBox74_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox74.TextChanged
         ' Recalculation runs only when the drive-duty feature is enabled, so editing an inactive
         ' parameter costs nothing.
-        If Not bStartUpFlg AndAlso CheckBox40.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox40.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub CheckBox40_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox40.CheckedChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub ToolStripMenuItem36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem36.Click
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             Dim AddInstr, TimeCnst As String
             AddInstr = InputBox("Input Duty of Drive Period and Time constant of off state" & vbCr & "[Drive Duty],[Time Constant]" & vbCr & "0.01...0.49 and 0.1...99", "", TextBox74.Text & "," & TextBox81.Text)
             If AddInstr <> "" Then
@@ -283,7 +283,7 @@ Partial Public Class Form1
                 AddInstr = Mid(AddInstr, 1, InStr(AddInstr, ",") - 1)
 
 
-                If Not IsNumeric(AddInstr) Or Not IsNumeric(TimeCnst) Then
+                If IsNumeric(AddInstr) = False Or IsNumeric(TimeCnst) = False Then
                     MsgBox("not good values", MsgBoxStyle.Critical)
                     Exit Sub
                 Else
@@ -302,7 +302,7 @@ Partial Public Class Form1
                     ' CheckBox40 is already checked.
                     TextBox74.Text = Trim(AddInstr)
                     TextBox81.Text = Trim(TimeCnst)
-                    If ToolStripMenuItem36.Checked Then
+                    If ToolStripMenuItem36.Checked = True Then
                         If MsgBox("Use Drive Duty setting?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                             ToolStripMenuItem36.Checked = False
                             ' Setting CheckBox40 raises its CheckedChanged handler, which performs
@@ -322,8 +322,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem37.Click
-        If Not bStartUpFlg Then
-            If ToolStripMenuItem37.Checked Then
+        If bStartUpFlg = False Then
+            If ToolStripMenuItem37.Checked = True Then
                 If MsgBox("Use Source Wave from Object?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                     ToolStripMenuItem37.Checked = False
                     CheckBox22.Checked = False
@@ -339,7 +339,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem38.Click
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             ' The confirmation comes first. Any answer other than Yes clears both the menu item
             ' and CheckBox41 and stops there.
             If MsgBox("This function need longer time to caliculate" & vbCr & "This function similar Velocity Distribution in X'tal" & vbCr & " Continue?", MsgBoxStyle.YesNo, "caution") <> MsgBoxResult.Yes Then
@@ -347,7 +347,7 @@ Partial Public Class Form1
                 CheckBox41.Checked = False
                 Exit Sub
             End If
-            If ToolStripMenuItem38.Checked Then
+            If ToolStripMenuItem38.Checked = True Then
                 If MsgBox("Use Velocity Distribution in X'tal?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                     ToolStripMenuItem38.Checked = False
                     CheckBox41.Checked = False
@@ -373,13 +373,13 @@ Partial Public Class Form1
 
     Private Sub TextBox75_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox75.TextChanged
         ' Recalculates only while CheckBox41 is checked.
-        If Not bStartUpFlg AndAlso CheckBox41.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox41.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub ToolStripMenuItem39_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem39.Click
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             Dim TextStr As String
 
 
@@ -392,7 +392,7 @@ Partial Public Class Form1
             End If
             ' The default offered is the reciprocal of TextBox56, so "0.05" shows as Q = 20.
             TextStr = InputBox("Quality factor?" & vbCr & "1.1...100", "", Str(1 / Val(TextBox56.Text)))
-            If IsNumeric(TextStr) Then
+            If IsNumeric(TextStr) = True Then
                 If 1 / Val(TextStr) < 0.01 Then
                     Exit Sub
                 End If
@@ -400,7 +400,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
                 TextBox56.Text = Format(1 / Val(TextStr), "0.000")
-                If ToolStripMenuItem39.Checked Then
+                If ToolStripMenuItem39.Checked = True Then
                     If MsgBox("Use Quality Factor of X'tal?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                         ToolStripMenuItem39.Checked = False
                         CheckBox30.Checked = False
@@ -417,19 +417,19 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox41_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox41.CheckedChanged
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub ToolStripMenuItem40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem40.Click
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             If MsgBox("This function need longer time to caliculate" & vbCr & "This function similar as Quality Factor" & vbCr & " Continue?", MsgBoxStyle.YesNo, "caution") <> MsgBoxResult.Yes Then
                 ToolStripMenuItem40.Checked = False
                 CheckBox42.Checked = False
                 Exit Sub
             End If
-            If ToolStripMenuItem40.Checked Then
+            If ToolStripMenuItem40.Checked = True Then
                 If MsgBox("Use Velocity Distribution in X'tal?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                     ToolStripMenuItem40.Checked = False
                     CheckBox42.Checked = False
@@ -457,13 +457,13 @@ Partial Public Class Form1
 
     Private Sub TextBox76_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox76.TextChanged
         ' Recalculates only while CheckBox42 is checked.
-        If Not bStartUpFlg AndAlso CheckBox42.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox42.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub TextBox77_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Not bStartUpFlg AndAlso CheckBox42.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox42.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
@@ -501,14 +501,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox78_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox78.TextChanged
-        If Not bStartUpFlg AndAlso CheckBox42.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox42.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub CheckBox42_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox42.CheckedChanged
-        If Not bStartUpFlg Then
-            If CheckBox42.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox42.Checked = True Then
                 ToolStripMenuItem40.Checked = True
             Else
                 ToolStripMenuItem40.Checked = False
@@ -517,7 +517,7 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub CheckBox43_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox43.CheckedChanged
-        If Not bStartUpFlg AndAlso CheckBox42.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox42.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
@@ -528,8 +528,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox45_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox45.CheckedChanged
-        If Not bStartUpFlg Then
-            If CheckBox45.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox45.Checked = True Then
                 ToolStripMenuItem26.Checked = True
             Else
                 ToolStripMenuItem26.Checked = False
@@ -567,7 +567,7 @@ Partial Public Class Form1
 
     Private Sub TextBox77_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox77.TextChanged
         ' Recalculates only while CheckBox45 is checked.
-        If Not bStartUpFlg AndAlso CheckBox45.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox45.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
@@ -581,7 +581,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox79_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox79.TextChanged
-        If Not bStartUpFlg AndAlso CheckBox45.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox45.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
@@ -605,7 +605,7 @@ Partial Public Class Form1
 
     Private Sub TextBox80_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox80.TextChanged
         ' Recalculates only while under/overshoot (CheckBox38) is enabled.
-        If Not bStartUpFlg AndAlso CheckBox38.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox38.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
@@ -644,18 +644,18 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox81_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox81.TextChanged
-        If Not bStartUpFlg AndAlso CheckBox40.Checked Then
+        If bStartUpFlg = False AndAlso CheckBox40.Checked = True Then
             CalcAndDisp()
         End If
     End Sub
 
     Private Sub ToolStripMenuItem41_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem41.Click
-        If Not bStartUpFlg Then
+        If bStartUpFlg = False Then
             Dim AddInstr As String
             AddInstr = InputBox("When source and sink impedance is different, set source Zo*Co" & vbCr & "0.01...99", "", TextBox59.Text)
             ' Cancel and an empty answer both return an empty string, which fails IsNumeric, so
             ' cancelling also shows the error box.
-            If Not IsNumeric(AddInstr) Then
+            If IsNumeric(AddInstr) = False Then
                 MsgBox("not good value", MsgBoxStyle.Critical)
                 Exit Sub
             Else
@@ -667,7 +667,7 @@ Partial Public Class Form1
                 ' Storing the value before the Yes/No prompt keeps it even when the user answers
                 ' No.
                 TextBox59.Text = Trim(AddInstr)
-                If ToolStripMenuItem41.Checked Then
+                If ToolStripMenuItem41.Checked = True Then
                     If MsgBox("Use different value for Source Zo*Co?", MsgBoxStyle.YesNo, "select") = MsgBoxResult.No Then
                         ToolStripMenuItem41.Checked = False
                         CheckBox46.Checked = False
@@ -684,8 +684,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CheckBox46_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox46.CheckedChanged
-        If Not bStartUpFlg Then
-            If CheckBox46.Checked Then
+        If bStartUpFlg = False Then
+            If CheckBox46.Checked = True Then
                 ToolStripMenuItem41.Checked = True
             Else
                 ToolStripMenuItem41.Checked = False

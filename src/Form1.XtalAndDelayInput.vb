@@ -39,7 +39,7 @@ Partial Public Class Form1
         Fr5 = Val(TextBox8.Text)
         Frab = Val(TextBox11.Text)
 
-        If RadioButton7.Checked Then 'A-B-A / A-B-C
+        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
                 Fr5 = Val(TextBox62.Text)
@@ -47,7 +47,7 @@ Partial Public Class Form1
                 FrA = Val(TextBox5.Text)
                 Fr5 = Val(TextBox8.Text)
             End If
-        ElseIf RadioButton8.Checked Then 'A-B-B
+        ElseIf RadioButton8.Checked = True Then 'A-B-B
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
                 Frab = Val(TextBox11.Text)
@@ -55,7 +55,7 @@ Partial Public Class Form1
                 FrA = Val(TextBox5.Text)
                 Frab = Val(TextBox11.Text)
             End If
-        ElseIf RadioButton9.Checked Then 'A-A-A
+        ElseIf RadioButton9.Checked = True Then 'A-A-A
             FrA = Val(TextBox11.Text)
             Frab = Val(TextBox11.Text)
         End If
@@ -139,19 +139,19 @@ Partial Public Class Form1
         Fr5 = Val(TextBox68.Text)
 
 
-        If RadioButton7.Checked Then 'A-B-A / A-B-C
+        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
             Else
                 FrA = Val(TextBox5.Text)
             End If
-        ElseIf RadioButton8.Checked Then 'A-B-B
+        ElseIf RadioButton8.Checked = True Then 'A-B-B
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
             Else
                 FrA = Val(TextBox5.Text)
             End If
-        ElseIf RadioButton9.Checked Then 'A-A-A
+        ElseIf RadioButton9.Checked = True Then 'A-A-A
             FrA = FrB
         End If
 
@@ -195,7 +195,7 @@ Partial Public Class Form1
             XII(Ctr) = Temp / ctr2
         Next Ctr
         'Calculate Stored Energy
-        If CheckBox42.Checked And Not CheckBox19.Checked Then
+        If CheckBox42.Checked And CheckBox19.Checked = False Then
             Dim StoreEnergyCalcStart As Integer
             Dim rho As Double
 
@@ -279,12 +279,12 @@ Partial Public Class Form1
 
         If isDebug And (Not isFocedGraphBackColor) Then
             ' With CheckBox14 checked the old trace stays and the new one is drawn over it.
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox9, Pic9BackColor)
             Else
             End If
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox9, Pic9BackColor)
             Else
             End If
@@ -320,7 +320,7 @@ Partial Public Class Form1
         Fr5 = Val(TextBox8.Text)
         Frab = Val(TextBox11.Text)
 
-        If RadioButton7.Checked Then 'A-B-A / A-B-C
+        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
             FrA = Val(TextBox5.Text)
             Fr5 = Val(TextBox8.Text)
             If CheckBox7.Checked Then
@@ -328,7 +328,7 @@ Partial Public Class Form1
             Else
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
-        ElseIf RadioButton8.Checked Then 'A-B-B
+        ElseIf RadioButton8.Checked = True Then 'A-B-B
             FrA = Val(TextBox5.Text)
             Fr5 = Val(TextBox11.Text)
             If CheckBox7.Checked Then
@@ -336,7 +336,7 @@ Partial Public Class Form1
             Else
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
-        ElseIf RadioButton9.Checked Then 'A-A-A
+        ElseIf RadioButton9.Checked = True Then 'A-A-A
             FrA = Val(TextBox11.Text)
             Fr5 = Val(TextBox11.Text)
             ' With a one-sample delay the sum above is empty and the result is XXI shifted by one
@@ -409,7 +409,7 @@ Partial Public Class Form1
             Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
         End If
 
-        If RadioButton7.Checked Then 'A-B-A / A-B-C
+        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
                 Fr5 = Val(TextBox62.Text)
@@ -423,7 +423,7 @@ Partial Public Class Form1
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
 
-        ElseIf RadioButton8.Checked Then 'A-B-B
+        ElseIf RadioButton8.Checked = True Then 'A-B-B
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
             Else
@@ -436,7 +436,7 @@ Partial Public Class Form1
                 Ndf = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
 
-        ElseIf RadioButton9.Checked Then 'A-A-A
+        ElseIf RadioButton9.Checked = True Then 'A-A-A
             FrA = Val(TextBox11.Text)
             Fr5 = Val(TextBox11.Text)
             ' With FrA equal to Fr5, e is 0 and only the n = 0 echo survives, because 0^0
@@ -486,12 +486,12 @@ Partial Public Class Form1
         End If
 
         If isDebug And (Not isFocedGraphBackColor) Then
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox8, Pic8BackColor)
             Else
             End If
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox8, Pic8BackColor)
             Else
             End If
@@ -528,7 +528,7 @@ Partial Public Class Form1
         Dval = Val(TextBox2.Text)
         Frab = Val(TextBox11.Text)
         Eval = Val(TextBox68.Text)
-        If RadioButton7.Checked Then 'A-B-A / A-B-C
+        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
                 Fr5 = Val(TextBox62.Text)
@@ -542,7 +542,7 @@ Partial Public Class Form1
                 Ndf = Val(TextBox7.Text) * NoOfDataOfOneWave
             End If
 
-        ElseIf RadioButton8.Checked Then 'A-B-B
+        ElseIf RadioButton8.Checked = True Then 'A-B-B
             If CheckBox31.Checked Then
                 FrA = Val(TextBox61.Text)
             Else
@@ -555,7 +555,7 @@ Partial Public Class Form1
                 Ndf = Val(TextBox7.Text) * NoOfDataOfOneWave
             End If
 
-        ElseIf RadioButton9.Checked Then 'A-A-A
+        ElseIf RadioButton9.Checked = True Then 'A-A-A
             FrA = Val(TextBox2.Text)
             Fr5 = Val(TextBox11.Text)
             Ndf = 1
@@ -621,7 +621,7 @@ Partial Public Class Form1
         DelayDvalue = Val(TextBox19.Text)
         Dval = Val(TextBox2.Text)
         Frab = Val(TextBox11.Text)
-        If RadioButton7.Checked Then 'A-B-A / A-B-C
+        If RadioButton7.Checked = True Then 'A-B-A / A-B-C
             FrA = Val(TextBox5.Text)
             Fr5 = Val(TextBox8.Text)
             If CheckBox8.Checked Then
@@ -629,11 +629,11 @@ Partial Public Class Form1
             Else
                 Ndf = Val(TextBox7.Text) * NoOfDataOfOneWave
             End If
-        ElseIf RadioButton8.Checked Then 'A-B-B
+        ElseIf RadioButton8.Checked = True Then 'A-B-B
             FrA = Val(TextBox5.Text)
             Fr5 = Val(TextBox11.Text)
             Ndf = 1
-        ElseIf RadioButton9.Checked Then 'A-A-A
+        ElseIf RadioButton9.Checked = True Then 'A-A-A
             FrA = Val(TextBox2.Text)
             Fr5 = Val(TextBox11.Text)
             Ndf = 1
@@ -699,12 +699,12 @@ Partial Public Class Form1
 
 
         If isDebug And (Not isFocedGraphBackColor) Then
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox7, Pic7BackColor)
             Else
             End If
         Else
-            If Not CheckBox14.Checked Then
+            If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox7, Pic7BackColor)
             Else
             End If

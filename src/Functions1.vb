@@ -472,7 +472,7 @@ Module Functions1
                 ' STEP and SPIKE run up to index maxdata - 1 whatever NumberOfLamda is, so x needs
                 ' at least maxdata entries.
                 For n0 = 0 To maxdata - 1 - ndelays
-                    If bUOShoot Then
+                    If bUOShoot = True Then
                         If up = 0 Then
                             If n0 <= NoiseWidth Then
                                 x(n0 + ndelays) = x(n0 + ndelays) - 1 - 0.35
@@ -539,7 +539,7 @@ Module Functions1
                 ' The pulse is low for Duty * M samples. The loop runs on for down + NoiseWidth
                 ' samples to cover the fall and the undershoot.
                 For n0 = 0 To Int(Duty * M) - 1 + down + NoiseWidth
-                    If bUOShoot Then
+                    If bUOShoot = True Then
                         If (up = 0) Then
                             If (n0 < NoiseWidth) Then
                                 x(n0 + ndelays) = x(n0 + ndelays) - 1 - 0.35
