@@ -219,37 +219,37 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox74_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox74.KeyUp
-        Dim dDat As Double
-        dDat = Val(TextBox74.Text)
+        Dim tagT_no As Double
+        tagT_no = Val(TextBox74.Text)
         If e.KeyCode = Keys.Up Then
-            dDat = dDat + 0.01
+            tagT_no = tagT_no + 0.01
         End If
         If e.KeyCode = Keys.Down Then
-            dDat = dDat - 0.01
+            tagT_no = tagT_no - 0.01
         End If
         If e.KeyCode = Keys.PageUp Then
-            dDat = dDat + 0.1
+            tagT_no = tagT_no + 0.1
         End If
         If e.KeyCode = Keys.PageDown Then
-            dDat = dDat - 0.1
+            tagT_no = tagT_no - 0.1
         End If
         ' This runs on every key release, not only the arrow and page keys, so typed text is
         ' clamped and reformatted after each keystroke. Text that Val reads as 0 becomes "0.01".
-        If dDat < 0.01 Then dDat = 0.01
-        If dDat > 0.49 Then dDat = 0.49
-        TextBox74.Text = Format(dDat, "0.00")
+        If tagT_no < 0.01 Then tagT_no = 0.01
+        If tagT_no > 0.49 Then tagT_no = 0.49
+        TextBox74.Text = Format(tagT_no, "0.00")
 
     End Sub
 
     Private Sub TextBox74_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox74.MouseWheel
-        Dim dDat As Double
-        dDat = Val(TextBox74.Text)
+        Dim tagT_no As Double
+        tagT_no = Val(TextBox74.Text)
         ' Windows reports one wheel notch as a Delta of 120, so dividing by 12000 moves the duty
         ' by 0.01 per notch, the same as one arrow key.
-        dDat = dDat + e.Delta / 12000
-        If dDat < 0.01 Then dDat = 0.01
-        If dDat > 0.49 Then dDat = 0.49
-        TextBox74.Text = Format(dDat, "0.00")
+        tagT_no = tagT_no + e.Delta / 12000
+        If tagT_no < 0.01 Then tagT_no = 0.01
+        If tagT_no > 0.49 Then tagT_no = 0.49
+        TextBox74.Text = Format(tagT_no, "0.00")
     End Sub
 
     Private Sub TextBox74_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox74.TextChanged
@@ -469,35 +469,35 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox78_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox78.KeyUp
-        Dim dDat As Double
-        dDat = Val(TextBox78.Text)
+        Dim tagT_no As Double
+        tagT_no = Val(TextBox78.Text)
         If e.KeyCode = Keys.Up Then
-            dDat = dDat + 0.1
+            tagT_no = tagT_no + 0.1
         End If
         If e.KeyCode = Keys.Down Then
-            dDat = dDat - 0.1
+            tagT_no = tagT_no - 0.1
         End If
         If e.KeyCode = Keys.PageUp Then
-            dDat = dDat + 1
+            tagT_no = tagT_no + 1
         End If
         If e.KeyCode = Keys.PageDown Then
-            dDat = dDat - 1
+            tagT_no = tagT_no - 1
         End If
-        If dDat < 0.1 Then dDat = 0.1
-        If dDat > 99.9 Then dDat = 99.9
+        If tagT_no < 0.1 Then tagT_no = 0.1
+        If tagT_no > 99.9 Then tagT_no = 99.9
         ' Clamped to 0.1...99.9 and shown with one decimal, so a step of 0.1 is never lost to
         ' rounding.
-        TextBox78.Text = Format(dDat, "0.0")
+        TextBox78.Text = Format(tagT_no, "0.0")
     End Sub
 
     Private Sub TextBox78_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox78.MouseWheel
-        Dim dDat As Double
-        dDat = Val(TextBox78.Text)
+        Dim tagT_no As Double
+        tagT_no = Val(TextBox78.Text)
         ' Delta / 1200 gives 0.1 per notch, matching the arrow-key step here.
-        dDat = dDat + e.Delta / 1200
-        If dDat < 0.1 Then dDat = 0.1
-        If dDat > 99.9 Then dDat = 99.9
-        TextBox78.Text = Format(dDat, "0.0")
+        tagT_no = tagT_no + e.Delta / 1200
+        If tagT_no < 0.1 Then tagT_no = 0.1
+        If tagT_no > 99.9 Then tagT_no = 99.9
+        TextBox78.Text = Format(tagT_no, "0.0")
     End Sub
 
     Private Sub TextBox78_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox78.TextChanged
@@ -611,36 +611,36 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox81_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox81.KeyUp
-        Dim dDat As Double
-        dDat = Val(TextBox81.Text)
+        Dim tagT_no As Double
+        tagT_no = Val(TextBox81.Text)
         If e.KeyCode = Keys.Up Then
-            dDat = dDat + 0.1
+            tagT_no = tagT_no + 0.1
         End If
         If e.KeyCode = Keys.Down Then
-            dDat = dDat - 0.1
+            tagT_no = tagT_no - 0.1
         End If
         If e.KeyCode = Keys.PageUp Then
-            dDat = dDat + 1
+            tagT_no = tagT_no + 1
         End If
         If e.KeyCode = Keys.PageDown Then
-            dDat = dDat - 1
+            tagT_no = tagT_no - 1
         End If
         ' The time constant is clamped to 0.1...100 with one decimal. Arrow keys step by 0.1, page
         ' keys by 1.
-        If dDat < 0.1 Then dDat = 0.1
-        If dDat > 100 Then dDat = 100
-        TextBox81.Text = Format(dDat, "0.0")
+        If tagT_no < 0.1 Then tagT_no = 0.1
+        If tagT_no > 100 Then tagT_no = 100
+        TextBox81.Text = Format(tagT_no, "0.0")
     End Sub
 
     Private Sub TextBox81_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox81.MouseWheel
-        Dim dDat As Double
-        dDat = Val(TextBox81.Text)
+        Dim tagT_no As Double
+        tagT_no = Val(TextBox81.Text)
         ' 0.1 per notch, as with the arrow keys. The result is clamped to 0.1...100 and shown with
         ' one decimal.
-        dDat = dDat + e.Delta / 1200
-        If dDat < 0.1 Then dDat = 0.1
-        If dDat > 100 Then dDat = 100
-        TextBox81.Text = Format(dDat, "0.0")
+        tagT_no = tagT_no + e.Delta / 1200
+        If tagT_no < 0.1 Then tagT_no = 0.1
+        If tagT_no > 100 Then tagT_no = 100
+        TextBox81.Text = Format(tagT_no, "0.0")
     End Sub
 
     Private Sub TextBox81_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox81.TextChanged
@@ -695,23 +695,23 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox59_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox59.KeyUp
-        Dim dDat As Double
-        dDat = Val(TextBox59.Text)
+        Dim tagT_no As Double
+        tagT_no = Val(TextBox59.Text)
 
         If e.KeyCode = Keys.Up Then
-            dDat = dDat + 0.01
+            tagT_no = tagT_no + 0.01
         ElseIf e.KeyCode = Keys.PageUp Then
-            dDat = dDat + 1
+            tagT_no = tagT_no + 1
         ElseIf e.KeyCode = Keys.Down Then
-            dDat = dDat - 0.01
+            tagT_no = tagT_no - 0.01
         ElseIf e.KeyCode = Keys.PageDown Then
-            dDat = dDat - 1
+            tagT_no = tagT_no - 1
         End If
         ' The ElseIf chain applies at most one step: 0.01 for the arrow keys, 1 for the page keys.
         ' The value is then clamped to 0.001...999.999 and shown with three decimals.
-        If dDat < 0.001 Then dDat = 0.001
-        If dDat > 999.999 Then dDat = 999.999
-        TextBox59.Text = Format(dDat, "0.000")
+        If tagT_no < 0.001 Then tagT_no = 0.001
+        If tagT_no > 999.999 Then tagT_no = 999.999
+        TextBox59.Text = Format(tagT_no, "0.000")
 
     End Sub
 
