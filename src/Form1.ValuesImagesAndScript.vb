@@ -13,12 +13,12 @@ Partial Public Class Form1
     Private Sub TextBox65_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox65.KeyUp
         Dim iDat As Integer
         iDat = Val(TextBox65.Text)
-        If e.KeyCode = Keys.Up And iDat < 32767 Then iDat += 1
-        If e.KeyCode = Keys.Down And iDat > 0 Then iDat -= 1
+        If (e.KeyCode = Keys.Up And iDat < 32767) Then iDat += 1
+        If (e.KeyCode = Keys.Down And iDat > 0) Then iDat -= 1
         ' PageUp only below 32668, so the result never passes 32767; PageDown only above 100, so
         ' the result never drops below 1.
-        If e.KeyCode = Keys.PageUp And iDat < 32768 - 100 Then iDat += 100
-        If e.KeyCode = Keys.PageDown And iDat > 100 Then iDat -= 100
+        If (e.KeyCode = Keys.PageUp And iDat < 32768 - 100) Then iDat += 100
+        If (e.KeyCode = Keys.PageDown And iDat > 100) Then iDat -= 100
         TextBox65.Text = Format(iDat, "0")
     End Sub
 
@@ -108,10 +108,10 @@ Partial Public Class Form1
         Dim dDat As Double
         dDat = Val(TextBox66.Text)
         ' Up only below 1.19, so the arrow keys stop at 1.20, the same ceiling the wheel uses.
-        If e.KeyCode = Keys.Up And dDat < 1.19 Then dDat += 0.01
-        If e.KeyCode = Keys.Down And dDat > 0.01 Then dDat -= 0.01
-        If e.KeyCode = Keys.PageUp And dDat < 1.1 Then dDat += 0.1
-        If e.KeyCode = Keys.PageDown And dDat > 0.1 Then dDat -= 0.1
+        If (e.KeyCode = Keys.Up And dDat < 1.19) Then dDat += 0.01
+        If (e.KeyCode = Keys.Down And dDat > 0.01) Then dDat -= 0.01
+        If (e.KeyCode = Keys.PageUp And dDat < 1.1) Then dDat += 0.1
+        If (e.KeyCode = Keys.PageDown And dDat > 0.1) Then dDat -= 0.1
         TextBox66.Text = Format(dDat, "0.00")
     End Sub
 
@@ -496,10 +496,10 @@ Partial Public Class Form1
     Private Sub TextBox69_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox69.KeyUp
         Dim dDat As Double
         dDat = Val(TextBox69.Text)
-        If e.KeyCode = Keys.Up Then dDat += 0.01
-        If e.KeyCode = Keys.Down Then dDat -= 0.01
-        If e.KeyCode = Keys.PageUp Then dDat += 0.1
-        If e.KeyCode = Keys.PageDown Then dDat -= 0.1
+        If (e.KeyCode = Keys.Up) Then dDat += 0.01
+        If (e.KeyCode = Keys.Down) Then dDat -= 0.01
+        If (e.KeyCode = Keys.PageUp) Then dDat += 0.1
+        If (e.KeyCode = Keys.PageDown) Then dDat -= 0.1
         ' Keeps the negative saturation within -0.99 to -0.01.
         If dDat > -0.01 Then dDat = -0.01
         If dDat < -0.99 Then dDat = -0.99
@@ -532,13 +532,13 @@ Partial Public Class Form1
     Private Sub TextBox70_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox70.KeyUp
         Dim dDat As Double
         dDat = Val(TextBox70.Text)
-        If e.KeyCode = Keys.Up Then dDat += 0.01
-        If e.KeyCode = Keys.Down Then dDat -= 0.01
-        If e.KeyCode = Keys.PageUp Then dDat += 0.1
-        If e.KeyCode = Keys.PageDown Then dDat -= 0.1
+        If (e.KeyCode = Keys.Up) Then dDat += 0.01
+        If (e.KeyCode = Keys.Down) Then dDat -= 0.01
+        If (e.KeyCode = Keys.PageUp) Then dDat += 0.1
+        If (e.KeyCode = Keys.PageDown) Then dDat -= 0.1
         ' Keeps the positive saturation within 0.01 to 0.99.
-        If dDat < 0.01 Then dDat = 0.01
-        If dDat > 0.99 Then dDat = 0.99
+        If dDat < 0.01 Then dDat = +0.01
+        If dDat > 0.99 Then dDat = +0.99
         TextBox70.Text = Format(dDat, "0.00")
     End Sub
 
