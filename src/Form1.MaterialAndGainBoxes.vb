@@ -321,14 +321,14 @@ Partial Public Class Form1
             f0 = f0 + e.Delta / (120 * 10)
             f0 = (CLng(10 * f0) \ 1) * 0.1
         ElseIf System.Math.Abs(f0) <= 70 Then
-            f0 = f0 + e.Delta / 120
+            f0 = f0 + e.Delta / (120)
             f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 700 Then
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ 10) * 10
+            f0 = (CLng(f0) \ (10)) * (10)
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ 100) * 100
+            f0 = (CLng(f0) \ (100)) * (100)
         End If
         TextBox22.Text = Format(f0, "0.0e0")
         If Val(TextBox22.Text) < 10 ^ -16 Then TextBox22.Text = "1e-16"
@@ -386,14 +386,14 @@ Partial Public Class Form1
             f0 = f0 + e.Delta / (120 * 10)
             f0 = (CLng(10 * f0) \ 1) * 0.1
         ElseIf System.Math.Abs(f0) <= 70 Then
-            f0 = f0 + e.Delta / 120
+            f0 = f0 + e.Delta / (120)
             f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 700 Then
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ 10) * 10
+            f0 = (CLng(f0) \ (10)) * (10)
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ 100) * 100
+            f0 = (CLng(f0) \ (100)) * (100)
         End If
         TextBox23.Text = Format(f0, "0.0e0")
         If Val(TextBox23.Text) < 10 ^ -13 Then TextBox23.Text = "1e-13"
@@ -439,14 +439,14 @@ Partial Public Class Form1
         Dim f0 As Double
         f0 = Val(TextBox15.Text)
         If System.Math.Abs(f0) <= 30 Then
-            f0 = f0 + e.Delta / 120
-            f0 = (CLng(f0) \ 1) * 1
+            f0 = f0 + e.Delta / (120)
+            f0 = (CLng(f0) \ (1)) * (1)
         ElseIf System.Math.Abs(f0) <= 300 Then
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ 10) * 10
+            f0 = (CLng(f0) \ (10)) * (10)
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ 100) * 100
+            f0 = (CLng(f0) \ (100)) * (100)
         End If
         TextBox15.Text = Format(f0, "0")
     End Sub
@@ -491,14 +491,14 @@ Partial Public Class Form1
             f0 = f0 + e.Delta / (120 * 10)
             f0 = (CLng(10 * f0) \ 1) * 0.1
         ElseIf System.Math.Abs(f0) <= 70 Then
-            f0 = f0 + e.Delta / 120
+            f0 = f0 + e.Delta / (120)
             f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 700 Then
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ 10) * 10
+            f0 = (CLng(f0) \ (10)) * (10)
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ 100) * 100
+            f0 = (CLng(f0) \ (100)) * (100)
         End If
         TextBox21.Text = Format(f0, "0.0e0")
         If Val(TextBox21.Text) < 10 ^ -13 Then TextBox21.Text = "1e-13"
@@ -648,14 +648,14 @@ Partial Public Class Form1
         If System.Math.Abs(f0) <= 3 Then
             f0 = f0 + e.Delta / (120 * 10)
         ElseIf System.Math.Abs(f0) <= 30 Then
-            f0 = f0 + e.Delta / 120
+            f0 = f0 + e.Delta / (120)
             f0 = (CLng(f0) \ 1) * 1
         ElseIf System.Math.Abs(f0) <= 300 Then
             f0 = f0 + e.Delta / (120 / 10)
-            f0 = (CLng(f0) \ 10) * 10
+            f0 = (CLng(f0) \ (10)) * (10)
         Else
             f0 = f0 + e.Delta / (120 / 100)
-            f0 = (CLng(f0) \ 100) * 100
+            f0 = (CLng(f0) \ (100)) * (100)
         End If
         ' One decimal matches the 0.1 step of the lowest band.
         TextBox25.Text = Format(f0, "0.0")

@@ -379,7 +379,7 @@ Partial Public Class Form1
         Mojiretsu = InputBox("Please input resolution for one wave N", "Resolution", Format(Math.Log(NoOfDataOfOneWave) / Math.Log(2.0), "0"))
         ' Only exponents strictly between 2 and 16 are taken.
         If Val(Mojiretsu) > 2.0 And Val(Mojiretsu) < 16.0 Then
-            NoOfDataOfOneWave = 2.0 ^ Val(Mojiretsu)
+            NoOfDataOfOneWave = 2.0 ^ (Val(Mojiretsu))
         End If
 
     End Sub
