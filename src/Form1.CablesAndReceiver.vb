@@ -86,15 +86,15 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ReceveOnlyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReceveOnlyToolStripMenuItem.Click
-        ' Ignored during startup. Either direction clears bRcvDataAvalable, so toggling always
+        ' Ignored during startup. Either direction clears bRcvDataAvailable, so toggling always
         ' discards previously received data. No recalculation happens here.
         If bStartUpFlg = False Then
             If ReceveOnlyToolStripMenuItem.Checked = True Then
                 ReceveOnlyToolStripMenuItem.Checked = False
-                bRcvDataAvalable = False
+                bRcvDataAvailable = False
             Else
                 ReceveOnlyToolStripMenuItem.Checked = True
-                bRcvDataAvalable = False
+                bRcvDataAvailable = False
             End If
         End If
     End Sub

@@ -239,7 +239,7 @@ Partial Public Class Form1
             If ((Trim(sName) = "Pink") And (Trim(sValue) = "ON")) Then RadioButton16.Checked = True
             If ((Trim(sName) = "Ext") And (Trim(sValue) = "ON")) Then RadioButton6.Checked = True
 
-            If ((Trim(sName) = "IdealCondition") And (Trim(sValue) = "ON")) Then IdealConndition()
+            If ((Trim(sName) = "IdealCondition") And (Trim(sValue) = "ON")) Then IdealCondition()
             If ((Trim(sName) = "bestZ") And (Trim(sValue) = "ON")) Then bestZ()
             If ((Trim(sName) = "ZvsPeek") And (Trim(sValue) = "ON")) Then ZvsPeek()
             If ((Trim(sName) = "ThvsPeek") And (Trim(sValue) = "ON")) Then ThvsPeek()

@@ -73,9 +73,9 @@ Partial Public Class Form1
                     ' Maps sample index 0..ioutmax-1 onto distribution index 0..kmax.
                     dum = Round(CDbl(kmax) * CDbl(kmin1) / ioutmax)
                     If RadioButton20.Checked Then
-                        X = BinominalDistribution(kmax, dum, VolumeRatio)
+                        X = BinomialDistribution(kmax, dum, VolumeRatio)
                     Else
-                        X = PoisonDistribution(kmax * VolumeRatio, dum)
+                        X = PoissonDistribution(kmax * VolumeRatio, dum)
                     End If
                     If X < 0 Then X = 0
                     Sum1 = Sum1 + X
@@ -85,9 +85,9 @@ Partial Public Class Form1
                     If RadioButton20.Checked Then
                         ' Sum1 excludes (1-|etta|)*Ro, so the normalised outer weights add up to
                         ' (1-|etta|)*Ro.
-                        X = (1 - Abs(etta)) * Ro * BinominalDistribution(kmax, dum, VolumeRatio)
+                        X = (1 - Abs(etta)) * Ro * BinomialDistribution(kmax, dum, VolumeRatio)
                     Else
-                        X = (1 - Abs(etta)) * Ro * PoisonDistribution(VolumeRatio * kmax, dum)
+                        X = (1 - Abs(etta)) * Ro * PoissonDistribution(VolumeRatio * kmax, dum)
                     End If
                     If X < 0 Then X = 0
                     For i = 0 To CInt(NoOfDataOfOneWave * NnC) - 1
@@ -104,9 +104,9 @@ Partial Public Class Form1
                 For kmin1 = 0 To iinmax - 1
                     dum = Round(CDbl(kmax) * CDbl(kmin1) / iinmax) '2018/04/10 : 0 ⇒　-1,でエラー
                     If RadioButton20.Checked Then
-                        X = BinominalDistribution(kmax, dum, VolumeRatio)
+                        X = BinomialDistribution(kmax, dum, VolumeRatio)
                     Else
-                        X = PoisonDistribution(kmax * VolumeRatio, dum)
+                        X = PoissonDistribution(kmax * VolumeRatio, dum)
                     End If
                     If X < 0 Then X = 0
                     Sum1 = Sum1 + X
@@ -116,9 +116,9 @@ Partial Public Class Form1
                     If RadioButton20.Checked Then
                         ' No clamp to zero on this path, so a negative etta makes the inner
                         ' contribution subtract.
-                        X = Ro * etta * BinominalDistribution(kmax, dum, VolumeRatio)
+                        X = Ro * etta * BinomialDistribution(kmax, dum, VolumeRatio)
                     Else
-                        X = Ro * etta * PoisonDistribution(VolumeRatio * kmax, dum)
+                        X = Ro * etta * PoissonDistribution(VolumeRatio * kmax, dum)
                     End If
                     For i = 0 To CInt(NoOfDataOfOneWave * NnC) - 1
                         j = i - kmin1 - iDelay - nDelayC
@@ -134,11 +134,11 @@ Partial Public Class Form1
                 ' after the division the weights add up to (1-|etta|)*Ro and Ro*etta, as above.
                 Sum1 = 0
                 For kmin1 = 0 To ioutmax - 1
-                    X = NominalDistribution(ioutmax / 2, ioutmax, kmin1)
+                    X = NormalDistribution(ioutmax / 2, ioutmax, kmin1)
                     Sum1 = Sum1 + X
                 Next
                 For kmin1 = 0 To ioutmax - 1
-                    X = (1 - Abs(etta)) * Ro * NominalDistribution(ioutmax / 2, ioutmax, kmin1) / Sum1
+                    X = (1 - Abs(etta)) * Ro * NormalDistribution(ioutmax / 2, ioutmax, kmin1) / Sum1
                     If X < 0 Then X = 0
                     For i = 0 To CInt(NoOfDataOfOneWave * NnC) - 1
                         j = i - kmin1 - nDelayC
@@ -150,11 +150,11 @@ Partial Public Class Form1
 
                 Sum1 = 0
                 For kmin1 = 0 To iinmax - 1
-                    X = NominalDistribution(iinmax / 2, iinmax, kmin1)
+                    X = NormalDistribution(iinmax / 2, iinmax, kmin1)
                     Sum1 = Sum1 + X
                 Next
                 For kmin1 = 0 To iinmax - 1
-                    X = Ro * etta * NominalDistribution(iinmax / 2, iinmax, kmin1) / Sum1
+                    X = Ro * etta * NormalDistribution(iinmax / 2, iinmax, kmin1) / Sum1
 
                     For i = 0 To CInt(NoOfDataOfOneWave * NnC) - 1
                         j = i - kmin1 - iDelay - nDelayC
@@ -321,7 +321,7 @@ Partial Public Class Form1
             Vmax = Old_Max_CO / Val(TextBox23.Text)
             Vmin = Old_Min_CO / Val(TextBox23.Text)
         End If
-        If isDebug And Not isFocedGraphBackColor Then
+        If isDebug And Not isForcedGraphBackColor Then
             ' With CheckBox14 checked, the old trace is kept and the new one is drawn over it.
             If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox6, Pic6BackColor)
@@ -418,7 +418,7 @@ Partial Public Class Form1
             Vmax = Old_Max_DO / Val(TextBox22.Text)
             Vmin = Old_Min_DO / Val(TextBox22.Text)
         End If
-        If isDebug And Not isFocedGraphBackColor Then
+        If isDebug And Not isForcedGraphBackColor Then
             If CheckBox14.Checked = False Then
                 DrawDataCLEAR(PictureBox5, Pic5BackColor)
             End If
@@ -432,7 +432,7 @@ Partial Public Class Form1
         End If
     End Sub
     '************************************************************
-    Private Sub CalcVelocityDistribuiton(ByVal Din() As Double, ByVal Dout() As Double, ByVal Delay As Integer, ByVal XD As Double, ByVal n As Integer, ByVal nn As Integer, ByVal an As Integer, ByVal Type As String)
+    Private Sub CalcVelocityDistribution(ByVal Din() As Double, ByVal Dout() As Double, ByVal Delay As Integer, ByVal XD As Double, ByVal n As Integer, ByVal nn As Integer, ByVal an As Integer, ByVal Type As String)
         'Delay means Index at Upper side of XD
         'XD is number of Time of Wave passes one depth of structure for each material
         'an is number of MovingAverge
@@ -449,7 +449,7 @@ Partial Public Class Form1
                 k = CInt(Int((i - Delay) * XD))
                 If k > 3 Then
                     For ctrS = 0 To 2 * k - 1
-                        Ak = PoisonDistribution(k, ctrS)
+                        Ak = PoissonDistribution(k, ctrS)
                         If Ak > 0 And Ak < 1 Then
                             If i + ctrS < n * nn Then Dout(i + ctrS) = Dout(i + ctrS) + Din(i) * Ak
                         End If
@@ -467,7 +467,7 @@ Partial Public Class Form1
                 If k > Form1Space Then k = Form1Space
                 If k > 1 Then
                     For ctrS = 0 To 3 * k - 1
-                        Ak = PoisonDistribution(k, ctrS)
+                        Ak = PoissonDistribution(k, ctrS)
                         ' Weights outside (0,1) are skipped.
                         If Ak > 0 And Ak < 1 Then
                             If i + ctrS < n * nn Then Dout(i + ctrS) = Dout(i + ctrS) + Din(i) * Ak

@@ -129,9 +129,9 @@ Partial Public Class Form1
             LargeScalePitch = NoOfDataOfOneWave * Val(TextBox27.Text)
             ' Marks received data as present and clears both calculated flags so the next
             ' calculation starts again from this wave.
-            bRcvDataAvalable = True
-            bRcvDataCalclated = False
-            bXmitDataCalclated = False
+            bRcvDataAvailable = True
+            bRcvDataCalculated = False
+            bXmitDataCalculated = False
 
         ElseIf Index = "CnvREC2K" Then                              ' PtoR2000 used
             DataIndex = 0
@@ -245,9 +245,9 @@ Partial Public Class Form1
             'Amp limit
             Functions1.calcMaxMin(XCO, 32768, Old_Max_XX, Old_Min_XX)
             LargeScalePitch = NoOfDataOfOneWave * Val(TextBox27.Text)
-            bRcvDataAvalable = True
-            bRcvDataCalclated = False
-            bXmitDataCalclated = False
+            bRcvDataAvailable = True
+            bRcvDataCalculated = False
+            bXmitDataCalculated = False
 
 
         ElseIf Index = "SCRIPT" Then
@@ -871,7 +871,7 @@ Partial Public Class Form1
                 ' Loading settings makes the computed source the active one and drops any wave
                 ' loaded from a pulser file. The PULSER and PULSERA branches set these two flags
                 ' the other way.
-                bSourceCondtionAvalable = True
+                bSourceConditionAvailable = True
                 ExtFileLoaded = False
             End If
 
@@ -932,10 +932,10 @@ Partial Public Class Form1
                     End If
                 Next
                 ' The file wave now replaces the computed source: RadioButton6 selects it and
-                ' bSourceCondtionAvalable is cleared.
+                ' bSourceConditionAvailable is cleared.
                 ExtFileLoaded = True
                 Me.RadioButton6.Checked = True
-                bSourceCondtionAvalable = False
+                bSourceConditionAvailable = False
                 bStartUpFlg = False 'to warning data limit
             End If
 
@@ -999,7 +999,7 @@ Partial Public Class Form1
 
                     ExtFileLoaded = True
                     Me.RadioButton6.Checked = True
-                    bSourceCondtionAvalable = False
+                    bSourceConditionAvailable = False
                     bStartUpFlg = False 'to warning data limit
                 End If
             End If

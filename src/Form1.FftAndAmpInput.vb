@@ -41,7 +41,7 @@ Partial Public Class Form1
             Old_Min_FFT1 = min
         End If
 
-        If isDebug And (Not isFocedGraphBackColor) Then
+        If isDebug And (Not isForcedGraphBackColor) Then
             If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox11, Pic11BackColor)
             End If
@@ -60,17 +60,17 @@ Partial Public Class Form1
         ' Entries above 5 need receive data and entries below 5 need transmit data. Entry 5 (XCO)
         ' is filled by either path, because CalcAndDispSourceReceiveOnly copies the source there.
         If ListBox2.SelectedIndex > 5 Then
-            If Not bRcvDataCalclated Then
+            If Not bRcvDataCalculated Then
                 bFFT2Calced = False
                 Exit Sub
             End If
         ElseIf ListBox2.SelectedIndex < 5 Then
-            If Not bXmitDataCalclated Then
+            If Not bXmitDataCalculated Then
                 bFFT2Calced = False
                 Exit Sub
             End If
         Else
-            If Not (bXmitDataCalclated Or bRcvDataAvalable) Then
+            If Not (bXmitDataCalculated Or bRcvDataAvailable) Then
                 bFFT2Calced = False
                 Exit Sub
             End If
@@ -164,7 +164,7 @@ Partial Public Class Form1
         End If
 
 
-        If isDebug And (Not isFocedGraphBackColor) Then
+        If isDebug And (Not isForcedGraphBackColor) Then
             If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox12, Pic12BackColor)
             End If
@@ -265,7 +265,7 @@ Partial Public Class Form1
             g.Drawtext(GraphLabel, CDbl(N - 1), 0.0!, cl, 8, "TR", 0, 20)
         End If
     End Sub
-    Public Sub SetForColors()
+    Public Sub SetForeColors()
         If CheckBox14.Checked = True Then
             If isDebug Then
                 Select Case iADDnum
@@ -314,7 +314,7 @@ Partial Public Class Form1
         For i = 0 To CInt(NoOfDataOfOneWave * DataWaves - 1)
             XX(i) = 0.0#
         Next i
-        Call SetForColors()
+        Call SetForeColors()
         Call CalcSource()
         Call DispSource()
         For i = 0 To CInt(NoOfDataOfOneWave * DataWaves - 1)
@@ -322,13 +322,13 @@ Partial Public Class Form1
             ' it. Clearing the transmit flag makes FFT entries 0 to 4 refuse to compute.
             XCO(i) = XX(i)
         Next i
-        bXmitDataCalclated = False
-        bRcvDataAvalable = True
+        bXmitDataCalculated = False
+        bRcvDataAvailable = True
     End Sub
     '’送信メインサブルーチン
     Public Sub CalcAndDispTransmit()
         If bStartUpFlg Then Exit Sub
-        If Not ExtFileLoaded And Not bSourceCondtionAvalable Then Exit Sub
+        If Not ExtFileLoaded And Not bSourceConditionAvailable Then Exit Sub
         Dim DataWaves As Integer
         Dim i As Integer
         DataWaves = CInt(Val(TextBox15.Text))
@@ -337,7 +337,7 @@ Partial Public Class Form1
         For i = 0 To CInt(NoOfDataOfOneWave * DataWaves - 1)
             XX(i) = 0.0#
         Next i
-        Call SetForColors()
+        Call SetForeColors()
         ' All stages are calculated in chain order before any display, so each Disp call sees
         ' finished data.
         Call CalcSource()
@@ -354,9 +354,9 @@ Partial Public Class Form1
         Call DispDelayOutput()
         Call DispCouplantOutput()
 
-        bXmitDataCalclated = True
+        bXmitDataCalculated = True
         Me.Cursor = System.Windows.Forms.Cursors.Default
-        bXmitDataCalclated = True
+        bXmitDataCalculated = True
     End Sub
     '   受信メインサブルーチン
     Public Sub CalcAndDisp()
@@ -370,13 +370,13 @@ Partial Public Class Form1
             CalcAndDispSourceReceiveOnly()
             Call CalcAndDispReceive()
         Else
-            If bLoaded2Kdata Or bRcvDataAvalable Then
+            If bLoaded2Kdata Or bRcvDataAvailable Then
 
                 Call CalcAndDispReceive()
             Else
                 If Not CheckData() Then Exit Sub
                 Dim ss As String
-                ss = ChackDataCaution()
+                ss = CheckDataCaution()
                 If ss <> "OK" Then
                     MsgBox(ss, MsgBoxStyle.Information, "caution")
                 End If
@@ -605,7 +605,7 @@ LLL:
             Max = Old_Max_AI / Val(TextBox36.Text)
             Min = Old_Min_AI / Val(TextBox36.Text)
         End If
-        If isDebug And (Not isFocedGraphBackColor) Then
+        If isDebug And (Not isForcedGraphBackColor) Then
             If Not CheckBox14.Checked Then
                 Call DrawDataCLEAR(PictureBox10, Pic10BackColor)
             End If

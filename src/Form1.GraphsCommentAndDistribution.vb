@@ -138,9 +138,9 @@ Partial Public Class Form1
         ' When both of these are zero, nothing is drawn, not even the FFT graphs.
         If Old_Max_XX = 0.0# And Old_Min_XX = 0.0# Then Exit Sub
 
-        SetForColors()
+        SetForeColors()
 
-        If bXmitDataCalclated Then
+        If bXmitDataCalculated Then
             DispSource()
             DispZoCo()
             DispIntPress()
@@ -149,11 +149,11 @@ Partial Public Class Form1
         End If
 
         ' Couplant output can be drawn from a transmit calculation or from loaded receive data.
-        If bXmitDataCalclated Or bRcvDataAvalable Then
+        If bXmitDataCalculated Or bRcvDataAvailable Then
             DispCouplantOutput()
         End If
 
-        If bRcvDataCalclated Then
+        If bRcvDataCalculated Then
             DispDelayInput()
             DispXtalInput("")
             DispXtalInternal("")
@@ -735,7 +735,7 @@ Partial Public Class Form1
             For x1 As Integer = 0 To iCount - 1
                 ' This maps the point index onto 0..128 trials.
                 x = Math.Round(128 * x1 / iCount)
-                dp = Functions1.BinominalDistribution(128, x, VolumeRatio)
+                dp = Functions1.BinomialDistribution(128, x, VolumeRatio)
                 ' Negative values are set to zero before the max/min check.
                 If dp < 0 Then dp = 0
                 DSTRBTN(x1) = dp
@@ -751,7 +751,7 @@ Partial Public Class Form1
         ElseIf RadioButton17.Checked Then
             ' Twice iCount points are filled for this plot.
             For x1 As Integer = 0 To iCount * 2 - 1
-                dp = Functions1.NominalDistribution(iCount, iCount / 4, x1)
+                dp = Functions1.NormalDistribution(iCount, iCount / 4, x1)
                 If dp < 0 Then dp = 0
                 DSTRBTN(x1) = dp
             Next

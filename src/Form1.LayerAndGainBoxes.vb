@@ -629,7 +629,7 @@ Partial Public Class Form1
     ''' the state. The caption must start with "Ideal" for a press to save and apply the ideal
     ''' values; any other caption restores.
     ''' </summary>
-    Public Sub IdealConndition()
+    Public Sub IdealCondition()
         ' The flag makes the TextChanged handlers guarded by it skip recalculation on each
         ' assignment, so CalcAndDisp runs once at the end.
         bStartUpFlg = True
@@ -663,7 +663,7 @@ Partial Public Class Form1
     End Sub
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         If bStartUpFlg Then Exit Sub
-        IdealConndition()
+        IdealCondition()
     End Sub
 
     Private Sub TextBox37_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox37.KeyUp

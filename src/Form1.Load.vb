@@ -412,13 +412,13 @@ Partial Public Class Form1
         Dim idx As Integer, nRep As Integer, FFTNum As Integer, j As Integer
         If bStartUpFlg Then Exit Sub
         ' Indices below 5 are transmit-side waves and above 5 are receive-side waves. Index 5
-        ' (Out.Couplant) is accepted when either bXmitDataCalclated or bRcvDataAvalable is set.
+        ' (Out.Couplant) is accepted when either bXmitDataCalculated or bRcvDataAvailable is set.
         If ListBox1.SelectedIndex > 5 Then
-            If bRcvDataCalclated = False Then Exit Sub
+            If bRcvDataCalculated = False Then Exit Sub
         ElseIf ListBox1.SelectedIndex < 5 Then
-            If bXmitDataCalclated = False Then Exit Sub
+            If bXmitDataCalculated = False Then Exit Sub
         Else
-            If (bXmitDataCalclated Or bRcvDataAvalable) = False Then Exit Sub
+            If (bXmitDataCalculated Or bRcvDataAvailable) = False Then Exit Sub
         End If
         idx = 7
         nRep = Val(TextBox15.Text)

@@ -246,7 +246,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub TextBox119_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox19.TextChanged
+    Private Sub TextBox19_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox19.TextChanged
         If bStartUpFlg = True Then Exit Sub
         CalcAndDisp()
 
@@ -546,9 +546,9 @@ Partial Public Class Form1
             ElseIf sYesNo = "N" Then
                 ret = MsgBoxResult.No
             End If
-            ' No, or "N", hands the gains to ResetGroughGain.
+            ' No, or "N", hands the gains to ResetGraphGain.
             If ret = MsgBoxResult.No Then
-                Call ResetGroughGain()
+                Call ResetGraphGain()
             Else 'Yes
                 ' The flag is raised while the eight boxes are set to 1. This stops their
                 ' TextChanged handlers from recalculating eight times. It must be lowered again,

@@ -263,10 +263,10 @@ Partial Public Class Form1
                             ' Maps IX onto 0..PCK.
                             PCKN = Math.Round(PCK * IX / NX1)
                             If (RadioButton20.Checked) Then
-                                AMT = BinominalDistribution(PCK, PCKN, VolumeRatio)
+                                AMT = BinomialDistribution(PCK, PCKN, VolumeRatio)
 
                             Else
-                                AMT = PoisonDistribution(PCK * VolumeRatio, PCKN)
+                                AMT = PoissonDistribution(PCK * VolumeRatio, PCKN)
 
                             End If
                             If (AMT < 0) Then
@@ -278,9 +278,9 @@ Partial Public Class Form1
                         For IX = 0 To NX1 - 1
                             PCKN = Math.Round(PCK * IX / NX1)
                             If (RadioButton20.Checked) Then
-                                AMT = BinominalDistribution(PCK, PCKN, VolumeRatio)
+                                AMT = BinomialDistribution(PCK, PCKN, VolumeRatio)
                             Else
-                                AMT = PoisonDistribution(PCK * VolumeRatio, PCKN)
+                                AMT = PoissonDistribution(PCK * VolumeRatio, PCKN)
                             End If
 
                             If (AMT < 0) Then
@@ -306,9 +306,9 @@ Partial Public Class Form1
                         For IX = 0 To NX2 - 1
                             PCKN = Math.Round(PCK * IX / NX2)
                             If (RadioButton20.Checked) Then
-                                AMT = BinominalDistribution(PCK, PCKN, VolumeRatio)
+                                AMT = BinomialDistribution(PCK, PCKN, VolumeRatio)
                             Else
-                                AMT = PoisonDistribution(VolumeRatio * PCK, PCKN)
+                                AMT = PoissonDistribution(VolumeRatio * PCK, PCKN)
                             End If
                             If (AMT < 0) Then
                                 AMT = 0
@@ -321,11 +321,11 @@ Partial Public Class Form1
                             PCKN = Math.Round(PCK * IX / NX2)
                             If (RadioButton20.Checked) Then
 
-                                AMT = RTIP * TRA2 * BinominalDistribution(PCK, PCKN, VolumeRatio)
+                                AMT = RTIP * TRA2 * BinomialDistribution(PCK, PCKN, VolumeRatio)
 
                             Else
 
-                                AMT = RTIP * TRA2 * PoisonDistribution(PCK * VolumeRatio, PCKN)
+                                AMT = RTIP * TRA2 * PoissonDistribution(PCK * VolumeRatio, PCKN)
 
                             End If
 
@@ -344,16 +344,16 @@ Partial Public Class Form1
                         Z = 0
                         For IX = 0 To NX1 - 1
 
-                            ' Weights come from NominalDistribution centred at NX1 / 2 and are
+                            ' Weights come from NormalDistribution centred at NX1 / 2 and are
                             ' scaled by their sum Z.
-                            AMT = NominalDistribution(NX1 / 2, NX1, IX)
+                            AMT = NormalDistribution(NX1 / 2, NX1, IX)
                             Z = Z + AMT
 
                         Next IX
 
                         For IX = 0 To NX1 - 1
 
-                            AMT = NominalDistribution(NX1 / 2, NX1, IX) / Z
+                            AMT = NormalDistribution(NX1 / 2, NX1, IX) / Z
                             If (AMT < 0) Then
                                 AMT = 0
                             End If
@@ -367,13 +367,13 @@ Partial Public Class Form1
 
                         Z = 0
                         For IX = 0 To NX2 - 1
-                            AMT = NominalDistribution(NX2 / 2, NX2, IX)
+                            AMT = NormalDistribution(NX2 / 2, NX2, IX)
                             Z = Z + AMT
                         Next IX
                         For IX = 0 To NX2 - 1
 
 
-                            AMT = NominalDistribution(NX2 / 2, NX2, IX) / Z
+                            AMT = NormalDistribution(NX2 / 2, NX2, IX) / Z
 
                             For II = 0 To CInt(NoOfDataOfOneWave * SS) - 1
                                 NS = II - IX - 2 * JY
@@ -527,7 +527,7 @@ Partial Public Class Form1
             If CheckBox44.Checked Then
                 DistType = "POISON"
             End If
-            CalcVelocityDistribuiton(XOP, XXX, H2, vs, NoOfDataOfOneWave, SS, 5, DistType)
+            CalcVelocityDistribution(XOP, XXX, H2, vs, NoOfDataOfOneWave, SS, 5, DistType)
 
             Array.Copy(XXX, 0, XOP, 0, CInt(NoOfDataOfOneWave * SS))
         End If
@@ -555,7 +555,7 @@ Partial Public Class Form1
             MaxVal = OLD_Max_BT / Val(TextBox21.Text)
             MinVal = OLD_Min_BT / Val(TextBox21.Text)
         End If
-        If (isDebug = True And (isFocedGraphBackColor = False)) Then
+        If (isDebug = True And (isForcedGraphBackColor = False)) Then
             ' If CheckBox14 is checked, clearing is skipped and the new trace is drawn over what
             ' the box already shows.
             If CheckBox14.Checked = False Then
@@ -593,7 +593,7 @@ Partial Public Class Form1
             MinVal = OLD_Min_TB / Val(TextBox40.Text)
         End If
 
-        If (isDebug = True And (isFocedGraphBackColor = False)) Then
+        If (isDebug = True And (isForcedGraphBackColor = False)) Then
             If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If
@@ -627,7 +627,7 @@ Partial Public Class Form1
             MinVal = Old_Min_OP / Val(TextBox21.Text)
         End If
 
-        If (isDebug = True And (isFocedGraphBackColor = False)) Then
+        If (isDebug = True And (isForcedGraphBackColor = False)) Then
             If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox4, Pic4BackColor)
             End If
@@ -684,7 +684,7 @@ Partial Public Class Form1
             MaxVal = Old_Max_IP / Val(TextBox40.Text)
             MinVal = Old_Min_IP / Val(TextBox40.Text)
         End If
-        If (isDebug = True And (isFocedGraphBackColor = False)) Then
+        If (isDebug = True And (isForcedGraphBackColor = False)) Then
             If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox3, Pic3BackColor)
             End If

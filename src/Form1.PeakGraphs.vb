@@ -526,7 +526,7 @@ Partial Public Class Form1
     ''' Resets every stored range to -1 to 1 and redraws at once. This call is not guarded by
     ''' bStartUpFlg.
     ''' </summary>
-    Private Sub ResetGroughGain()
+    Private Sub ResetGraphGain()
         Old_Max_AI = 1.0
         Old_Min_AI = -1.0
         Old_Max_II = 1.0

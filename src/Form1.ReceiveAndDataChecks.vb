@@ -25,7 +25,7 @@ Partial Public Class Form1
         If bStartUpFlg = True Then Exit Sub
         ' Nothing is simulated until the transmit side has been calculated or received data
         ' exists.
-        If bXmitDataCalclated = False And bRcvDataAvalable = False Then Exit Sub '送信、受信部が処理されていない時はそのままリターン
+        If bXmitDataCalculated = False And bRcvDataAvailable = False Then Exit Sub '送信、受信部が処理されていない時はそのままリターン
         Cursor = Cursors.WaitCursor
 
         ' Each stage reads the time series produced by the stage before it, so this order must be
@@ -57,7 +57,7 @@ Partial Public Class Form1
                 DispFFT2()
             End If
         End If
-        bRcvDataCalclated = True
+        bRcvDataCalculated = True
         Cursor = Cursors.Default
     End Sub
 
@@ -73,7 +73,7 @@ Partial Public Class Form1
         CalcAndDisp()
     End Sub
 
-    Sub CalcFreqRespon() 'isDebug時の時の周波数特性計算
+    Sub CalcFreqResponse() 'isDebug時の時の周波数特性計算
         '2013/01/31
         Dim rate As Double = Val(TextBox71.Text) '--Current Satulation
         Dim dlyPoint As Integer
@@ -141,7 +141,7 @@ Partial Public Class Form1
 
     Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click '===== 周波数計算と描画 =================
         If bStartUpFlg = True Then Exit Sub
-        CalcFreqRespon()
+        CalcFreqResponse()
     End Sub
 
     ''' <summary>
@@ -285,10 +285,10 @@ Partial Public Class Form1
         CheckDataA = strMemo
     End Function
 
-    Public Function ChackDataCaution() As String '--計算を行なって諸データが不足していないか
+    Public Function CheckDataCaution() As String '--計算を行なって諸データが不足していないか
         Dim strMemo As String = ""
         ' "OK" is returned only when no layer is flagged.
-        ChackDataCaution = "OK"
+        CheckDataCaution = "OK"
         ' Flags layers shorter than 2 samples, a looser limit than the 4 samples CheckDataA
         ' requires. The gating by RadioButton8/9 and the check boxes matches CheckDataA.
         If NoOfDataOfOneWave * Val(TextBox3.Text) < 2 Then strMemo = "A)too thin Xtal,"
@@ -299,7 +299,7 @@ Partial Public Class Form1
         If CheckBox6.Checked = True And NoOfDataOfOneWave * Val(TextBox28.Text) < 2 Then strMemo = strMemo & vbCr & "D)too thin X'tal2,"
         If RadioButton9.Checked = False And CheckBox7.Checked = True And NoOfDataOfOneWave * Val(TextBox29.Text) < 2 Then strMemo = strMemo & vbCr & "E)too thin Delay2,"
         If RadioButton9.Checked = False And RadioButton8.Checked = False And CheckBox8.Checked = True And NoOfDataOfOneWave * Val(TextBox30.Text) < 2 Then strMemo = strMemo & vbCr & "F)too thin Couplant2,"
-        If strMemo <> "" Then ChackDataCaution = strMemo & vbCr & "Please increse Resolution!"
+        If strMemo <> "" Then CheckDataCaution = strMemo & vbCr & "Please increse Resolution!"
     End Function
 
     Public Function CheckData() As Boolean

@@ -228,7 +228,7 @@ Partial Public Class Form1
         LABEL = "after Ro*Co Integ."
         If CheckBox5.Checked = True Then LABEL = ""
 
-        If isDebug = True And isFocedGraphBackColor = False Then
+        If isDebug = True And isForcedGraphBackColor = False Then
             If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
         Else
             If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox2, Pic2BackColor)
@@ -419,7 +419,7 @@ Partial Public Class Form1
         S_max = SMAX
 
         If ReceveOnlyToolStripMenuItem.Checked = True Then
-            If isDebug = True And isFocedGraphBackColor = False Then
+            If isDebug = True And isForcedGraphBackColor = False Then
                 If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
             Else
                 If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox6, Pic1BackColor)
@@ -429,7 +429,7 @@ Partial Public Class Form1
                 DrawData(PictureBox6, XX, 0, NoOfDataOfOneWave * NoOfWaves, NoOfDataOfOneWave, cForeColor, SMAX, SMIN, GraphLabel, 0, LargeScalePitch, Color.LightGray)
             End If
         Else
-            If isDebug = True And isFocedGraphBackColor = False Then
+            If isDebug = True And isForcedGraphBackColor = False Then
                 If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox1, Pic1BackColor)
             Else
                 If CheckBox14.Checked = False Then DrawDataCLEAR(PictureBox1, Pic1BackColor)

@@ -200,7 +200,7 @@ Partial Public Class Form1
             ListBox3.Show()
             Timer1.Enabled = True
             Timer1.Interval = 1500
-            ' Records which box opened the list; SetTextBoxs reads its number to pick the target.
+            ' Records which box opened the list; SetTextBoxes reads its number to pick the target.
             CurrentItemforList3 = "TextBox68"
         End If
     End Sub
@@ -236,7 +236,7 @@ Partial Public Class Form1
 
 
     Private Sub ListBox3_MouseClick1(sender As Object, e As MouseEventArgs) Handles ListBox3.MouseClick
-        SetTextBoxs()
+        SetTextBoxes()
     End Sub
 
     Private Sub ListBox3_MouseDoubleClick1(sender As Object, e As MouseEventArgs) Handles ListBox3.MouseDoubleClick
@@ -248,7 +248,7 @@ Partial Public Class Form1
         TimerOflistbox3 = 20
     End Sub
 
-    Private Sub SetTextBoxs()
+    Private Sub SetTextBoxes()
         Dim sData As String, sDataPre As String
         If ListBox3.SelectedItem <> Nothing Then
             sData = CType(ListBox3.SelectedItem, String)
@@ -363,12 +363,12 @@ Partial Public Class Form1
         ' are in one image.
         h = PictureBox12.Top - PictureBox1.Top + PictureBox12.Height - 2
 
-        AraCapturetoImage(x, y, w, h)
+        AreaCaptureToImage(x, y, w, h)
         SaveImage()
     End Sub
 
     Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        ' Prints CapImage, which AraCapturetoImage must fill before PrintDocument1.Print is
+        ' Prints CapImage, which AreaCaptureToImage must fill before PrintDocument1.Print is
         ' called.
         e.Graphics.DrawImage(CapImage, e.MarginBounds.Left, e.MarginBounds.Top)
         e.HasMorePages = False
@@ -381,7 +381,7 @@ Partial Public Class Form1
         w = Me.Width - 4
         h = PictureBox12.Top - PictureBox1.Top + PictureBox12.Height - 2
 
-        AraCapturetoImage(x, y, w, h)
+        AreaCaptureToImage(x, y, w, h)
         PrintDocument1.Print()
     End Sub
 
@@ -468,7 +468,7 @@ Partial Public Class Form1
                 h = PictureBox12.Height - 4
         End Select
         sSelectedImage = strData
-        AraCapturetoImage(x, y, w, h)
+        AreaCaptureToImage(x, y, w, h)
         SaveImage()
     End Sub
 

@@ -60,10 +60,10 @@ Partial Public Class Form1
     Private bFFT1Calced As Boolean = False : Private bFFT2Calced As Boolean = False
     Private VolumeRatio As Double = 0.5
 
-    Private bSourceCondtionAvalable As Boolean = False
-    Private bXmitDataCalclated As Boolean = False '波形が計算されているか？
-    Private bRcvDataAvalable As Boolean = False '波形が計算されているか？
-    Private bRcvDataCalclated As Boolean = False '波形が計算されているか？
+    Private bSourceConditionAvailable As Boolean = False
+    Private bXmitDataCalculated As Boolean = False '波形が計算されているか？
+    Private bRcvDataAvailable As Boolean = False '波形が計算されているか？
+    Private bRcvDataCalculated As Boolean = False '波形が計算されているか？
     Private bLoaded2Kdata As Boolean = False
 
 
@@ -93,7 +93,7 @@ Partial Public Class Form1
 
     'Image Captureing function
     Private sSelectedImage As String = "10"   'sSelectedImage = "10" :画面全体
-    Private isFocedGraphBackColor As Boolean = False        'グラフ背景を放電色に固定
+    Private isForcedGraphBackColor As Boolean = False        'グラフ背景を放電色に固定
     Private workingRectangle As Rectangle = Screen.PrimaryScreen.WorkingArea
 #End Region
 
@@ -219,7 +219,7 @@ L0:
 
 #Region "画像のコピー処理が含まれます"
     '画像のコピー処理が含まれます
-    Private Function CapterImage(ByVal rc As Rectangle) As Image
+    Private Function CaptureImage(ByVal rc As Rectangle) As Image
         Dim bmp As New Bitmap(rc.Width, rc.Height)
         '取り込まれる場所の画像を取り込む
         Dim g As Graphics = Graphics.FromImage(bmp)
@@ -229,15 +229,15 @@ L0:
         Return bmp
     End Function
 
-    Private Function CapterImage() As Image
-        Return CapterImage(My.Computer.Screen.Bounds)
+    Private Function CaptureImage() As Image
+        Return CaptureImage(My.Computer.Screen.Bounds)
     End Function
 
-    Public Sub AraCapturetoImage(ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer)
+    Public Sub AreaCaptureToImage(ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer)
         Try
             ' CapImage is kept so that SaveImage can later write the same picture that was put on
             ' the clipboard.
-            CapImage = CapterImage(New Rectangle(x, y, w, h))
+            CapImage = CaptureImage(New Rectangle(x, y, w, h))
             My.Computer.Clipboard.SetImage(CapImage)
         Catch ex As Exception
             Throw
@@ -246,9 +246,9 @@ L0:
 
     Public Sub ImagePrint(ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer)
         Try
-            ' This does the same as AraCapturetoImage, capturing to the clipboard, not to a
+            ' This does the same as AreaCaptureToImage, capturing to the clipboard, not to a
             ' printer.
-            CapImage = CapterImage(New Rectangle(x, y, w, h))
+            CapImage = CaptureImage(New Rectangle(x, y, w, h))
             My.Computer.Clipboard.SetImage(CapImage)
         Catch ex As Exception
             Throw

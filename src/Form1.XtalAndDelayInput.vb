@@ -217,7 +217,7 @@ Partial Public Class Form1
                 DistType = "POISON"
             End If
 
-            CalcVelocityDistribuiton(XXY, XXX, Val(TextBox25.Text) * NoOfDataOfOneWave, rho, NoOfDataOfOneWave, Nmlt, 5, DistType)
+            CalcVelocityDistribution(XXY, XXX, Val(TextBox25.Text) * NoOfDataOfOneWave, rho, NoOfDataOfOneWave, Nmlt, 5, DistType)
 
             ' Adds the stored-energy term delayed by 2*StoreEnergyCalcStart with inverted sign and
             ' factor dd. Beyond 4*StoreEnergyCalcStart it also adds a second copy with two sign
@@ -277,7 +277,7 @@ Partial Public Class Form1
         End If
 
 
-        If isDebug And (Not isFocedGraphBackColor) Then
+        If isDebug And (Not isForcedGraphBackColor) Then
             ' With CheckBox14 checked the old trace stays and the new one is drawn over it.
             If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox9, Pic9BackColor)
@@ -485,7 +485,7 @@ Partial Public Class Form1
             mm1 = Old_Min_XI / Val(TextBox34.Text)
         End If
 
-        If isDebug And (Not isFocedGraphBackColor) Then
+        If isDebug And (Not isForcedGraphBackColor) Then
             If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox8, Pic8BackColor)
             Else
@@ -698,7 +698,7 @@ Partial Public Class Form1
         End If
 
 
-        If isDebug And (Not isFocedGraphBackColor) Then
+        If isDebug And (Not isForcedGraphBackColor) Then
             If CheckBox14.Checked = False Then
                 Call DrawDataCLEAR(PictureBox7, Pic7BackColor)
             Else

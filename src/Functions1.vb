@@ -21,7 +21,7 @@ Module Functions1
     End Function
 
     Public Function StandardDistribution(ByVal x As Double) As Double
-        StandardDistribution = NominalDistribution(0, 1, x)
+        StandardDistribution = NormalDistribution(0, 1, x)
 
     End Function
 
@@ -57,14 +57,14 @@ Module Functions1
     End Function
 
     '*****    正規分布 確率密度関数   *****
-    Public Function NominalDistribution(ByVal U As Double, ByVal s As Double, ByVal x As Double) As Double
+    Public Function NormalDistribution(ByVal U As Double, ByVal s As Double, ByVal x As Double) As Double
 
         If (s <= 0) Then
 
-            NominalDistribution = -1
+            NormalDistribution = -1
 
         Else
-            NominalDistribution = 1 / Math.Sqrt(2 * Math.PI) / s _
+            NormalDistribution = 1 / Math.Sqrt(2 * Math.PI) / s _
                          * Math.Exp(-1 * (x - U) ^ 2 / 2 / s / s)
         End If
     End Function
@@ -72,15 +72,15 @@ Module Functions1
 
     '*****   引数： (N, x, prob)                 *****
     '*****   エラーの時   負数を返す  *****
-    Public Function BinominalDistribution(ByVal N As Double, ByVal x As Double, ByVal p As Double) As Double
+    Public Function BinomialDistribution(ByVal N As Double, ByVal x As Double, ByVal p As Double) As Double
 
         If (N < 1 Or N < x Or x < 0 Or p > 1 Or p < 0) Then
 
-            BinominalDistribution = -1
+            BinomialDistribution = -1
 
         Else
 
-            BinominalDistribution = Combination(N, x) * p ^ x * (1 - p) ^ (N - x)
+            BinomialDistribution = Combination(N, x) * p ^ x * (1 - p) ^ (N - x)
 
         End If
     End Function
@@ -88,18 +88,18 @@ Module Functions1
 
 
 
-    '*****   PoisonDistribution()                 *****
+    '*****   PoissonDistribution()                 *****
     '*****   引数： (the mean , count)                 *****
-    Public Function PoisonDistribution(ByVal R As Double, ByVal x As Double) As Double
+    Public Function PoissonDistribution(ByVal R As Double, ByVal x As Double) As Double
 
 
         If (R < 0 Or x < 0) Then
 
-            PoisonDistribution = -1
+            PoissonDistribution = -1
 
         Else
 
-            PoisonDistribution = R ^ x * Math.Exp(-R) / Factproal(x)
+            PoissonDistribution = R ^ x * Math.Exp(-R) / FactorialProduct(x)
 
         End If
 
@@ -107,29 +107,29 @@ Module Functions1
 
 
     '*****   エラーの時   負数を返す  *****
-    Public Function Factoriala(ByVal N As Double) As Double
+    Public Function StirlingFactorial(ByVal N As Double) As Double
 
-        Factoriala = 1
+        StirlingFactorial = 1
 
         If (N < 0) Then
 
-            Factoriala = -1
+            StirlingFactorial = -1
 
         Else
 
             ' This is Stirling's approximation.
-            Factoriala = Math.Sqrt(2 * Math.PI * N) _
+            StirlingFactorial = Math.Sqrt(2 * Math.PI * N) _
                         * (N / Math.E) ^ N
         End If
     End Function
 
-    Public Function Factproal(ByVal N As Double) As Double
+    Public Function FactorialProduct(ByVal N As Double) As Double
         Dim i As Integer
 
-        Factproal = 1
+        FactorialProduct = 1
 
         For i = 1 To N
-            Factproal = Factproal * i
+            FactorialProduct = FactorialProduct * i
         Next i
     End Function
 

@@ -40,7 +40,7 @@ Public Class Graph
         ky = sy
     End Sub
     '// 原点の移動 (鉛筆を下ろさない)                      2004/06/26 //
-    Sub MoveOrign(ByVal dx As Single, ByVal dy As Single)
+    Sub MoveOrigin(ByVal dx As Single, ByVal dy As Single)
         g.TranslateTransform(dx, dy)
     End Sub
     '// ピクチャーボックスのクリア		 (鉛筆を下ろさない) 2004/05/29 //

@@ -41,8 +41,8 @@ Public Class CalcTests
 
     <Fact>
     Public Sub DistributionsGiveTheTextbookProbabilities()
-        Assert.Equal(Math.Exp(-0.5), Functions1.PoisonDistribution(0.5, 0), 12)
-        Assert.Equal(Functions1.NominalDistribution(0, 2, 1), Functions1.GaussDistribution(1, 0, 4), 12)
+        Assert.Equal(Math.Exp(-0.5), Functions1.PoissonDistribution(0.5, 0), 12)
+        Assert.Equal(Functions1.NormalDistribution(0, 2, 1), Functions1.GaussDistribution(1, 0, 4), 12)
         Assert.Equal(0.0, Functions1.HypergeometricDistribution(10, 2, 3, 3))
         Assert.Equal(0.0, Functions1.HypergeometricDistribution(10, 8, 3, 0))
     End Sub

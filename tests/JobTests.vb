@@ -141,7 +141,7 @@ Public Class JobTests
                     f.RadioButton20.Checked = True
                     CallPrivate(f, "Button16_Click", f.Button16, EventArgs.Empty)
                     Dim binom As Double() = Arr(f, "DSTRBTN")
-                    Assert.Equal(Functions1.BinominalDistribution(128, 64, 0.5), binom.Max(), 9)
+                    Assert.Equal(Functions1.BinomialDistribution(128, 64, 0.5), binom.Max(), 9)
                     Assert.True(Inked(f.PictureBox11) > 200)
                     f.RadioButton17.Checked = True
                     CallPrivate(f, "Button16_Click", f.Button16, EventArgs.Empty)
