@@ -387,7 +387,7 @@ Partial Public Class Form1
         Call DataOpen("STATUS", Environment.CurrentDirectory + "\Last.ini")
         ' If none of these radio buttons is checked after the settings are read, RadioButton1 is
         ' used as the default.
-        If Not (RadioButton1.Checked Or RadioButton2.Checked Or RadioButton3.Checked Or RadioButton4.Checked _
+        If (RadioButton1.Checked Or RadioButton2.Checked Or RadioButton3.Checked Or RadioButton4.Checked _
             Or RadioButton5.Checked Or RadioButton10.Checked Or RadioButton11.Checked Or RadioButton12.Checked _
             Or RadioButton13.Checked Or RadioButton14.Checked Or RadioButton15.Checked Or RadioButton16.Checked _
             Or RadioButton22.Checked Or RadioButton33.Checked) = False Then
