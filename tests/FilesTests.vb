@@ -125,13 +125,13 @@ Public Class FilesTests
                  ' Cancel in the points-per-lambda prompt loads nothing.
                  Assert.Single(Answering({"Cancel"}, Sub() CallPrivate(f, "DataOpen", "RECEIVE", Path.Combine(dir, "r.wtf"))))
                  Assert.Equal(before, Arr(f, "XCO"))
-                 Assert.False(CBool(Field(f, "bRcvDataAvalable")))
+                 Assert.False(CBool(Field(f, "bRcvDataAvailable")))
                  Assert.Single(Answering({CStr(n)}, Sub() CallPrivate(f, "DataOpen", "RECEIVE", Path.Combine(dir, "r.wtf"))))
                  Dim xco() As Double = Arr(f, "XCO")
                  For i As Integer = 0 To n * Val(f.TextBox15.Text) - 1
                      Assert.Equal(xx(i), xco(i), 0.000001)
                  Next
-                 Assert.True(CBool(Field(f, "bRcvDataAvalable")))
+                 Assert.True(CBool(Field(f, "bRcvDataAvailable")))
                  Assert.Single(Answering({"0,3"}, Sub() CallPrivate(f, "DataOpen", "REC2K", k)))
                  ' The three rows replace the longer wave loaded before, which leaves nothing behind.
                  Assert.Equal({-2.0, -0.5, 0.4}, Arr(f, "XCO").Take(3).Select(Function(v) Math.Round(v, 9)))
@@ -213,7 +213,7 @@ Public Class FilesTests
         OnUi(Sub()
                  Dim f As Form1 = Started()
                  Assert.Equal("3", f.TextBox15.Text)
-                 Assert.True(CBool(Field(f, "bSourceCondtionAvalable")))
+                 Assert.True(CBool(Field(f, "bSourceConditionAvailable")))
                  f.Close()
              End Sub)
     End Sub

@@ -157,7 +157,7 @@ Public Class JobTests
                     f.ReceveOnlyToolStripMenuItem.PerformClick()
                     Assert.True(f.ReceveOnlyToolStripMenuItem.Checked)
                     f.Button2.PerformClick()
-                    Assert.False(CBool(Field(f, "bXmitDataCalclated")))
+                    Assert.False(CBool(Field(f, "bXmitDataCalculated")))
                     Assert.Equal(Arr(f, "XX").Take(1920), Arr(f, "XCO").Take(1920))
                     Assert.NotEqual(0.0, Peak(Arr(f, "XAI")))
                     Assert.True(Inked(f.PictureBox6) > 200 And Inked(f.PictureBox10) > 200)
