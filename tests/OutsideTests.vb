@@ -50,6 +50,8 @@ Public Class OutsideTests
         OnUi(Sub()
                  Dim f As Form1 = ShownForm1()
                  f.Button2.PerformClick()
+                 ' An empty folder: Mono's file view makes no thumbnails, whose thread can deadlock the closing dialog.
+                 f.SaveFileDialog1.InitialDirectory = dir
                  Answering({picture}, Sub() f.ToolStripMenuItem27.PerformClick())
                  Dim image As Image = CType(Field(f, "CapImage"), Image)
                  Assert.Equal(f.Width - 4, image.Width)
